@@ -1,0 +1,50 @@
+Partial Class frmMiniFind
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cboContent As System.Windows.Forms.ComboBox
+    Friend WithEvents cboLanguage As System.Windows.Forms.ComboBox
+    Friend WithEvents cboAge As System.Windows.Forms.ComboBox
+    Friend WithEvents lblAge As System.Windows.Forms.Label
+    Friend WithEvents cboRegion As System.Windows.Forms.ComboBox
+    Friend WithEvents lblRegion As System.Windows.Forms.Label
+    Friend WithEvents lblLanguage As System.Windows.Forms.Label
+    Friend WithEvents lblContent As System.Windows.Forms.Label
+    Friend WithEvents pnlAdvancedMenu As System.Windows.Forms.Panel
+    Friend WithEvents tsmFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmSaveSearch As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Sep1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmResults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmResultsExplorer As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlAdvancedLabel As System.Windows.Forms.Panel
+    Friend WithEvents lblAdvanced As System.Windows.Forms.Label
+    Friend WithEvents cmsSearchButton As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmEditSearchButton As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsTargets As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmRemoveTarget As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearTargets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEditTargets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsAdvanced As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmRemoveAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEditAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsQuickList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmManageQuickListQ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlProgress As System.Windows.Forms.Panel
+    Friend WithEvents lblSearching As System.Windows.Forms.Label
+    Friend WithEvents btnStopSearch As System.Windows.Forms.Button
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cboQuickList As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlProviderButton As System.Windows.Forms.Panel
+    Friend WithEvents btnProviders As System.Windows.Forms.Button
+    Friend WithEvents pnlProviders As System.Windows.Forms.Panel
+    Friend WithEvents lvwGroups As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblProvidersCover As System.Windows.Forms.Label
+    Friend WithEvents btnAdvanced As System.Windows.Forms.Button
+    Friend WithEvents pnlProviderFilter As System.Windows.Forms.Panel
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmSelvaDor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tmrTopMostEnd As System.Windows.Forms.Timer
+    Friend WithEvents mnuMain As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuExit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsResults As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmRemoveResults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearResults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEditResults As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlFavs As System.Windows.Forms.Panel
+    Friend WithEvents tvwFavs As System.Windows.Forms.TreeView
+    Friend WithEvents pnlFavCommands As System.Windows.Forms.Panel
+    Friend WithEvents btnFavAdd As System.Windows.Forms.Button
+    Friend WithEvents btnFavsClose As System.Windows.Forms.Button
+    Friend WithEvents pnlScrollListOuter As System.Windows.Forms.Panel
+    Friend WithEvents pnlScrollListInner As System.Windows.Forms.Panel
+    Friend WithEvents tmrCloseTabList As System.Windows.Forms.Timer
+    Friend WithEvents tmrScrollTab As System.Windows.Forms.Timer
+    Friend WithEvents tmrFirstPaint As System.Windows.Forms.Timer
+    Friend WithEvents pnlResultsMain As System.Windows.Forms.Panel
+    Friend WithEvents pnlTabs As System.Windows.Forms.Panel
+    Friend WithEvents pnlTabDivider As System.Windows.Forms.Panel
+    Friend WithEvents pnlTabsOuter As System.Windows.Forms.Panel
+    Friend WithEvents pnlTabBar As System.Windows.Forms.Panel
+    Friend WithEvents pnlTabsInner As System.Windows.Forms.Panel
+    Friend WithEvents pnlTabProgress As System.Windows.Forms.Panel
+    Friend WithEvents tsResults As System.Windows.Forms.ToolStrip
+    Friend WithEvents tscSearches As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents txtScrollFocus As System.Windows.Forms.TextBox
+    Friend WithEvents tssZoom As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsmZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmZoom400 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoom200 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoom150 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoom125 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoom100 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoom75 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmZoom50 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmZoomCustom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tssCopyEntry As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmsEntries As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmOpenLink As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddFavoriteE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenLinkInE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenLinkExplorerE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenLinkFireFoxE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddLinkToScrapBookE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenLinkOperaE As System.Windows.Forms.ToolStripMenuItem
+End Class

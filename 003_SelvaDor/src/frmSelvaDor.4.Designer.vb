@@ -1,0 +1,55 @@
+Partial Class frmSelvaDor
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tsmRemoveTarget As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearTargets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEditTargets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsAdvanced As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmRemoveAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmClearAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEditAdv As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmChooseSites As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlSideList As System.Windows.Forms.Panel
+    Friend WithEvents tsmGroupList As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tvwSidelist As System.Windows.Forms.TreeView
+    Friend WithEvents pnlSidelistHeader As System.Windows.Forms.Panel
+    Friend WithEvents lblSidelistHeader As System.Windows.Forms.Label
+    Friend WithEvents cmsSideList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmGroupMembersS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmAddToQuickListS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmManageQuickListS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmsQuickList As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmRemoveEntry As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmManageQuickListQ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmTools As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOptions As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmSiteRank As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmGroupMembersQ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents pnlSearchMatic As System.Windows.Forms.Panel
+    Friend WithEvents lblBorderMatic As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents cboSearchMatic As System.Windows.Forms.ComboBox
+    Friend WithEvents pnlFindButtonMatic As System.Windows.Forms.Panel
+    Friend WithEvents btnFindoMatic As System.Windows.Forms.Button
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents updProviders As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmFind As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmFindNext As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmScrapBook As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents imlGroups As System.Windows.Forms.ImageList
+    Friend WithEvents tsmDefaultBrowseChrome As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenLinkChromeE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmOpenLinkChromeB As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmEditGroupS As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmEditGroupQ As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem10 As System.Windows.Forms.ToolStripSeparator
+End Class
