@@ -28,7 +28,7 @@ Public Class frmRankTracker
                     Case "ADDRANKS"
                         If UBound(CmdArgs) > 1 Then
                             AddURLRankData(CmdArgs(2))
-                            RankData.WriteXml(sAppPath & "RankData.xml")
+                            RankData.WriteXml(sAppPath & "RankData.xml", XmlWriteMode.WriteSchema)
                         End If
                 End Select
                 ' End stops the process at once and FormClosing never runs, so the write above is
@@ -48,7 +48,7 @@ Public Class frmRankTracker
             ' Only imports made from the form set this flag, so a session that only plots never
             ' rewrites the file.
             If bDataChanged Then
-                RankData.WriteXml(sAppPath & "RankData.xml")
+                RankData.WriteXml(sAppPath & "RankData.xml", XmlWriteMode.WriteSchema)
             End If
         Catch ex As Exception
             MsgBox(ex.ToString)
@@ -178,7 +178,7 @@ Public Class frmRankTracker
                     strPlot = rank.ToString.PadLeft(3) & Space(Len(strSpacer) - 3)
                     For k = 0 To dv.Count - 1
                         drv = dv(k)
-                        If tbl.Columns.Contains(Provider) Then
+                        If tbl.Columns.Contains(Provider) AndAlso Not drv.Item(Provider) Is DBNull.Value Then
                             rankVal = Val(drv.Item(Provider))
                             If rankVal = rank Then
                                 strDate = Strings.Left(drv.Item("Date"), 5)

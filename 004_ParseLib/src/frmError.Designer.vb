@@ -172,6 +172,6 @@ Partial Class frmError
     Friend WithEvents pnlCommands As System.Windows.Forms.Panel
     Friend WithEvents btnDelete As System.Windows.Forms.Button
     Friend WithEvents pnlBody As System.Windows.Forms.Panel
-    Friend WithEvents txtError As System.Windows.Forms.TextBox
+    Public WithEvents txtError As System.Windows.Forms.TextBox
     Friend WithEvents lblBorder As System.Windows.Forms.Label
 End Class

@@ -50,7 +50,7 @@ Module Globals
     Public AdvancedParamKeys As Collection
 
     Public bDisplayErrors As Boolean = False
-    Public ErrorForm As New UrlLib.frmError
+    Public ErrorForm As New ParseLib.frmError
 
 
     Public Sub LoadAdvancedEntryTables()
@@ -145,7 +145,7 @@ Module Globals
         Try
             ' A form closed after Show is disposed, so a fresh one is made.
             If ErrorForm.IsDisposed Then
-                ErrorForm = New UrlLib.frmError
+                ErrorForm = New ParseLib.frmError
             End If
             With ErrorForm
                 .txtError.Text = "The following error has occured:" & vbNewLine & ex.ToString
