@@ -385,17 +385,17 @@ Partial Module Data
 
         ' Mode Specific
         Select Case .SearchMode
-          Case Globals.SearchModes.Simple
+          Case Globals.SearchModes.SM_SIMPLE
             ' Target
             dt.Rows.Add(New Object() {"Target", .Target})
             ' Simple mode stores results only when the search was a meta search, while Advanced
             ' mode stores them whenever IncludeMeta is set.
             If .Meta And IncludeMeta Then _
               SaveMetaResultTables(ds, CurrentSearchEntry)
-          Case Globals.SearchModes.Advanced
+          Case Globals.SearchModes.SM_ADVANCED
             ds.Tables.Add(AdvancedSearchParamsTable(CurrentSearchEntry))
             If IncludeMeta Then SaveMetaResultTables(ds, CurrentSearchEntry)
-          Case Globals.SearchModes.Forms
+          Case Globals.SearchModes.SM_FORM
             ' Form
             dt.Rows.Add(New Object() {"Form", .FormName})
             ' Parameters

@@ -27,12 +27,12 @@ Partial Module Data
                 SearchEntry.ProviderGroup = ColValue(.Rows(3), cValue)
                 SearchEntry.Desc = ColValue(.Rows(4), cValue)
                 Select Case SearchEntry.SearchMode
-                    Case SearchModes.eSearch
+                    Case SearchModes.SM_SIMPLE
                         SearchEntry.Target = ColValue(.Rows(5), cValue)
                         If SearchEntry.Meta Then
                             RestoreMetaResultTables(SearchEntry, FileDataSet)
                         End If
-                    Case SearchModes.eAdvancedQuery
+                    Case SearchModes.SM_ADVANCED
                         ' RestoreAdvancedEntryParams only adds to this collection and never
                         ' creates it. A fresh Collection also keeps the keyed Add from failing on
                         ' keys left from an earlier load.
@@ -42,14 +42,14 @@ Partial Module Data
                         ' Unlike eSearch, advanced queries restore result tables whatever Meta
                         ' holds.
                         RestoreMetaResultTables(SearchEntry, FileDataSet)
-                    Case SearchModes.eProviderForm
+                    Case SearchModes.SM_FORM
                         RestoreFormTerms(FileDataSet, SearchEntry)
                         RestoreProviders(FileDataSet, SearchEntry)
                         ' FormName is read after the two restores. Each restore catches its own
                         ' errors, so a bad FormTerms or Providers table does not stop this row
                         ' from being read.
                         SearchEntry.FormName = ColValue(.Rows(5), cValue)
-                    Case SearchModes.eProviderQuery
+                    Case SearchModes.SM_MATIC
                         RestoreProviders(FileDataSet, SearchEntry)
                         SearchEntry.Target = ColValue(.Rows(5), cValue)
                 End Select

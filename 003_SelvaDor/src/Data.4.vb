@@ -9,7 +9,7 @@ Partial Module Data
 
         Try
             'pick up persistent user options
-            If Dir$(sAppPath & "UserPref.xml") <> Nothing Then
+            If Dir$(sAppPath & "UserPref.XML") <> Nothing Then
                 UserInfo.ReadXml(sAppPath & "UserPref.XML")
                 UserRows = UserInfo.Tables(UserOptions)
                 ' When the file has no table by this name, the indexer returns Nothing, and
@@ -322,6 +322,30 @@ Partial Module Data
                     Values.Rows.Add(Mirror.Text, Value)
                 End If
             Next
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+
+    End Sub
+
+    Private Sub LoadPasteValues(ByVal dsOptions As DataSet)
+        ' Rebuild the extra items of the paste button
+        Dim Values As DataTable = dsOptions.Tables(PasteValues)
+        Dim Row As DataRow
+        Dim Mirror As ToolStripMenuItem
+
+        Try
+            ' WriteXml leaves out an empty table, so no table means no paste values were saved.
+            If Values IsNot Nothing Then
+                frmSelvaDor.tsbPaster.DropDownItems.Clear()
+                For Each Row In Values.Rows
+                    ' The name is the menu text and the value its Tag, as SavePasteValues reads them.
+                    Mirror = New ToolStripMenuItem(ColValue(Row, cName))
+                    Mirror.Tag = ColValue(Row, cValue)
+                    AddHandler Mirror.Click, AddressOf frmSelvaDor.PasteValueClick
+                    frmSelvaDor.tsbPaster.DropDownItems.Add(Mirror)
+                Next
+            End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

@@ -197,6 +197,32 @@ Partial Module Data
     End Sub
 
     ''' <summary>
+    ''' One table for each Save routine of SaveUserConfig. A Windows row holds the window ID, then X,
+    ''' Y, W, H and V as LoadWindow reads them. Returns Nothing if the tables cannot be built.
+    ''' </summary>
+    Private Function MakeUserDataSet() As DataSet
+        Dim dsConfig As DataSet = New DataSet("UserConfig")
+
+        Try
+            dsConfig.Tables.Add(MakeDataTable("Windows", New String() {"ID", "X", "Y", "W", "H", "V"}))
+            dsConfig.Tables.Add(MakeWordsTable("Targets"))
+            dsConfig.Tables.Add(MakeWordsTable("GETargets"))
+            dsConfig.Tables.Add(MakeWordsTable("SMTargets"))
+            MakeUserAdvancedTables(dsConfig)
+            ' Each QuickList row is "P" or "G" and the provider's or group's name.
+            dsConfig.Tables.Add(MakeDataTable("QuickList", New String() {"Type", cName}))
+            dsConfig.Tables.Add(MakeValueTable("RankURLs"))
+            dsConfig.Tables.Add(MakeWordsTable("Finds"))
+            dsConfig.Tables.Add(MakeValueTable("SideList"))
+            dsConfig.Tables.Add(MakeUserMiscValuesTable())
+            MakeUserDataSet = dsConfig
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+            MakeUserDataSet = Nothing
+        End Try
+    End Function
+
+    ''' <summary>
     ''' This returns Nothing when the lookup throws, for example for an ID that is not in
     ''' AllWindowInfos.
     ''' </summary>
@@ -331,8 +357,8 @@ Partial Module Data
             With frmMiniFind
 
                 'Save the various cboComboBoxes
-                SaveCboWords(dtAnyWords, .cboAllWords)
-                SaveCboWords(dtAllWords, .cboAnyWords)
+                SaveCboWords(dtAnyWords, .cboAnyWords)
+                SaveCboWords(dtAllWords, .cboAllWords)
                 SaveCboWords(dtExactPhrase, .cboExactPhrase)
                 SaveCboWords(dtNotWords, .cboNotWords)
                 SaveCboWords(dtDomain, .cboDomain)
@@ -461,10 +487,15 @@ Partial Module Data
         Dim dsUserConfig As DataSet = New DataSet
 
         Try
+            ' One WindowInfo per window, in WindowIDs order, so AllWindowInfos(WindowID) finds it
+            ' whether or not a saved layout exists.
+            AllWindowInfos.Clear()
+            For WindowID As WindowIDs = WindowIDs.WN_FIRST To WindowIDs.WN_LAST
+                AllWindowInfos.Add(New WindowInfo(WindowID))
+            Next WindowID
             ' Dir returns an empty string for a missing file, so in that case nothing is loaded
-            ' and the current settings stay. File names on Windows ignore case, so ".xml" and
-            ' ".XML" refer to the same file.
-            If Dir(sAppPath & "UserData.xml") = Nothing Then
+            ' and the current settings stay. The name is checked as SaveUserConfig writes it.
+            If Dir(sAppPath & "UserData.XML") = Nothing Then
             Else
                 dsUserConfig.ReadXml(sAppPath & "UserData.XML")
 
@@ -541,6 +572,355 @@ Partial Module Data
 
                 objWindowInfo = Nothing
             End If
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Public Sub RestoreAllWindows()
+        Try
+            ' The same window for each ID as StoreWindows uses.
+            RestoreWindow(WindowIDs.WN_FIRST, frmMiniFind)
+            RestoreWindow(WindowIDs.WN_FULL, frmSelvaDor)
+            RestoreWindow(WindowIDs.WN_SCRAPBOOK, frmScrapBook)
+            RestoreWindow(WindowIDs.WN_QUICKLIST, frmQuickList)
+            RestoreWindow(WindowIDs.WN_GROUPEDIT, frmSearchGroup)
+            RestoreWindow(WindowIDs.WN_SITERANK, frmSiteRank)
+            RestoreWindow(WindowIDs.WN_SEARCH_O_MATIC, frmSearchOMatic)
+            RestoreWindow(WindowIDs.WN_CUSTOM, frmCustom)
+            RestoreWindow(WindowIDs.WN_HYBRID, frmSearchHybrid)
+            RestoreWindow(WindowIDs.WN_SCRIPT_BUILDER, frmScriptBuilder)
+            RestoreWindow(WindowIDs.WN_SCRIPT_MONITOR, frmScriptMonitor)
+            RestoreWindow(WindowIDs.WN_COLOR_FONT, frmColorFont)
+            RestoreWindow(WindowIDs.WN_COLOR_FONT_WEB, frmColorFontWeb)
+            RestoreWindow(WindowIDs.WN_EDIT_COLORS, frmEditColors)
+            RestoreWindow(WindowIDs.WN_OPTIONS, frmOptions)
+            RestoreWindow(WindowIDs.WN_SAMPLER, frmSampler)
+
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+
+        End Try
+    End Sub
+
+    Private Sub RestoreWindow(ByVal WindowName As WindowIDs,
+                              ByVal TargetForm As Form)
+
+        Try
+            With WindowInfos(WindowName)
+                ' A window with no saved layout keeps its designed bounds, and a fixed window,
+                ' whose size LoadWindow does not read, keeps its designed size.
+                If Not .Location.IsEmpty Then TargetForm.Location = .Location
+                If Not .Size.IsEmpty Then TargetForm.Size = .Size
+                ' The mini and full windows are shown later by SetFormMode, from FormMode.
+                If WindowName <> WindowIDs.WN_MINI And WindowName <> WindowIDs.WN_FULL Then
+                    TargetForm.Visible = .Visible
+                End If
+            End With
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadTargets(ByVal dsConfig As DataSet)
+        Dim dtTargets As DataTable = dsConfig.Tables("Targets")
+        Dim iRow As Integer
+        Dim SearchTarget As String
+
+        Try
+            If dtTargets IsNot Nothing Then
+                ' Every row but the last is a search entry. The entries go to all the combos that
+                ' AddNewCboWords keeps in step.
+                For iRow = 0 To dtTargets.Rows.Count - 2
+                    SearchTarget = ColValue(dtTargets.Rows(iRow), "W")
+                    If Not InCbo(frmMiniFind.cboSearchFor, SearchTarget) Then frmMiniFind.cboSearchFor.Items.Add(SearchTarget)
+                    If Not InCbo(frmSelvaDor.cboSearchFor, SearchTarget) Then frmSelvaDor.cboSearchFor.Items.Add(SearchTarget)
+                    If Not InCbo(frmSelvaDor.cboSearchHybrid, SearchTarget) Then frmSelvaDor.cboSearchHybrid.Items.Add(SearchTarget)
+                    If Not InCbo(frmSearchHybrid.cboSearchHybrid, SearchTarget) Then frmSearchHybrid.cboSearchHybrid.Items.Add(SearchTarget)
+                Next iRow
+
+                ' The last row is the mini combo's selected index.
+                SetSavedIndex(frmMiniFind.cboSearchFor, Val(ColValue(dtTargets.Rows(dtTargets.Rows.Count - 1), "W", "-1")))
+            End If
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadGETargets(ByVal dsConfig As DataSet)
+        Try
+            LoadCboWords(dsConfig.Tables("GETargets"), frmSearchGroup.tscTargetAvail.ComboBox)
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadSMTargets(ByVal dsConfig As DataSet)
+        Try
+            ' Both combos that AddNewSMCboWords keeps in step.
+            LoadCboWords(dsConfig.Tables("SMTargets"), frmSelvaDor.cboSearchMatic)
+            LoadCboWords(dsConfig.Tables("SMTargets"), frmSearchOMatic.cboTarget)
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadAdvanced(ByVal dsConfig As DataSet)
+        Try
+            ' The words go to the mini and the full window alike, as AddNewAdvCboWords keeps them.
+            ' SaveAdvanced writes no Filters rows, so that table is not read.
+            With frmMiniFind
+                LoadCboWords(dsConfig.Tables("AnyWords"), .cboAnyWords)
+                LoadCboWords(dsConfig.Tables("AllWords"), .cboAllWords)
+                LoadCboWords(dsConfig.Tables("ExactPhrase"), .cboExactPhrase)
+                LoadCboWords(dsConfig.Tables("NotWords"), .cboNotWords)
+                LoadCboWords(dsConfig.Tables("Domain"), .cboDomain)
+                LoadCboWords(dsConfig.Tables("LinksTo"), .cboLinksTo)
+            End With
+            With frmSelvaDor
+                LoadCboWords(dsConfig.Tables("AnyWords"), .cboAnyWords)
+                LoadCboWords(dsConfig.Tables("AllWords"), .cboAllWords)
+                LoadCboWords(dsConfig.Tables("ExactPhrase"), .cboExactPhrase)
+                LoadCboWords(dsConfig.Tables("NotWords"), .cboNotWords)
+                LoadCboWords(dsConfig.Tables("Domain"), .cboDomain)
+                LoadCboWords(dsConfig.Tables("LinksTo"), .cboLinksTo)
+            End With
+
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadCboWords(ByVal dtWords As DataTable,
+                               ByVal cboTarget As ComboBox)
+        Dim drWord As DataRow
+        Dim InputWord As String
+
+        Try
+            ' WriteXml leaves out empty tables, so an absent table adds nothing.
+            If dtWords IsNot Nothing Then
+                For Each drWord In dtWords.Rows
+                    InputWord = ColValue(drWord, "W")
+                    If Trim(InputWord) <> Nothing AndAlso Not InCbo(cboTarget, InputWord) Then
+                        cboTarget.Items.Add(InputWord)
+                    End If
+                Next drWord
+            End If
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadSiteRankerURLs(ByVal dsConfig As DataSet)
+        Dim dtRankURLs As DataTable = dsConfig.Tables("RankURLs")
+        Dim drURL As DataRow
+
+        Try
+            If dtRankURLs IsNot Nothing Then
+                For Each drURL In dtRankURLs.Rows
+                    frmSiteRank.cboURL.Items.Add(ColValue(drURL, "V"))
+                Next drURL
+            End If
+
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadFinds(ByVal dsConfig As DataSet)
+        Try
+            LoadCboWords(dsConfig.Tables("Finds"), frmFind.cboTarget)
+            ' CacheFindIndex was read by LoadUserMiscValues, before the list was filled.
+            SetSavedIndex(frmFind.cboTarget, CacheFindIndex)
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadQuickList(ByVal dsConfig As DataSet)
+        Dim dtQuickList As DataTable = dsConfig.Tables("QuickList")
+        Dim drItem As DataRow
+        Dim ItemName As String
+        Dim Item As Object
+
+        Try
+            If dtQuickList IsNot Nothing Then
+                For Each drItem In dtQuickList.Rows
+                    ItemName = ColValue(drItem, cName)
+                    Item = Nothing
+                    ' "P" names a provider and "G" a group, as SaveQuickList tags them. A name that
+                    ' is no longer loaded is dropped.
+                    If ItemName = Nothing Then
+                    ElseIf ColValue(drItem, "Type") = "P" Then
+                        If BaseProviders.Contains(ItemName) Then
+                            Item = BaseProviders(ItemName)
+                        ElseIf MyProviders.Contains(ItemName) Then
+                            Item = MyProviders(ItemName)
+                        End If
+                    ElseIf ColValue(drItem, "Type") = "G" Then
+                        Item = FindProviderGroup(ItemName)
+                    End If
+                    ' Both quick lists get the item, as the code adding to them keeps them alike.
+                    If Item IsNot Nothing Then
+                        frmMiniFind.cboQuickList.Items.Add(Item)
+                        frmSelvaDor.cboQuickList.Items.Add(Item)
+                    End If
+                Next drItem
+
+                ' The indexes were read by LoadUserMiscValues, before the lists were filled.
+                SetSavedIndex(frmMiniFind.cboQuickList, QuickListMiniIndex)
+                SetSavedIndex(frmSelvaDor.cboQuickList, QuickListMainIndex)
+            End If
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadNodes(ByVal dsConfig As DataSet)
+        Dim dtNodes As DataTable = dsConfig.Tables("SideList")
+        Dim drNode As DataRow
+
+        Try
+            If dtNodes IsNot Nothing Then
+                ' The saved names are the top-level nodes that were expanded.
+                ExpandedNodes.Clear()
+                For Each drNode In dtNodes.Rows
+                    ExpandedNodes.Add(ColValue(drNode, "V"))
+                Next drNode
+                frmSelvaDor.RestoreExpandedNodes()
+            End If
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub LoadUserMiscValues(ByVal dsConfig As DataSet)
+        Dim dtUserData As DataTable = dsConfig.Tables(cUserData)
+        Dim Bits() As String
+        Dim FormName As String
+
+        Try
+            If dtUserData IsNot Nothing Then
+                ' Global. A value missing from the row keeps the current setting.
+                FormMode = Val(GetNamedColumn(dtUserData, cFormMode, CStr(Val(FormMode))))
+                SearchModeMain = Val(GetNamedColumn(dtUserData, cSearchModeMain, CStr(Val(SearchModeMain))))
+                SearchModeMini = Val(GetNamedColumn(dtUserData, cSearchModeMini, CStr(Val(SearchModeMini))))
+                DefaultBrowser = Val(GetNamedColumn(dtUserData, cDefaultBrowser, CStr(Val(DefaultBrowser))))
+                ResultsDest = Val(GetNamedColumn(dtUserData, cResultsDest, CStr(Val(ResultsDest))))
+                ResultView = Val(GetNamedColumn(dtUserData, cResultView, CStr(Val(ResultView))))
+                bSideListShow = BoolVal(GetNamedColumn(dtUserData, cSideListVis, TorF(bSideList)))
+
+                ' These are applied later, once the lists and text they point into are filled: by
+                ' LoadQuickList, LoadFinds, RestoreCacheList, frmSelvaDor.Init and Init.
+                QuickListMainIndex = Val(GetNamedColumn(dtUserData, cQuickListIdxS, "-1"))
+                QuickListMiniIndex = Val(GetNamedColumn(dtUserData, cQuickListIdxT, "-1"))
+                CacheTargetIndex = Val(GetNamedColumn(dtUserData, cSearchesIdx, "-1"))
+                CacheFindIndex = Val(GetNamedColumn(dtUserData, cFindTargetIdx, "-1"))
+                FullListIndex = Val(GetNamedColumn(dtUserData, cGroupsIdx, "0"))
+                SideListGroup = GetNamedColumn(dtUserData, cSidelistIdx, Nothing)
+                ResultsTop = Val(GetNamedColumn(dtUserData, cTopLine, "0"))
+                ResultsCaret = Val(GetNamedColumn(dtUserData, cSelStart, "0"))
+
+                ' The find locations are saved as "X.Y".
+                Bits = Split(GetNamedColumn(dtUserData, cResFindLoc, "0.0"), ".")
+                ResultsFindLocation = New Point(Val(Bits(0)), Val(Bits(UBound(Bits))))
+                Bits = Split(GetNamedColumn(dtUserData, cScrapFindLoc, "0.0"), ".")
+                ScrapBookFindLocation = New Point(Val(Bits(0)), Val(Bits(UBound(Bits))))
+
+                ' LoadLastScraps opens the saved book, then turns to InitialPage.
+                CurrentBook = GetNamedColumn(dtUserData, cCurBook, CurrentBook)
+                CurrentPage = GetNamedColumn(dtUserData, cCurPage, Nothing)
+                InitialPage = CurrentPage
+                ScrapBookZoom = Val(GetNamedColumn(dtUserData, cScrapZoom, CStr(ScrapBookZoom)))
+
+                ' frmSelvaDor
+                With frmSelvaDor
+                    SetSavedIndex(.cboSearchFor, dtUserData, cSearchForIdxS)
+                    SetSavedIndex(.cboSearchMatic, dtUserData, cSearchMaticIdx)
+                    .updProviders.Value = Val(GetNamedColumn(dtUserData, cProvidersVal, CStr(.updProviders.Value)))
+                    SetSavedIndex(.cboSearchHybrid, dtUserData, cSearchHybridIdx)
+                    SetSavedIndex(.cboHybridMeta, dtUserData, cHybridMetaIdx)
+                    SetSavedIndex(.cboHybridCategories, dtUserData, cHybridCatIdx)
+                    .updHybridLimit.Value = Val(GetNamedColumn(dtUserData, cHybridLimitVal, CStr(.updHybridLimit.Value)))
+                    SetSavedIndex(.cboHybridGroups, dtUserData, cHybridWebIdx)
+                    SetSavedIndex(.cboAge, dtUserData, cAgeIdxS)
+                    SetSavedIndex(.cboAllWords, dtUserData, cAllWordsIdxS)
+                    SetSavedIndex(.cboAnyWords, dtUserData, cAnyWordsIdxS)
+                    SetSavedIndex(.cboContent, dtUserData, cContentIdxS)
+                    SetSavedIndex(.cboDomain, dtUserData, cDomainIdxS)
+                    SetSavedIndex(.cboExactPhrase, dtUserData, cExactPhraseIdxS)
+                    SetSavedIndex(.cboFormat, dtUserData, cFormatIdxS)
+                    SetSavedIndex(.cboLanguage, dtUserData, cLanguageIdxS)
+                    SetSavedIndex(.cboLinksTo, dtUserData, cLinksToIdxS)
+                    SetSavedIndex(.cboLocation, dtUserData, cLocationIdxS)
+                    SetSavedIndex(.cboNotWords, dtUserData, cNotWordsIdxS)
+                    SetSavedIndex(.cboRegion, dtUserData, cRegionIdxS)
+                    .SetZoomFactor(Val(GetNamedColumn(dtUserData, cZoomFactor, CStr(ResultsZoom))))
+                    .SetSideListWidth(Val(GetNamedColumn(dtUserData, cSideListWidth, CStr(.pnlSideList.Width))))
+                    .SetDefaultBrowser(DefaultBrowser = BrowserTypes.BT_EXPLORER, DefaultBrowser = BrowserTypes.BT_FIREFOX,
+                                       DefaultBrowser = BrowserTypes.BT_OPERA, DefaultBrowser = BrowserTypes.BT_FLOCK,
+                                       DefaultBrowser = BrowserTypes.BT_CHROME, DefaultBrowser = BrowserTypes.BT_USER)
+                End With
+                ' frmMiniFind
+                With frmMiniFind
+                    SetSavedIndex(.cboSearchFor, dtUserData, cSearchForIdxT)
+                    .lblProvidersCover.Visible = BoolVal(GetNamedColumn(dtUserData, cProvidersCoverVis, TorF(.lblProvidersCover.Visible)))
+                    SetSavedIndex(.tscCategories, dtUserData, cCategoriesIdx)
+                    SetSavedIndex(.cboAge, dtUserData, cAgeIdxT)
+                    SetSavedIndex(.cboAllWords, dtUserData, cAllWordsIdxT)
+                    SetSavedIndex(.cboAnyWords, dtUserData, cAnyWordsIdxT)
+                    SetSavedIndex(.cboContent, dtUserData, cContentIdxT)
+                    SetSavedIndex(.cboDomain, dtUserData, cDomainIdxT)
+                    SetSavedIndex(.cboExactPhrase, dtUserData, cExactPhraseIdxT)
+                    SetSavedIndex(.cboFormat, dtUserData, cFormatIdxT)
+                    SetSavedIndex(.cboLanguage, dtUserData, cLanguageIdxT)
+                    SetSavedIndex(.cboLinksTo, dtUserData, cLinksToIdxT)
+                    SetSavedIndex(.cboLocation, dtUserData, cLocationIdxT)
+                    SetSavedIndex(.cboNotWords, dtUserData, cNotWordsIdxT)
+                    SetSavedIndex(.cboRegion, dtUserData, cRegionIdxT)
+                    .SetResultsOutput(ResultsDest = BrowserTypes.BT_EXPLORER, ResultsDest = BrowserTypes.BT_FIREFOX,
+                                      ResultsDest = BrowserTypes.BT_OPERA, ResultsDest = BrowserTypes.BT_FLOCK,
+                                      ResultsDest = BrowserTypes.BT_CHROME, ResultsDest = BrowserTypes.BT_USER)
+                End With
+                ' frmQuickList
+                SetSavedIndex(frmQuickList.tscCategories, dtUserData, cQLMgrCatIdx)
+                ' frmSearchGroup
+                With frmSearchGroup
+                    SetSavedIndex(.tscOwner, dtUserData, cOwnerIdxGE)
+                    SetSavedIndex(.tscCategories, dtUserData, cCategoriesIdxGE)
+                    SetSavedIndex(.tscGroups, dtUserData, cGroupsIdxGE)
+                    SetSavedIndex(.cboTarget, dtUserData, cTargetIdxGE)
+                End With
+                ' Search Forms: the form is saved, by name, only in Forms mode.
+                FormName = GetNamedColumn(dtUserData, cSearchForm, Nothing)
+                If SearchModeMain = SearchModes.SM_FORM And FormName <> Nothing Then
+                    frmSelvaDor.LoadForm(sFormsPath & FormName & "\" & FormName & ".xml")
+                End If
+            End If
+
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A selected index missing from the UserData row keeps the combo's current selection.
+    ''' </summary>
+    Private Sub SetSavedIndex(ByVal cboTarget As Object, ByVal dtUserData As DataTable, ByVal Column As String)
+        Try
+            SetSavedIndex(cboTarget, Val(GetNamedColumn(dtUserData, Column, CStr(cboTarget.SelectedIndex))))
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' The combo is late-bound, so combo boxes and tool-strip combos both work. An index past the
+    ''' end of the list, as after the list has changed, leaves the selection as it is.
+    ''' </summary>
+    Private Sub SetSavedIndex(ByVal cboTarget As Object, ByVal Index As Integer)
+        Try
+            If Index < cboTarget.Items.Count Then cboTarget.SelectedIndex = Index
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

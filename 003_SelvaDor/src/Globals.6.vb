@@ -6,8 +6,6 @@ Imports System.IO
 
 Partial Public Module Globals
     Public Const ErrorFile As String = "ErrorLog.txt"
-    Public Declare Function OpenIcon Lib "user32" (ByVal hwnd As Long) As Long
-    Public Declare Function SetForegroundWindow Lib "user32" (ByVal hwnd As Long) As Long
 
 #Region "Export Results"
     ''' <summary>

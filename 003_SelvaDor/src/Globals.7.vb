@@ -75,7 +75,7 @@ Partial Public Module Globals
         Try
             ' ErrorForm must already be assigned. A closed form is disposed, so a new one is made,
             ' and later errors reuse the same window.
-            If ErrorForm.IsDisposed Then ErrorForm = New frmError
+            If ErrorForm.IsDisposed Then ErrorForm = New ParseLib.frmError
             With ErrorForm
                 ' The text is replaced, not appended, so only the latest error is shown.
                 .txtError.Text = "The following error has occured:" & vbNewLine & ex.ToString

@@ -37,8 +37,6 @@ Partial Public Module Globals
             ByVal hwnd As Long) As Long
     Public Declare Function SetForegroundWindow Lib "user32" ( _
             ByVal hwnd As Long) As Long
-    Private Declare Auto Function AddFontMemResourceEx Lib "Gdi32.dll" ( _
-            ByVal pbFont As IntPtr, ByVal cbFont As Integer, ByVal pdv As Integer, ByRef pcFonts As Integer) As IntPtr
     Public pLib As New ParseLib.Parsers
     Public aLib As New UrlLib.Adv
     Public Const DomainEnds = ".com.org.net.gov.mil"
@@ -62,67 +60,13 @@ Partial Public Module Globals
     Public sIEFavoritesPath As String
     Public sFireFoxFavoritesPath As String
     Public sOperaFavoritesPath As String
-    ''' <summary>
-    ''' FM_MINI is the startup default through FormMode below.
-    ''' </summary>
-    Public Enum FormModes
-        FM_FULL
-        FM_MINI
-    End Enum
-    Public Enum SearchModes
-        SM_SIMPLE
-        SM_FORM
-        SM_ADVANCED
-        SM_HYBRID
-        SM_OMATIC
-        ''' <summary>
-        ''' As the last member, SM_LAST equals the count of the modes before it: 5.
-        ''' </summary>
-        SM_LAST
-    End Enum
-    Public Enum ResultViews
-        RV_TEXT
-        RV_WEB
-    End Enum
-    Public Enum StatusDisplayModes
-        ''' <summary>
-        ''' StatusDisplayModes and SearchModes both define SM_LAST, so that name must always be
-        ''' qualified with its enum.
-        ''' </summary>
-        SM_FIRST
-        SM_QTY
-        SM_TEXT
-        SM_BOTH
-        ''' <summary>
-        ''' SM_LAST here is 4, the count of display modes before it.
-        ''' </summary>
-        SM_LAST
-    End Enum
-    Public Enum BrowserTypes
-        BT_MINE
-        BT_EXPLORER
-        BT_FIREFOX
-        BT_DEFAULT
-        BT_OPERA
-        BT_FLOCK
-        BT_CHROME
-        BT_MIXED
-        ''' <summary>
-        ''' BT_LAST is 8, the count of browser types before it.
-        ''' </summary>
-        BT_LAST
-    End Enum
-    Public Enum FindHosts
-        FH_WEB
-        FH_TEXT
-    End Enum
 
     Public CommandMode As Boolean = False
     Public StatusDisplayMode As StatusDisplayModes = StatusDisplayModes.SM_FIRST
 
     Public metaFont As Font
 
-    Public ErrorForm As New frmError
+    Public ErrorForm As New ParseLib.frmError
 
     Public CurrentGroup As ProviderGroup
     Public CurrentSearchForm As SearchForm
@@ -251,7 +195,6 @@ Partial Public Module Globals
     Public fntBellMT As Font
 
     '***Licensing***
-    Private Const LICENSE_PARAMETERS As String = "<EncryptedLicenseParameters>  <ProductName>SelvaDor</ProductName>  <RSAKeyValue>    <Modulus>LICENSE_MODULUS_PLACEHOLDER</Modulus>    <Exponent>AQAB</Exponent>  </RSAKeyValue>  <DesignSignature>DESIGN_SIGNATURE_PLACEHOLDER</DesignSignature>  <RuntimeSignature>RUNTIME_SIGNATURE_PLACEHOLDER</RuntimeSignature>  <KeyStrength>7</KeyStrength></EncryptedLicenseParameters>"
     Private CurrentLicense As EncryptedLicense
     Private LicenseFile As String = Application.StartupPath & "\LicensedApp\LicensedApp.lic"
     Private LicenseProvider As New EncryptedLicenseProvider

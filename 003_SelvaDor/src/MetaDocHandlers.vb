@@ -1091,27 +1091,27 @@ Module MetaDocHandlers
 
             Select Case ResultsDestination
 
-                Case BrowserTypes.IE
+                Case BrowserTypes.BT_EXPLORER
 
                     Process.Start(FileName)
 
-                Case BrowserTypes.FF
+                Case BrowserTypes.BT_FIREFOX
 
                     Process.Start("firefox.exe", "-new-tab ""File://" & FileName)
 
-                Case BrowserTypes.OP
+                Case BrowserTypes.BT_OPERA
 
                     Process.Start(sOperaPath & "opera.exe", """File://" & FileName & """")
 
-                Case BrowserTypes.FL
+                Case BrowserTypes.BT_FLOCK
 
                     Process.Start(sFlockPath & "flock.exe", "-new-tab ""File://" & FileName & """")
 
-                Case BrowserTypes.CH
+                Case BrowserTypes.BT_CHROME
 
                     Process.Start(sChromePath & "chrome.exe", """File://" & FileName & """")
 
-                Case BrowserTypes.UB
+                Case BrowserTypes.BT_USER
 
                     Process.Start(sUserBrowser, sUserBrowserArgs & """File://" & FileName & """")
 

@@ -2316,7 +2316,7 @@ Module Scripting
             ' Not adding a space on the first value, then always adding a space before each subsequent value
             '
             For i = 1 To UBound(Words)
-                If i > 1 Then s_Result &= ControlChars.Space
+                If i > 1 Then s_Result &= " "
                 s_Result &= Words(i)
             Next
 
@@ -2344,7 +2344,7 @@ Module Scripting
 
         Try
 
-            Pos = InStr(Line, ControlChars.Space)
+            Pos = InStr(Line, " ")
 
             If Pos = 0 Then Return DefaultValue
 
@@ -2395,7 +2395,7 @@ Module Scripting
             While InStr(ScriptStep, "  ") <> Nothing
                 ' Each pass halves runs of spaces, so four spaces become two and then one. The
                 ' loop ends with single spaces only, and Split yields no empty words.
-                ScriptStep = ScriptStep.Replace("  ", ControlChars.Space)
+                ScriptStep = ScriptStep.Replace("  ", " ")
             End While
 
             Return ScriptStep.Split(CChar(" "))

@@ -213,6 +213,36 @@ Public Module SearchForms
     End Function
 
     '-------------------------------------------------------------
+    ' CreateComboBox
+    '-------------------------------------------------------------
+    Private Function CreateComboBox(Field As Field, Editable As Boolean) As ComboBox
+        Dim Combo As New ComboBox
+
+        Try
+            With Combo
+                .Name = Field.Name
+                If Editable Then
+                    ' A text field is typed into and offers its earlier entries, which the .mem
+                    ' file fills in. Right-clicking picks it for the cmsFields commands.
+                    .DropDownStyle = ComboBoxStyle.DropDown
+                    .AutoCompleteMode = AutoCompleteMode.SuggestAppend
+                    .AutoCompleteSource = AutoCompleteSource.ListItems
+                    .ContextMenuStrip = frmCustom.cmsFields
+                    AddHandler .MouseDown, AddressOf frmCustom.CustomSearchCboMouseDown
+                Else
+                    ' A list field offers only the display items of its map file.
+                    .DropDownStyle = ComboBoxStyle.DropDownList
+                End If
+            End With
+
+            Return Combo
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+            Return Nothing
+        End Try
+    End Function
+
+    '-------------------------------------------------------------
     ' GetFieldValue
     '-------------------------------------------------------------
     Public Function GetFieldValue(FieldName As String, HostPanel As Panel) As Object
@@ -376,6 +406,41 @@ Public Module SearchForms
                 .Description = CStr(Data.ColValue(drGlobals, "Description", Nothing))
             End With
 
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    '-------------------------------------------------------------
+    ' ExtractFormPanes
+    '-------------------------------------------------------------
+    Private Sub ExtractFormPanes(dsForm As DataSet, ByRef SearchForm As SearchForm)
+        Dim dtPanes As DataTable
+        Dim dtLabels As DataTable
+        Dim dtFields As DataTable
+        Dim drPane As DataRow
+        Dim Pane As Pane
+        Dim PaneRow As Int16 = 0
+        Dim LabelRow As Int16 = 0
+        Dim FieldRow As Int16 = 0
+
+        Try
+            dtPanes = dsForm.Tables("Panes")
+            dtLabels = dsForm.Tables("Labels")
+            dtFields = dsForm.Tables("Fields")
+            If IsNothing(dtPanes) = False Then
+                For Each drPane In dtPanes.Rows
+                    ' Each pane row gives its name and where its Find and Stop buttons go. Labels
+                    ' and fields name their pane by its row number, starting at 0.
+                    Pane = New Pane(CStr(Data.ColValue(drPane, "Name", Nothing)))
+                    Pane.FindLoc = New Point(CShort(Data.ColValue(drPane, "FindX", Nothing)), CShort(Data.ColValue(drPane, "FindY", Nothing)))
+                    Pane.StopLoc = New Point(CShort(Data.ColValue(drPane, "StopX", Nothing)), CShort(Data.ColValue(drPane, "StopY", Nothing)))
+                    If IsNothing(dtLabels) = False Then ExtractFormLabels(dtLabels, Pane.FieldLabels, PaneRow, LabelRow)
+                    If IsNothing(dtFields) = False Then ExtractFormFields(dtFields, Pane.Fields, PaneRow, FieldRow)
+                    SearchForm.Panes.Add(Pane)
+                    PaneRow += 1S
+                Next
+            End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

@@ -949,7 +949,7 @@ Public Class frmColorFont
                 ' style of Regular, Bold and Underline, since constructing a Font in a style the
                 ' family lacks fails.
                 If .Index > -1 Then
-                    e.Graphics.DrawString(.Name, New Font(FntFC.Families.Item(.Index), 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                    e.Graphics.DrawString(.Name, New Font(FntFC.Families(.Index), 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
                 ElseIf .Regular Then
                     e.Graphics.DrawString(.Name, New Font(fi.Name, 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
                 ElseIf .Bold Then

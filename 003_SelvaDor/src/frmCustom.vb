@@ -578,7 +578,7 @@ Partial Public Class frmCustom
     Private Sub LaunchBrowserSearch(ByVal URL As String)
         Try
             Select Case ResultsDest
-                Case BrowserTypes.BT_USER
+                Case BrowserTypes.BT_EXPLORER
                     ' With no program given, the URL is opened by the shell's default handler.
                     Process.Start(URL)
                 Case BrowserTypes.BT_FIREFOX
@@ -589,7 +589,7 @@ Partial Public Class frmCustom
                     Process.Start(sFlockPath & "flock.exe", URL)
                 Case BrowserTypes.BT_CHROME
                     Process.Start(sChromePath & "chrome.exe", URL)
-                Case BrowserTypes.BT_SPECIFY
+                Case BrowserTypes.BT_USER
                     ' sUserBrowserArgs is joined straight onto the URL, so it must end with its
                     ' own separator if one is needed.
                     Process.Start(sUserBrowser, sUserBrowserArgs & URL)

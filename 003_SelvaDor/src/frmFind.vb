@@ -5,14 +5,14 @@ Public Class frmFind
             ' Any value other than the two hosts just empties the list and leaves its Enabled
             ' state unchanged.
             Select Case CType(FindHost, Globals.FindHosts)
-                Case Globals.FindHosts.ResultsWindow
+                Case Globals.FindHosts.FH_RESULTS
                     cboWhere.Items.Clear()
                     With cboWhere
                         .Enabled = True
                         .Items.Add("Current Provider Tab")
                         .Items.Add("All Provider Tabs")
                     End With
-                Case Globals.FindHosts.BooksOnly
+                Case Globals.FindHosts.FH_SCRAPBOOK
                     cboWhere.Items.Clear()
                     With cboWhere
                         .Enabled = True
@@ -57,7 +57,7 @@ Public Class frmFind
                 Dim strTarget As String = CheckTarget()
                 If strTarget <> vbNullString Then
                     Select Case CType(Globals.CurrentFindHost, Globals.FindHosts)
-                        Case Globals.FindHosts.ResultsWindow
+                        Case Globals.FindHosts.FH_RESULTS
                             With frmSelvaDor
                                 ' The search restarts one character past the end of the current
                                 ' selection. For example, a match selected at 10 with length 4
@@ -67,7 +67,7 @@ Public Class frmFind
                                     MsgBox("No more matches found")
                                 End If
                             End With
-                        Case Globals.FindHosts.BooksOnly
+                        Case Globals.FindHosts.FH_SCRAPBOOK
                             With frmScrapBook
                                 If .Find(strTarget, .rtfScraps.SelectionStart + .rtfScraps.SelectionLength + 1, chkMatchCase.Checked, chkWholeWord.Checked) = -1 Then
                                     MsgBox("No more matches found")
@@ -84,11 +84,11 @@ Public Class frmFind
     Private Sub frmFind_Move(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Move
         Try
             Select Case CType(Globals.CurrentFindHost, Globals.FindHosts)
-                Case Globals.FindHosts.ResultsWindow
+                Case Globals.FindHosts.FH_RESULTS
                     ' Each host keeps its own saved position, recorded under whichever host is
                     ' current when the form moves.
                     Globals.ResultsFindLocation = Me.Location
-                Case Globals.FindHosts.BooksOnly
+                Case Globals.FindHosts.FH_SCRAPBOOK
                     Globals.ScrapBookFindLocation = Me.Location
             End Select
         Catch ex As Exception
@@ -101,13 +101,13 @@ Public Class frmFind
             Dim strTarget As String = CheckTarget()
             If strTarget <> vbNullString Then
                 Select Case CType(Globals.CurrentFindHost, Globals.FindHosts)
-                    Case Globals.FindHosts.ResultsWindow
+                    Case Globals.FindHosts.FH_RESULTS
                         ' Find First passes -1 instead of an offset. Find Next passes the position
                         ' after the current selection.
                         If frmSelvaDor.Find(strTarget, -1, chkMatchCase.Checked, chkWholeWord.Checked) = -1 Then
                             MsgBox("No match found")
                         End If
-                    Case Globals.FindHosts.BooksOnly
+                    Case Globals.FindHosts.FH_SCRAPBOOK
                         If frmScrapBook.Find(strTarget, -1, chkMatchCase.Checked, chkWholeWord.Checked) = -1 Then
                             MsgBox("No match found")
                         End If
@@ -123,13 +123,13 @@ Public Class frmFind
             Dim strTarget As String = CheckTarget()
             If strTarget <> vbNullString Then
                 Select Case CType(Globals.CurrentFindHost, Globals.FindHosts)
-                    Case Globals.FindHosts.ResultsWindow
+                    Case Globals.FindHosts.FH_RESULTS
                         With frmSelvaDor
                             If .Find(strTarget, .rtfResults.SelectionStart + .rtfResults.SelectionLength + 1, chkMatchCase.Checked, chkWholeWord.Checked) = -1 Then
                                 MsgBox("No more matches found")
                             End If
                         End With
-                    Case Globals.FindHosts.BooksOnly
+                    Case Globals.FindHosts.FH_SCRAPBOOK
                         With frmScrapBook
                             If .Find(strTarget, .rtfScraps.SelectionStart + .rtfScraps.SelectionLength + 1, chkMatchCase.Checked, chkWholeWord.Checked) = -1 Then
                                 MsgBox("No more matches found")

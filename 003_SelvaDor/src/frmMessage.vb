@@ -60,9 +60,9 @@ Public Class frmMessage
                     NewOperaTab(URL)
                 Case Globals.BrowserTypes.BT_FLOCK
                     NewFlockTab(URL)
-                Case Globals.BrowserTypes.BT_GOOGLE_CHROME
+                Case Globals.BrowserTypes.BT_CHROME
                     NewChromeTab(URL)
-                Case Globals.BrowserTypes.BT_USER_DEFINED
+                Case Globals.BrowserTypes.BT_USER
                     NewUserTab(URL)
             End Select
         Catch ex As Exception

@@ -97,7 +97,7 @@ Partial Public Class frmMiniFind
             For Each pgGroup In Groups
                 ' Only groups matching the selected category are listed.
                 If CategoryMatches(tscCategories.SelectedItem, pgGroup) = True Then
-                    lviAdd = lvwGroups.Items.Add(pgGroup.Name())
+                    lviAdd = lvwGroups.Items.Add(pgGroup.Name)
                     lviAdd.Tag = pgGroup
                 End If
 
@@ -350,10 +350,6 @@ Partial Public Class frmMiniFind
                             SetSearchGroup(.ProviderGroup)
                             RestoreAdvancedParamCollection(.AdvancedParams)
 
-                        Case SearchModes.SM_URL_MINE
-                            'Not implemented in MiniFind @080917
-                        Case SearchModes.SM_URL_DISECT
-                            'Not implemented in MiniFind @080917
 
                     End Select
 
@@ -680,12 +676,12 @@ Partial Public Class frmMiniFind
 
                 ' CurrentGroupMini was set and checked by SearchGroupSelected just before, in
                 ' tsmSaveSearch_Click.
-                scReturn.Init(GroupIsMeta(CurrentGroupMini), CurrentGroupMini.Name(), cboSearchFor.Text)
+                scReturn.Init(GroupIsMeta(CurrentGroupMini), CurrentGroupMini.Name, cboSearchFor.Text)
 
             ElseIf SearchModeMini = SearchModes.SM_ADVANCED Then
 
                 BuildAdvancedParamCollection()
-                scReturn.Init(CurrentGroupMini.Name(), AdvancedParams)
+                scReturn.Init(CurrentGroupMini.Name, AdvancedParams)
 
             End If
 

@@ -328,16 +328,16 @@ Partial Public Class frmMiniFind
             Select Case ResultsDest
                 ' Process.Start on a bare URL opens it with the system's default handler for that
                 ' URL.
-                Case BrowserTypes.TYPE_IE : Process.Start(URL)
+                Case BrowserTypes.BT_EXPLORER : Process.Start(URL)
                 ' The path is joined directly to the executable name, so the stored folder must
                 ' end with a separator.
-                Case BrowserTypes.TYPE_FIREFOX : Process.Start(sFireFoxPath & "firefox.exe", "-new-tab " & URL)
-                Case BrowserTypes.TYPE_OPERA : Process.Start(sOperaPath & "opera.exe", URL)
-                Case BrowserTypes.TYPE_FLOCK : Process.Start(sFlockPath & "flock.exe", URL)
-                Case BrowserTypes.TYPE_CHROME : Process.Start(sChromePath & "chrome.exe", URL)
+                Case BrowserTypes.BT_FIREFOX : Process.Start(sFireFoxPath & "firefox.exe", "-new-tab " & URL)
+                Case BrowserTypes.BT_OPERA : Process.Start(sOperaPath & "opera.exe", URL)
+                Case BrowserTypes.BT_FLOCK : Process.Start(sFlockPath & "flock.exe", URL)
+                Case BrowserTypes.BT_CHROME : Process.Start(sChromePath & "chrome.exe", URL)
                 ' The user arguments are joined to the URL with no space between them. Any
                 ' separator must already be part of sUserBrowserArgs.
-                Case BrowserTypes.TYPE_USER : Process.Start(sUserBrowser, sUserBrowserArgs & URL)
+                Case BrowserTypes.BT_USER : Process.Start(sUserBrowser, sUserBrowserArgs & URL)
             End Select
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -519,6 +519,25 @@ Public Class frmOptions
             LogError(ex, Nothing, Nothing)
         End Try
     End Sub
+    Private Sub StorePasteValues()
+        'Rebuild the main window's paste menu from the list
+        Dim oListItem As ListViewItem
+        Dim oMenuItem As ToolStripMenuItem
+
+        Try
+            frmSelvaDor.tsbPaster.DropDownItems.Clear()
+            ' Each row becomes a menu item whose Tag is the value PasteValueClick pastes.
+            For Each oListItem In lvwPasteValues.Items
+                oMenuItem = New ToolStripMenuItem(oListItem.Text)
+                oMenuItem.Tag = oListItem.SubItems(1).Text
+                AddHandler oMenuItem.Click, AddressOf frmSelvaDor.PasteValueClick
+                frmSelvaDor.tsbPaster.DropDownItems.Add(oMenuItem)
+            Next
+
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
     Private Sub lvwPasteValues_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lvwPasteValues.SelectedIndexChanged
         'Display values for selected Paste Value
         Dim oItem As ListViewItem

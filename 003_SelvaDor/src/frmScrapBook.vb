@@ -912,17 +912,17 @@ Public Class frmScrapBook
 
         Try
             Select Case DefaultBrowser
-                Case BrowserTypes.Mozilla_Firefox
+                Case BrowserTypes.BT_FIREFOX
                     If NewTab Then NewFireFoxTab(URL) Else NewFireFoxWindow(URL)
-                Case BrowserTypes.Microsoft_Internet_Explorer
+                Case BrowserTypes.BT_EXPLORER
                     If NewTab Then NewExplorerTab(URL) Else NewExplorerWindow(URL)
-                Case BrowserTypes.Opera
+                Case BrowserTypes.BT_OPERA
                     If NewTab Then NewOperaTab(URL) Else NewOperaWindow(URL)
-                Case BrowserTypes.Flock
+                Case BrowserTypes.BT_FLOCK
                     If NewTab Then NewFlockTab(URL) Else NewFlockWindow(URL)
-                Case BrowserTypes.Google_Chrome
+                Case BrowserTypes.BT_CHROME
                     If NewTab Then NewChromeTab(URL) Else NewChromeWindow(URL)
-                Case BrowserTypes.User_Defined
+                Case BrowserTypes.BT_USER
                     If NewTab Then NewUserTab(URL) Else NewUserWindow(URL)
             End Select
         Catch ex As Exception

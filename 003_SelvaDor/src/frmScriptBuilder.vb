@@ -289,14 +289,14 @@ Public Class frmScriptBuilder
                 ' Both panels sit at the same spot, and BringToFront chooses which one shows. Any
                 ' other mode leaves the labels and panels as they were.
                 Select Case .SearchMode
-                    Case SearchModes.SearchSimple
+                    Case SearchModes.SM_SIMPLE
                         lblSearchType.Text = "Simple"
                         lblTarget.Text = .Target
                         lblSimpleGroup.Text = .ProviderGroup
                         lblSimpleDesc.Text = .Desc
                         pnlSimple.BringToFront()
 
-                    Case SearchModes.SearchAdvanced
+                    Case SearchModes.SM_ADVANCED
                         lblSearchType.Text = "Advanced"
                         lblAdvancedGroup.Text = .ProviderGroup
                         lblAdvancedDesc.Text = .Desc

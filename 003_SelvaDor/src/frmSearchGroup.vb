@@ -354,17 +354,17 @@ Public Class frmSearchGroup
     Private Sub TakeDefaultAction(Optional ByVal bNewTab As Boolean = True, Optional ByVal URL As String = Nothing)
         Try
             Select Case DefaultBrowser
-                Case BrowserTypes.MSIE
+                Case BrowserTypes.BT_EXPLORER
                     If bNewTab Then NewExplorerTab(URL) Else NewExplorerWindow(URL)
-                Case BrowserTypes.FireFox
+                Case BrowserTypes.BT_FIREFOX
                     If bNewTab Then NewFireFoxTab(URL) Else NewFireFoxWindow(URL)
-                Case BrowserTypes.Opera
+                Case BrowserTypes.BT_OPERA
                     If bNewTab Then NewOperaTab(URL) Else NewOperaWindow(URL)
-                Case BrowserTypes.Flock
+                Case BrowserTypes.BT_FLOCK
                     If bNewTab Then NewFlockTab(URL) Else NewFlockWindow(URL)
-                Case BrowserTypes.Chrome
+                Case BrowserTypes.BT_CHROME
                     If bNewTab Then NewChromeTab(URL) Else NewChromeWindow(URL)
-                Case BrowserTypes.User
+                Case BrowserTypes.BT_USER
                     If bNewTab Then NewUserTab(URL) Else NewUserWindow(URL)
             End Select
         Catch ex As Exception

@@ -522,7 +522,7 @@ Public Class frmSearchHybrid
         Try
             Select Case ResultsDest
 
-                Case BrowserTypes.BT_EXTERNAL
+                Case BrowserTypes.BT_EXPLORER
                     System.Diagnostics.Process.Start(URL)
 
                 Case BrowserTypes.BT_FIREFOX
@@ -539,7 +539,7 @@ Public Class frmSearchHybrid
                 Case BrowserTypes.BT_CHROME
                     System.Diagnostics.Process.Start(sChromePath & "chrome.exe", URL)
 
-                Case BrowserTypes.BT_OTHER
+                Case BrowserTypes.BT_USER
                     ' sUserBrowserArgs is joined to the URL with no space, so it must carry its
                     ' own trailing space if one is needed.
                     System.Diagnostics.Process.Start(sUserBrowser, sUserBrowserArgs & URL)

@@ -152,18 +152,18 @@ Public Class frmSearchOMatic
         Try
 
             Select Case ResultsDest
-                Case Globals.BrowserTypes.Web : Process.Start(URL)
+                Case Globals.BrowserTypes.BT_EXPLORER : Process.Start(URL)
                 Case Else
 
                     Select Case ResultsDest
                         ' Each path is joined straight to the file name, so it must end with a
                         ' directory separator.
-                        Case Globals.BrowserTypes.FireFox : Process.Start(sFireFoxPath & "firefox.exe", "-new-tab " & URL)
-                        Case Globals.BrowserTypes.Opera : Process.Start(sOperaPath & "opera.exe", URL)
-                        Case Globals.BrowserTypes.Flock : Process.Start(sFlockPath & "flock.exe", URL)
-                        Case Globals.BrowserTypes.Chrome : Process.Start(sChromePath & "chrome.exe", URL)
+                        Case Globals.BrowserTypes.BT_FIREFOX : Process.Start(sFireFoxPath & "firefox.exe", "-new-tab " & URL)
+                        Case Globals.BrowserTypes.BT_OPERA : Process.Start(sOperaPath & "opera.exe", URL)
+                        Case Globals.BrowserTypes.BT_FLOCK : Process.Start(sFlockPath & "flock.exe", URL)
+                        Case Globals.BrowserTypes.BT_CHROME : Process.Start(sChromePath & "chrome.exe", URL)
 
-                        Case Globals.BrowserTypes.Choice
+                        Case Globals.BrowserTypes.BT_USER
                             ' The arguments are joined straight to the URL, so sUserBrowserArgs
                             ' must carry any trailing space it needs.
                             Process.Start(sUserBrowser, sUserBrowserArgs & URL)

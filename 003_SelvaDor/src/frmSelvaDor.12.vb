@@ -807,7 +807,7 @@ Partial Public Class frmSelvaDor
                         NewFlockWindow(URL, FromMini)
                     End If
 
-                Case BrowserTypes.BT_GOOGLE_CHROME
+                Case BrowserTypes.BT_CHROME
                     If bNewTab Then
                         NewChromeTab(URL)
                     Else

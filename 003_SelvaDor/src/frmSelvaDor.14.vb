@@ -133,16 +133,16 @@ Partial Public Class frmSelvaDor
             Dim t As Tab = FindTab(sender.tag)
             With t
                 Select Case t.TabType
-                    Case TabTypes.TT_INSIDE
+                    Case TabTypes.TT_STD
                         ' The active tab keeps its own look on hover.
                         If .Name <> ActiveTab Then PaintTab(t, True, False)
                     Case TabTypes.TT_LIST
                         PaintScrollTab(ListName, True, AllTabs.Count = 0)
-                    Case TabTypes.TT_LEFT
+                    Case TabTypes.TT_SCROLL_LEFT
                         ' Tab positions are 1-based. The left arrow is drawn disabled at the first
                         ' tab and the right arrow at the last.
                         PaintScrollTab(ScrollLeftName, True, (AllTabs.Count = 0) Or (FirstTab < 2))
-                    Case TabTypes.TT_RIGHT
+                    Case TabTypes.TT_SCROLL_RIGHT
                         PaintScrollTab(ScrollRightName, True, (AllTabs.Count = 0) Or (LastTab >= AllTabs.Count))
                 End Select
             End With
@@ -157,7 +157,7 @@ Partial Public Class frmSelvaDor
             Dim t As Tab = FindTab(sender.tag)
             With t
                 Select Case t.TabType
-                    Case TabTypes.TT_INSIDE
+                    Case TabTypes.TT_STD
                         If .Name <> ActiveTab Then PaintTab(t, False, False)
                         ' A fresh ToolTip is built on each leave, so it shows the tab's current
                         ' text on the panel's first child control.
@@ -166,9 +166,9 @@ Partial Public Class frmSelvaDor
                         .ToolTip.SetToolTip(.Panel.Controls(0), .Text)
                     Case TabTypes.TT_LIST
                         PaintScrollTab(ListName, False, AllTabs.Count = 0)
-                    Case TabTypes.TT_LEFT
+                    Case TabTypes.TT_SCROLL_LEFT
                         PaintScrollTab(ScrollLeftName, False, (AllTabs.Count = 0) Or (FirstTab < 2))
-                    Case TabTypes.TT_RIGHT
+                    Case TabTypes.TT_SCROLL_RIGHT
                         PaintScrollTab(ScrollRightName, False, (AllTabs.Count = 0) Or (LastTab >= AllTabs.Count))
                 End Select
             End With
@@ -188,7 +188,7 @@ Partial Public Class frmSelvaDor
                             ' The list opens only with more than one tab, just below the tab strip
                             ' and aligned with the list button.
                             If AllTabs.Count > 1 Then ShowTabList(New Point(pnlTabs.Left + pnlTabsOuter.Left + sender.Left + 2, pnlTabs.Top + pnlTabs.Height))
-                        Case TabTypes.TT_LEFT
+                        Case TabTypes.TT_SCROLL_LEFT
                             If FirstTab > 1 Then
                                 If My.Computer.Keyboard.CtrlKeyDown Then
                                     ' Ctrl pages back by one visible span, clamped at 1. With
@@ -207,7 +207,7 @@ Partial Public Class frmSelvaDor
                                 ' to 200 ms.
                                 tmrScrollTab.Enabled = True
                             End If
-                        Case TabTypes.TT_RIGHT
+                        Case TabTypes.TT_SCROLL_RIGHT
                             If LastTab < AllTabs.Count Then
                                 If My.Computer.Keyboard.CtrlKeyDown Then
                                     ' Ctrl pages forward, but never past the point where the last
@@ -223,7 +223,7 @@ Partial Public Class frmSelvaDor
                                 TabScrollDir = 1
                                 tmrScrollTab.Enabled = True
                             End If
-                        Case TabTypes.TT_INSIDE
+                        Case TabTypes.TT_STD
                             If .Name <> ActiveTab Then ChangeActiveTab(T)
                     End Select
                 End With
@@ -244,9 +244,9 @@ Partial Public Class frmSelvaDor
                 With t
                     Select Case t.TabType
                         Case TabTypes.TT_LIST
-                        Case TabTypes.TT_LEFT
-                        Case TabTypes.TT_RIGHT
-                        Case TabTypes.TT_INSIDE
+                        Case TabTypes.TT_SCROLL_LEFT
+                        Case TabTypes.TT_SCROLL_RIGHT
+                        Case TabTypes.TT_STD
                             cmsTabs.Show(Windows.Forms.Cursor.Position)
                     End Select
                 End With
@@ -338,12 +338,12 @@ Partial Public Class frmSelvaDor
             T = FindTab(sender.tag)
             With T
                 Select Case T.TabType
-                    Case TabTypes.TT_LEFT
+                    Case TabTypes.TT_SCROLL_LEFT
                         tmrScrollTab.Enabled = False
                         ' Releasing an arrow stops the auto-repeat and restores the initial delay
                         ' for the next press.
                         tmrScrollTab.Interval = 500
-                    Case TabTypes.TT_RIGHT
+                    Case TabTypes.TT_SCROLL_RIGHT
                         tmrScrollTab.Enabled = False
                         tmrScrollTab.Interval = 500
                 End Select

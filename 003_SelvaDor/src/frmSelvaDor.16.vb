@@ -696,19 +696,19 @@ Partial Public Class frmSelvaDor
 
             ' A browser type not listed here opens nothing.
             Select Case DefaultBrowser
-                Case BrowserTypes.ExplorerBrowser
+                Case BrowserTypes.BT_EXPLORER
                     Process.Start(URL)
-                Case BrowserTypes.FireFox
+                Case BrowserTypes.BT_FIREFOX
                     ' The browser path settings are joined directly to the executable name, so
                     ' each must end with a path separator.
                     Process.Start(sFireFoxPath & "firefox.exe", "-new-tab " & QuotedURL)
-                Case BrowserTypes.Opera
+                Case BrowserTypes.BT_OPERA
                     Process.Start(sOperaPath & "opera.exe", QuotedURL)
-                Case BrowserTypes.Flock
+                Case BrowserTypes.BT_FLOCK
                     Process.Start(sFlockPath & "flock.exe", QuotedURL)
-                Case BrowserTypes.Chrome
+                Case BrowserTypes.BT_CHROME
                     Process.Start(sChromePath & "chrome.exe", QuotedURL)
-                Case BrowserTypes.User
+                Case BrowserTypes.BT_USER
                     ' sUserBrowserArgs is joined straight to the quoted URL, so when it is not
                     ' empty it needs its own trailing space.
                     Process.Start(sUserBrowser, sUserBrowserArgs & QuotedURL)

@@ -419,7 +419,7 @@ Partial Public Class Parsers
                         ' one more link.
                         If X < Links.Count - 1 Then
                             'Extract the display title
-                            QueryText = fValue(Links(X).OuterText)
+                            QueryText = fValue(Links(X).OuterHtml)
                             ' Moving X here makes the For loop skip the title link on its next
                             ' pass.
                             X += 1

@@ -51,7 +51,7 @@ Partial Public Class Parsers
             Do While MaxLostOne > 1
                 ' Each pass restarts one index lower, so the search grows back from index 12
                 ' toward 2, one link at a time, until a valid result link is hit.
-                For PI = MaxLostOne To LinkLimit
+                For PI = MaxLostOne To LinkLimit - 1
                     LinkElement = Links(PI)
                     If ValidLiveSearchResult(LinkElement) Then Exit Do
                 Next PI
@@ -59,12 +59,12 @@ Partial Public Class Parsers
                 MaxLostOne -= 1
             Loop
 
-            ' A match exactly at LinkLimit is not taken as a start.
+            ' PI stops below LinkLimit only at a result link.
             If PI < LinkLimit Then
 
                 ' Results must be consecutive links, so the first link that is neither a result
                 ' nor a cached-page link ends the list.
-                Do While PI <= Links.Count
+                Do While PI < Links.Count
 
                     LinkElement = Links(PI)
 
@@ -261,10 +261,10 @@ Partial Public Class Parsers
 
                             TEndText = Mid(SB, TI + 1, CMCount - TI - 1)
 
-                            If IsNumeric(TCount) And IsNumeric(TEnd) Then
+                            If IsNumeric(TCount) And IsNumeric(TEndText) Then
                                 'Typically, Live Search will replace the PageSize if that page has less records
                                 TStart = CShort(Val(TCount))
-                                TEnd = CShort(Val(TEnd))
+                                TEnd = CShort(Val(TEndText))
                                 ' PageSize is replaced only when the span is between 10 and 100.
                                 If TEnd - TStart > 9 And TEnd - TStart < 101 Then
                                     PageSize = TEnd - TStart
@@ -306,7 +306,6 @@ Partial Public Class Parsers
                         'case the title is on a a line by itself
                         CurrentTitle = Lines(Max(0, I - 2))
                         CurrentDesc = Lines(I - 1)
-                        I += 1
                     ElseIf I - LastResult_Title = 2 Then
                         'case there is no description.
                         CurrentTitle = Lines(I - 2)
@@ -317,7 +316,7 @@ Partial Public Class Parsers
                         If InStr(Lines(I - 1), " · ") Then
                             CurrentDesc = Lines(I - 2)
                         Else
-                            CurrentDesc = Trim(Lines(I - 1)) & " " & Lines(I - 1)
+                            CurrentDesc = Trim(Lines(I - 2)) & " " & Lines(I - 1)
                         End If
                     ElseIf I - LastResult_Title = 5 Then
                         'case a long description occurring over two lines

@@ -440,7 +440,7 @@ Partial Public Class Parsers
 
             If (StartLine < UBound(Lines) - 3) AndAlso (InStr(Lines(StartLine), "sponsored Links", CompareMethod.Text)) Then
                 StartLine += 1
-                While (StartLine < UBound(Lines) + 2) AndAlso (Len(Lines(StartLine)) > 0)
+                While (StartLine < UBound(Lines)) AndAlso (Len(Lines(StartLine)) > 0)
                     Title = Lines(StartLine)
                     ClickL = Lines(StartLine + 1)
                     ' Each sponsored entry spans two lines: one that begins with the address, then

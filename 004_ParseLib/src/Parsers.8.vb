@@ -204,9 +204,10 @@ Partial Public Class Parsers
                         EOLink += 1
                         TempNum = InStr(EOLink, LinkElement.OuterHtml, """")
                         If TempNum > EOLink Then
-                            ' Unlike the Walhello parser, the quoted value is used as it stands,
-                            ' with no host prefix and no "&amp;" cleanup.
+                            ' Unlike the Walhello parser, the quoted value is used with no host
+                            ' prefix.
                             BrowserURL = Mid(LinkElement.OuterHtml, EOLink, TempNum - EOLink)
+                            BrowserURL = BrowserURL.Replace("amp;", "")
                         End If
                     End If
                     Exit For
@@ -441,6 +442,7 @@ Partial Public Class Parsers
                         TempNum = InStr(EOLink, LinkElement.OuterHtml, """")
                         If TempNum > EOLink Then
                             BrowserURL = Mid(LinkElement.OuterHtml, EOLink, TempNum - EOLink)
+                            BrowserURL = BrowserURL.Replace("amp;", "")
                         End If
                     End If
                     Exit For

@@ -90,7 +90,7 @@ Partial Public Class Parsers
                         End If
 
                         If Position <> 0 Then
-                            Position = Position + 9
+                            Position = Position + IIf(LinksInDS, 7, 9)
                             Title = Link.OuterText
                             xPos = InStr(Position, Link.OuterHtml, """", vbTextCompare)
                             If xPos > Position Then

@@ -2074,7 +2074,7 @@ Public Class Adv
             'Not words
             If AdvancedParams("NotWords") <> Nothing Then
                 If Not First Then Result = Result & "+"
-                Result = Result & PrepTerms(CStr(AdvancedParams("NotWords")), "+-")
+                Result = Result & "-" & PrepTerms(CStr(AdvancedParams("NotWords")), "+-")
                 First = False
             End If
 
