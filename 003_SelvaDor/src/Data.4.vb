@@ -234,7 +234,7 @@ Partial Module Data
             ' Otherwise the font is built from the name alone below.
             For I As Short = LBound(FntFC.Families) To UBound(FntFC.Families)
                 If FntFC.Families(I).Name = FontName Then
-                    Return New Font(FntFC.Families(I), FontSize, StyleAdder)
+                    Return New Font(FntFC.Families(I).Name, FontSize, StyleAdder)
                 End If
             Next
 

@@ -453,7 +453,11 @@ Partial Public Module Globals
         Ncnt = 1
         ' Registering the same bytes with GDI as well lets GDI-drawn controls use the font too.
         ' Ncnt is passed ByRef and receives the count of fonts added.
-        AddFontMemResourceEx(pointerfont, BytFont.Length, 0, Ncnt)
+        ' Where Gdi32.dll is not to be had, the font is still in FntFC, which the code uses.
+        Try
+          AddFontMemResourceEx(pointerfont, BytFont.Length, 0, Ncnt)
+        Catch ex As DllNotFoundException
+        End Try
         Runtime.InteropServices.Marshal.FreeHGlobal(pointerfont)
       Next
 

@@ -320,10 +320,12 @@ Partial Public Module Globals
             GetFont(MyFonts)
             ' Index 1 matches the Baskerville constant. An index past the end of FntFC.Families
             ' throws, and the Catch below then skips every later step of Init.
-            fntBaskerville = New Font(FntFC.Families(1), 14.0F)
+            ' Fonts are made from the family's name: libgdiplus cannot measure a font made from
+            ' a private family object.
+            fntBaskerville = New Font(FntFC.Families(1).Name, 14.0F)
             ' Index 2 matches the BellMT constant. metaFont is set to this same Font object, not
             ' to a copy.
-            fntBellMT = New Font(FntFC.Families(2), 16.0F)
+            fntBellMT = New Font(FntFC.Families(2).Name, 16.0F)
             metaFont = fntBellMT
             frmSelvaDor.btnFindAdvanced.Font = fntBaskerville
             frmSelvaDor.btnFindForm.Font = fntBaskerville

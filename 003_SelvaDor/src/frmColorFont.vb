@@ -949,7 +949,7 @@ Public Class frmColorFont
                 ' style of Regular, Bold and Underline, since constructing a Font in a style the
                 ' family lacks fails.
                 If .Index > -1 Then
-                    e.Graphics.DrawString(.Name, New Font(FntFC.Families(.Index), 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                    e.Graphics.DrawString(.Name, New Font(FntFC.Families(.Index).Name, 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
                 ElseIf .Regular Then
                     e.Graphics.DrawString(.Name, New Font(fi.Name, 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
                 ElseIf .Bold Then
@@ -1168,7 +1168,7 @@ Public Class frmColorFont
             End If
             ' If the font is from a private family, use the value at family FontIndex, else the free-running basefont
             If FontItem.Index > -1 Then
-                CurrentFont = New Font(FntFC.Families(FontItem.Index), CSng(Val(cboFontSize.SelectedItem)), fs)
+                CurrentFont = New Font(FntFC.Families(FontItem.Index).Name, CSng(Val(cboFontSize.SelectedItem)), fs)
             Else
                 CurrentFont = New Font(lstFonts.SelectedItem.ToString, CSng(Val(cboFontSize.SelectedItem)), fs)
             End If
