@@ -1,6 +1,3 @@
-Imports System.Reflection
-Imports System.Xml
-
 Public Class RankTrackerTests
 
     ' A rank report as SelvaDor's Export Ranks writes it; a provider given Nothing was not found.
