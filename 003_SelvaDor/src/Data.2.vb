@@ -11,7 +11,7 @@ Partial Module Data
     Try
       ' Only an exception makes this return False. Empty book or page names are simply skipped.
       If CurrentBook <> vbNullString Then frmScrapBook.SetCurrentBook(CurrentBook)
-      If CurrentPage <> vbNullString Then frmScrapBook.SetCurrentPage(InitialPage)
+      If InitialPage <> vbNullString Then frmScrapBook.SetCurrentPage(InitialPage)
       Return True
     Catch ex As Exception
       LogError(ex)

@@ -76,7 +76,7 @@ Public Class frmNew
             If WarnLabel = "ScrapBook" Then
                 ' Dir$ returns an empty string when nothing matches, so any result means that name
                 ' already exists under sScrapPath.
-                If Dir$(sScrapPath & NewName) <> Nothing Then
+                If Dir$(sScrapPath & NewName, FileAttribute.Directory) <> Nothing Then
                     MsgBox("A ScrapBook by that name already exists")
                     txtName.Focus()
                     Exit Sub

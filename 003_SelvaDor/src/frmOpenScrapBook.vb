@@ -127,6 +127,13 @@ Public Class frmOpenScrapBook
                 MsgBox("No Scrapbook is selected")
                 Exit Sub
             End If
+            ' As with pages, the last book cannot be removed.
+            If lstBooks.Items.Count < 2 Then
+                MsgBox("There must be at least 1 ScrapBook")
+            ElseIf MsgBox("Permanently delete ScrapBook: " & lstBooks.SelectedItem.ToString & " and all its pages?", MsgBoxStyle.OkCancel, "Confirm ScrapBook Removal") = MsgBoxResult.Ok Then
+                frmScrapBook.RemoveScrapBook(lstBooks.SelectedItem.ToString)
+                ShowBooks()
+            End If
         Catch ex As Exception
             LogError(ex)
         End Try

@@ -341,7 +341,6 @@ Partial Class frmScrapBook
         Me.tsmReplace.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.H), System.Windows.Forms.Keys)
         Me.tsmReplace.Size = New System.Drawing.Size(173, 22)
         Me.tsmReplace.Text = "R&eplace"
-        Me.tsmReplace.Visible = False
         '
         'tsSep3
         '

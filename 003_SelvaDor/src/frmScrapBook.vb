@@ -88,7 +88,7 @@ Public Class frmScrapBook
     Public Function Find(ByVal Target As String, Optional ByVal Start As Integer = -1, Optional ByVal MatchCase As Boolean = False, Optional ByVal WholeWord As Boolean = False) As Integer
         Dim MyFind As RichTextBoxFinds = RichTextBoxFinds.None
         Dim Where As Short = CShort(frmFind.cboWhere.SelectedIndex)     '0=current page, 1=current book, 2=all books
-        Dim pos As Integer
+        Dim pos As Integer = -1
         Dim NextBook As String
         Dim tmpTOC As Collection
 
@@ -114,7 +114,8 @@ Public Class frmScrapBook
             End If
 
 
-            If Where = 0 Or pos > 0 Then                   'for current page, or if string found, we're all done
+            If Where = 0 Or pos <> -1 Then                 'for current page, or if string found, we're all done
+                If pos <> -1 Then rtfScraps.Select(pos, Len(Target)) 'Mono's Find leaves the match unselected
                 Return pos
             Else
                 'nothing in current part of page, so keep seeking
@@ -211,7 +212,7 @@ Public Class frmScrapBook
                             rtfScraps.Find(Target, MyFind)        'find it again to set the positions back to set again
                         End If
                     End If
-                    rtfScraps.SelectionStart = pos              'probably got changed by the change in book/page
+                    rtfScraps.Select(pos, Len(Target))          'probably got changed by the change in book/page
                     Return pos
                 Else
                     'nothing in current part of page, so keep seeking
@@ -258,23 +259,47 @@ Public Class frmScrapBook
     End Function
 
     ''' <summary>
-    ''' No text is changed here; this only selects the next match on the visible page.
+    ''' No text is changed here; this only selects the next match on the visible page and returns
+    ''' its index, or -1 when there is none. ReplaceAll types over each selected match.
     ''' </summary>
-    Public Sub Replace(ByVal Target As String, Optional ByVal Start As Integer = -1, Optional ByVal MatchCase As Boolean = False, Optional ByVal WholeWord As Boolean = False)
+    Public Function Replace(ByVal Target As String, Optional ByVal Start As Integer = -1, Optional ByVal MatchCase As Boolean = False, Optional ByVal WholeWord As Boolean = False) As Integer
         Dim MyFind As RichTextBoxFinds = RichTextBoxFinds.None
+        Dim pos As Integer
         Try
             'save match case and whole word, and match case
             If MatchCase Then MyFind += RichTextBoxFinds.MatchCase
             If WholeWord Then MyFind += RichTextBoxFinds.WholeWord
             If Start <> -1 Then
-                rtfScraps.Find(Target, Start, MyFind)
+                pos = rtfScraps.Find(Target, Start, MyFind)
             Else
-                rtfScraps.Find(Target, MyFind)
+                pos = rtfScraps.Find(Target, MyFind)
             End If
+            If pos <> -1 Then rtfScraps.Select(pos, Len(Target))     'Mono's Find leaves the match unselected
+            Return pos
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+            Return -1
+        End Try
+    End Function
+
+    Public Function ReplaceAll(ByVal Target As String, ByVal NewText As String, Optional ByVal MatchCase As Boolean = False, Optional ByVal WholeWord As Boolean = False) As Integer
+        'replaces every match on the visible page, and returns how many were replaced
+        Dim pos As Integer
+        Dim Count As Integer = 0
+        Try
+            pos = Replace(Target, 0, MatchCase, WholeWord)
+            Do While pos <> -1
+                'typing over the selection marks the page changed
+                rtfScraps.SelectedText = NewText
+                Count += 1
+                'go on after the new text, so it is not searched again
+                pos = Replace(Target, pos + Len(NewText), MatchCase, WholeWord)
+            Loop
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
-    End Sub
+        Return Count
+    End Function
 
 #Region " Form Commands "
     '**********************
@@ -322,7 +347,11 @@ Public Class frmScrapBook
         Try
             With frmOpenScrapBook
                 .ShowBooks()
-                .ShowDialog(Me)
+                If .ShowDialog(Me) = System.Windows.Forms.DialogResult.OK And .lstPages.SelectedItem IsNot Nothing Then
+                    SaveCurrentPage("tsmOpen_Click")
+                    SetCurrentBook(.lstBooks.SelectedItem.ToString)
+                    SetCurrentPage(CStr(.lstPages.SelectedItem.File))
+                End If
             End With
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -627,8 +656,20 @@ Public Class frmScrapBook
     End Sub
 
     Private Sub tsmReplace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmReplace.Click
+        Dim Target As String
+        Dim NewText As String
         Try
-            bPageDirty = True
+            'the target and its options are the Find window's; with no target, that window is shown
+            Target = Trim(frmFind.cboTarget.Text)
+            If Target = Nothing Then
+                tsmFind_Click(sender, e)
+            Else
+                ' InputBox gives an empty string for Cancel, so an empty answer replaces nothing.
+                NewText = InputBox("Replace every """ & Target & """ on this page with:", "Replace")
+                If NewText <> Nothing Then
+                    MsgBox(CStr(ReplaceAll(Target, NewText, frmFind.chkMatchCase.Checked, frmFind.chkWholeWord.Checked)) & " replaced", MsgBoxStyle.OkOnly, "Replace")
+                End If
+            End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -869,6 +910,9 @@ Public Class frmScrapBook
                 ' LoadFile fires TextChanged, which sets bPageDirty. The flag is cleared again
                 ' only after the load, so a freshly opened page is not counted as edited.
                 rtfScraps.LoadFile(sScrapPath & CurrentBook & "\" & curPage.File & ".rtf")
+                ' Undo and Redo keep to the page on view (Mono's LoadFile leaves the last page's edits
+                ' to undo).
+                rtfScraps.ClearUndo()
                 'version 0.7.45 - we must now save the zoom level for teh scrapbok window
                 'since we have moved the actual display of the zoom level selection here.
                 SetZoom(ScrapBookZoom)
@@ -1240,14 +1284,36 @@ Public Class frmScrapBook
     End Sub
 
     Private Sub MakeScrapBook(ByVal BookPath As String)
+        Dim rtfPage As New RichTextBox
         Try
             ' If the folder already exists, MkDir throws and neither the page nor the TOC is
             ' written.
             MkDir(sScrapPath & BookPath)
-            ' The first page file is written from whatever rtfScraps holds at this moment. Its
-            ' name, pg000001, is the one tsmNew_Click selects afterwards.
-            rtfScraps.SaveFile(sScrapPath & BookPath & "\" & "pg000001" & ".rtf")
+            ' The first page file is written empty, from a box of its own, so the page on view
+            ' stays as it is. Its name, pg000001, is the one tsmNew_Click selects afterwards.
+            rtfPage.SaveFile(sScrapPath & BookPath & "\" & "pg000001" & ".rtf")
             MakeTOC(BookPath)
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Public Sub RemoveScrapBook(ByVal BookPath As String)
+        'deletes the book's folder with all its pages; if it was the open book, the first book left is opened
+        Dim ThisPage As String = CurrentPage
+        Try
+            'nothing is to be saved into the deleted book
+            If BookPath = CurrentBook Then bPageDirty = False
+            System.IO.Directory.Delete(sScrapPath & BookPath, True)
+
+            ShowBooks()
+            If BookPath = CurrentBook Then
+                SetCurrentBook(CStr(cboBooks.Items(0)))
+            Else
+                'ShowBooks left no book selected, so the open book and page are selected again
+                SetCurrentBook(CurrentBook)
+                SetCurrentPage(ThisPage)
+            End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
