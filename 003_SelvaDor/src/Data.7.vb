@@ -31,9 +31,8 @@ Partial Module Data
             ' frmSelvaDor
             With SelvaDor.frmSelvaDor
                 SetNamedColumn(dtUserData, cQuickListIdxS, .cboQuickList.SelectedIndex, 0)
-                ' This stores the node's text, not an index. If any value below raises an
-                ' exception, the rest are skipped, and the ones already written stay in the row.
-                SetNamedColumn(dtUserData, cSidelistIdx, .tvwSidelist.SelectedNode.Text, 0)
+                ' This stores the node's text, not an index; with no node selected it is left out.
+                If .tvwSidelist.SelectedNode IsNot Nothing Then SetNamedColumn(dtUserData, cSidelistIdx, .tvwSidelist.SelectedNode.Text, 0)
                 SetNamedColumn(dtUserData, cSearchForIdxS, .cboSearchFor.SelectedIndex, 0)
                 SetNamedColumn(dtUserData, cSearchMaticIdx, .cboSearchMatic.SelectedIndex, 0)
                 SetNamedColumn(dtUserData, cProvidersVal, .updProviders.Value, 0)

@@ -303,6 +303,7 @@ Partial Public Module Globals
 
     Public Sub PumpMessages()
         Try
+            Application.DoEvents()
         Catch ex As Exception
 
         End Try
