@@ -147,6 +147,7 @@ Partial Public Class frmSiteRank
     ''' </summary>
     Private Sub tsmExitSiteRanker_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExitSiteRanker.Click
         Try
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -247,6 +248,7 @@ Partial Public Class frmSiteRank
 #Region " Folder and Search / Search History / Buttons Stuff "
     Private Sub btnExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Try
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -221,6 +221,7 @@ Partial Public Class frmCustom
     ''' </summary>
     Private Sub tsmExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExit.Click
         Try
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex)
@@ -362,6 +363,7 @@ Partial Public Class frmCustom
         Try
             ' Saves the current site checks to the form-wide .pvd file before hiding.
             SaveSearchProviders()
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex)

@@ -62,6 +62,7 @@ Public Class frmExportRanks
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Try
             ' Hiding keeps the instance, so fields and choices remain for the next show.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

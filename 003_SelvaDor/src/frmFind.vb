@@ -49,6 +49,7 @@ Public Class frmFind
                 cboTarget.Focus()
                 ' Hiding rather than closing keeps this form instance, so its target history
                 ' survives until it is shown again.
+                Me.DialogResult = DialogResult.Cancel
                 Me.Hide()
             ElseIf e.KeyCode = Keys.Enter Then
                 e.SuppressKeyPress = True

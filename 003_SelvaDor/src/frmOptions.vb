@@ -318,6 +318,7 @@ Public Class frmOptions
                 SaveOptions()
                 ' The form is hidden rather than closed, so the same instance is reused.
                 ' ShowOptions fills the controls from the stored settings.
+                Me.DialogResult = DialogResult.OK
                 Me.Hide()
             End If
         Catch ex As Exception

@@ -278,6 +278,7 @@ Public Class frmQuickList
             ' Both search windows receive the same list, so their dropdowns stay in step.
             CopyCbo(lstQuickList, My.Forms.frmMiniFind.cboQuickList, False)
             CopyCbo(lstQuickList, My.Forms.frmSelvaDor.cboQuickList, False)
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -287,6 +288,7 @@ Public Class frmQuickList
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             ' Hides without copying. The main windows keep their previous dropdown contents.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -250,6 +250,7 @@ Public Class frmScriptBuilder
     Private Sub tsmExitScriptMonitor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExitScriptMonitor.Click
         Try
             ' Hide rather than Close keeps the form instance, with its script text and file name.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -645,6 +646,7 @@ Public Class frmScriptBuilder
     Private Sub btnExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Try
             ' Hide rather than Close keeps the form instance, with its script text and file name.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

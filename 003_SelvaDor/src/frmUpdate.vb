@@ -265,6 +265,7 @@ Public Class frmUpdate
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
 
         Catch ex As Exception
