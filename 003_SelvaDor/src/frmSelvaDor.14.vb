@@ -42,10 +42,11 @@ Partial Public Class frmSelvaDor
     Private Sub AddRTFText(ByVal Text As String, ByVal Font As Font, ByVal Color As Color, ByVal RTFTarget As RichTextBox)
         Try
             With RTFTarget
-                ' Font and color are set before appending so that the new text picks them up.
+                ' Font and color are set before appending so that the new text picks them up. Line
+                ' breaks go in as one character, as rtfResults holds them after its Rtf is set.
                 .SelectionFont = Font
                 .SelectionColor = Color
-                .AppendText(Text)
+                .AppendText(Replace(Text, vbCrLf, vbLf))
             End With
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

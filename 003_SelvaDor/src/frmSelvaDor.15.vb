@@ -518,7 +518,7 @@ Partial Public Class frmSelvaDor
             NewTab.Panel.Controls.Add(TabSurface)
             ' PaintTab draws into this bitmap. It is sized only here, so a different width needs a
             ' new tab.
-            Dim TabBitmap As New Bitmap(NewTab.Panel.Width, NewTab.Panel.Height, PixelFormat.Format24bppRgb)
+            Dim TabBitmap As New Bitmap(NewTab.Panel.Width, NewTab.Panel.Height, PixelFormat.Format32bppArgb)
             TabSurface.Image = TabBitmap
             pnlHost.Controls.Add(NewTab.Panel)
             NewTab.Panel.Location = New Point(Left, 1)
