@@ -384,6 +384,7 @@ Public Class frmScrapBook
         Dim TOCPage As Short
         Dim Buffer As String = ""
         Try
+            SaveCurrentPage("tsmPrintCurrentBook_Click")    'the pages are read from their files
             'build the string for the entire book
             For TOCPage = 1 To CurrentTOC.Count
                 curTOCPage = CurrentTOC(TOCPage)
@@ -393,7 +394,7 @@ Public Class frmScrapBook
 
                 'build buffer and if we Then wish to print the page numbers, do that
 
-                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage)
+                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage) & vbCrLf & vbCrLf
 
                 Buffer = Buffer & rtfPrint.Text & vbCrLf & vbCrLf & vbCrLf
 
@@ -414,6 +415,7 @@ Public Class frmScrapBook
         Dim FirstVal, LastVal As Short
 
         Try
+            SaveCurrentPage("tsmPrintPages_Click")    'the pages are read from their files
             'set up the dialog box to ask for start and end pages
             With frmPrintPages
                 ' Both spinners are capped at the current page count so the chosen range stays
@@ -437,7 +439,7 @@ Public Class frmScrapBook
 
                 'build buffer and if we then wish to print the page numbers, do that
 
-                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage)
+                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage) & vbCrLf & vbCrLf
 
                 Buffer = Buffer & rtfPrint.Text & vbCrLf & vbCrLf & vbCrLf
 
@@ -474,6 +476,7 @@ Public Class frmScrapBook
         Dim TOCPage As Short
         Dim Buffer As String = ""
         Try
+            SaveCurrentPage("tsmPrintPreviewCurrentBook_Click")    'the pages are read from their files
             'build the string for the entire book
             For TOCPage = 1 To CurrentTOC.Count
                 curTOCPage = CurrentTOC(TOCPage)
@@ -483,7 +486,7 @@ Public Class frmScrapBook
 
                 'build buffer and if we Then wish to print the page numbers, do that
 
-                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage)
+                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage) & vbCrLf & vbCrLf
 
                 Buffer = Buffer & rtfPrint.Text & vbCrLf & vbCrLf & vbCrLf
 
@@ -505,6 +508,7 @@ Public Class frmScrapBook
         Dim FirstVal, LastVal As Short
 
         Try
+            SaveCurrentPage("tsmPrintPreviewPages_Click")    'the pages are read from their files
             'set up the dialog box to ask for start and end pages
             With frmPrintPages
                 .updFirst.Maximum = CurrentTOC.Count
@@ -525,7 +529,7 @@ Public Class frmScrapBook
 
                 'build buffer and if we then wish to print the page numbers, do that
 
-                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage)
+                Buffer = Buffer & "Scrapbook: " & CurrentBook & "    Page " & CStr(TOCPage) & vbCrLf & vbCrLf
 
                 Buffer = Buffer & rtfPrint.Text & vbCrLf & vbCrLf & vbCrLf
 
@@ -1596,6 +1600,9 @@ Public Class frmScrapBook
         ' the PrintPage event handler.
         Try
             PrintText = Text
+            ' Mono's preview keeps its own controller on the document, and its print dialog wraps
+            ' whichever it finds, so printing starts again from the standard one.
+            pdPrint.PrintController = New System.Drawing.Printing.StandardPrintController
 
             dlgPrint.Document = pdPrint
             If dlgPrint.ShowDialog() = DialogResult.OK Then
@@ -1611,6 +1618,9 @@ Public Class frmScrapBook
         ' Assign PrintText.  This string will be printed by
         ' the PrintPage event handler.
         PrintText = Text
+        ' With no controller on the document Mono's preview puts in its own, rather than printing
+        ' through the one the last print left there.
+        pdPrint.PrintController = Nothing
         dlgPrintPreview.Document = pdPrint
         dlgPrintPreview.Height = 800
         dlgPrintPreview.Width = 800
