@@ -45,6 +45,7 @@ Partial Public Class frmMiniFind
         Me.tsmResultsUser = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
         Me.tsmMainMode = New System.Windows.Forms.ToolStripMenuItem
+        Me.tsmScrapBook = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmTools = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmSiteRank = New System.Windows.Forms.ToolStripMenuItem
         Me.tsmScriptBuilder = New System.Windows.Forms.ToolStripMenuItem
@@ -344,7 +345,7 @@ Partial Public Class frmMiniFind
         '
         'tsmView
         '
-        Me.tsmView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmSearchMode, Me.tsmResults, Me.ToolStripSeparator4, Me.tsmMainMode})
+        Me.tsmView.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmSearchMode, Me.tsmResults, Me.tsmScrapBook, Me.ToolStripSeparator4, Me.tsmMainMode})
         Me.tsmView.Name = "tsmView"
         Me.tsmView.Padding = New System.Windows.Forms.Padding(2, 0, 0, 0)
         Me.tsmView.Size = New System.Drawing.Size(35, 21)
@@ -444,6 +445,13 @@ Partial Public Class frmMiniFind
         Me.tsmMainMode.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.M), System.Windows.Forms.Keys)
         Me.tsmMainMode.Size = New System.Drawing.Size(198, 22)
         Me.tsmMainMode.Text = "Standard &Mode"
+        '
+        'tsmScrapBook
+        '
+        Me.tsmScrapBook.Name = "tsmScrapBook"
+        Me.tsmScrapBook.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.K), System.Windows.Forms.Keys)
+        Me.tsmScrapBook.Size = New System.Drawing.Size(198, 22)
+        Me.tsmScrapBook.Text = "Scrap&Book"
         '
         'tsmTools
         '

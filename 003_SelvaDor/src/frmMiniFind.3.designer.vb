@@ -18,6 +18,7 @@ Partial Class frmMiniFind
     Friend WithEvents tsmResultsOpera As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tmrGroup As System.Windows.Forms.Timer
     Friend WithEvents tsmMainMode As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmScrapBook As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmResultsFlock As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmResultsUser As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmGroupMembersQ As System.Windows.Forms.ToolStripMenuItem

@@ -221,7 +221,7 @@ Partial Public Class frmMiniFind
 
   End Sub
 
-  Private Sub tsmWinScrapBook_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub tsmWinScrapBook_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmScrapBook.Click
 
     Dim wi As WindowInfo
 
