@@ -391,16 +391,16 @@ Partial Module Data
             ' Simple mode stores results only when the search was a meta search, while Advanced
             ' mode stores them whenever IncludeMeta is set.
             If .Meta And IncludeMeta Then _
-              SaveMetaResultTables(ds, CurrentSearchEntry)
+              SaveMetaResultTables(ds, SearchEntry)
           Case Globals.SearchModes.SM_ADVANCED
-            ds.Tables.Add(AdvancedSearchParamsTable(CurrentSearchEntry))
-            If IncludeMeta Then SaveMetaResultTables(ds, CurrentSearchEntry)
+            ds.Tables.Add(AdvancedSearchParamsTable(SearchEntry))
+            If IncludeMeta Then SaveMetaResultTables(ds, SearchEntry)
           Case Globals.SearchModes.SM_FORM
             ' Form
             dt.Rows.Add(New Object() {"Form", .FormName})
             ' Parameters
-            ds.Tables.Add(SearchProvidersTable(CurrentSearchEntry))
-            ds.Tables.Add(FormTermsTable(CurrentSearchEntry))
+            ds.Tables.Add(SearchProvidersTable(SearchEntry))
+            ds.Tables.Add(FormTermsTable(SearchEntry))
         End Select
 
         ' The Common table is added after the mode-specific tables, so it is written last in the

@@ -178,7 +178,7 @@ Partial Public Module Globals
                 AddNewCboWord(.cboAnyWords, AnyWords)
                 AddNewCboWord(.cboExactPhrase, ExactPhrase)
                 AddNewCboWord(.cboNotWords, NotWords)
-                AddNewCboWord(.cboNotWords, Domain)
+                AddNewCboWord(.cboDomain, Domain)
                 AddNewCboWord(.cboLinksTo, LinksTo)
             End With
 

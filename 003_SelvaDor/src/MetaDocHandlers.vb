@@ -202,7 +202,6 @@ Module MetaDocHandlers
                                 End If
                             End If
                         End If
-                        Browser.Dispose()
                         Browser = Nothing
                         TextFetchGroup.Providers.Remove(LastGroupIdx)
                         Exit For
@@ -700,6 +699,7 @@ Module MetaDocHandlers
                         frmMiniFind.pnlProgress.Visible = False
                         frmSearchOMatic.pnlProgress.Visible = False
                         If Not bScriptRunning Then CreateWebResultsPages()
+                        WrapUpSearch()
                     End If
                 End If
             End If
@@ -800,6 +800,7 @@ Module MetaDocHandlers
             frmSelvaDor.pnlTabProgress.Visible = False
             frmSelvaDor.pnlProgress.Visible = False
             frmSelvaDor.ReformatResults("TFBrowserDocumentCompleted", True)
+            frmSelvaDor.EndTextFetch()
             ActiveGroup.Providers.Clear()
 
             SaveSearchCacheEntry(Nothing, Nothing, True)

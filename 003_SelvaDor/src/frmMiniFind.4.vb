@@ -697,15 +697,17 @@ Partial Public Class frmMiniFind
   Private Sub tsmRemoveAdv_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmRemoveAdv.Click
 
     Dim cbo As ComboBox
+    Dim index As Short
 
     Try
 
-      RemoveComboEntry(MenuCombo, MenuCombo.SelectedIndex)
+      index = MenuCombo.SelectedIndex
+      RemoveComboEntry(MenuCombo, index)
 
       ' The main form's combo is found through this combo's Tag. Paired combos must therefore
       ' carry one of the Tag values that AdvancedCombo recognises.
       cbo = frmSelvaDor.AdvancedCombo(MenuCombo.Tag)
-      RemoveComboEntry(cbo, MenuCombo.SelectedIndex)
+      RemoveComboEntry(cbo, index)
 
     Catch ex As Exception
 

@@ -349,6 +349,7 @@ Partial Public Class frmMiniFind
     Private Sub StopSearch()
         Try
             pnlProgress.Visible = False
+            ResetBrowsers()
 
             ' With no active providers, only the progress panel is hidden. tmrGroup is stopped and
             ' WrapUpSearch runs only when there are providers.
@@ -358,6 +359,7 @@ Partial Public Class frmMiniFind
                 For Each pgeTemp In ActiveGroup.Providers
                     Provider = FindProvider(pgeTemp.ProviderName)
                     If Not Provider Is Nothing Then
+                        If Not Provider.NextPageTimer Is Nothing Then Provider.NextPageTimer.Stop()
                         Provider.Killed = True
                         If Not Provider.WebClient Is Nothing Then
                             ' The WebClient is released and the reference cleared so a later
@@ -369,6 +371,19 @@ Partial Public Class frmMiniFind
                 Next
                 WrapUpSearch()
             End If
+        Catch ex As Exception
+            LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Private Sub ResetBrowsers()
+        Try
+            ' Every pooled browser is stopped and marked available for the next search.
+            Dim beTemp As BrowserEntry
+            For Each beTemp In BrowserPool
+                beTemp.Browser.Stop()
+                beTemp.Available = True
+            Next
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

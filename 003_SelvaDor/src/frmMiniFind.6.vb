@@ -33,8 +33,9 @@ Partial Public Class frmMiniFind
     Private Sub tsmRemoveFromQuickList_Click(sender As Object, e As EventArgs) Handles tsmRemoveFromQuickList.Click
         Try
             ' Removes the entry from both combos, which hold the same items in the same order.
-            RemoveComboEntry(cboQuickList, cboQuickList.SelectedIndex)
-            RemoveComboEntry(frmSelvaDor.cboQuickList, cboQuickList.SelectedIndex)
+            Dim index As Short = cboQuickList.SelectedIndex
+            RemoveComboEntry(cboQuickList, index)
+            RemoveComboEntry(frmSelvaDor.cboQuickList, index)
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

@@ -391,10 +391,11 @@ Partial Public Class frmSelvaDor
         tsmRemoveEntry.Click
 
         Try
-            RemoveComboEntry(cboQuickList, cboQuickList.SelectedIndex)
+            Dim index As Short = cboQuickList.SelectedIndex
+            RemoveComboEntry(cboQuickList, index)
             ' The quick lists here and on frmMiniFind are kept in the same order, so the main
             ' list's index is used for both.
-            RemoveComboEntry(frmMiniFind.cboQuickList, cboQuickList.SelectedIndex)
+            RemoveComboEntry(frmMiniFind.cboQuickList, index)
         Catch ex As Exception
             LogError(ex)
         End Try
@@ -469,12 +470,15 @@ Partial Public Class frmSelvaDor
         Try
             ' Simple mode works on cboSearchFor and its frmMiniFind twin. Every other mode works
             ' on cboSearchMatic and frmSearchOMatic.cboTarget.
+            Dim index As Short
             If SearchModeMain = SearchModes.SM_SIMPLE Then
-                RemoveComboEntry(cboSearchFor, cboSearchFor.SelectedIndex)
-                RemoveComboEntry(frmMiniFind.cboSearchFor, cboSearchFor.SelectedIndex)
+                index = cboSearchFor.SelectedIndex
+                RemoveComboEntry(cboSearchFor, index)
+                RemoveComboEntry(frmMiniFind.cboSearchFor, index)
             Else
-                RemoveComboEntry(cboSearchMatic, cboSearchMatic.SelectedIndex)
-                RemoveComboEntry(frmSearchOMatic.cboTarget, cboSearchMatic.SelectedIndex)
+                index = cboSearchMatic.SelectedIndex
+                RemoveComboEntry(cboSearchMatic, index)
+                RemoveComboEntry(frmSearchOMatic.cboTarget, index)
             End If
         Catch ex As Exception
             LogError(ex)
@@ -564,11 +568,12 @@ Partial Public Class frmSelvaDor
         tsmRemoveAdv.Click
 
         Try
-            RemoveComboEntry(MenuCombo, MenuCombo.SelectedIndex)
+            Dim index As Short = MenuCombo.SelectedIndex
+            RemoveComboEntry(MenuCombo, index)
             ' The frmMiniFind combo with the same Tag is the twin of MenuCombo. The entry is
             ' removed from it at the same index.
             Dim cbo As ComboBox = frmMiniFind.AdvancedCombo(MenuCombo.Tag)
-            RemoveComboEntry(cbo, MenuCombo.SelectedIndex)
+            RemoveComboEntry(cbo, index)
 
         Catch ex As Exception
             LogError(ex)

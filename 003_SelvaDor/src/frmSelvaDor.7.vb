@@ -108,7 +108,7 @@ Partial Public Class frmSelvaDor
             ' All validation runs before StopSearch and rtfResults.Clear, so a rejected entry
             ' leaves the previous search and its results intact.
             If SearchModeMain = SearchModes.SM_SIMPLE Or SearchModeMain = SearchModes.SM_MATIC Then
-                If Trim(cboSearchFor.Text) = Nothing Then
+                If Trim(IIf(SearchModeMain = SearchModes.SM_MATIC, cboSearchMatic.Text, cboSearchFor.Text)) = Nothing Then
                     MsgBox("Please enter a Search Target")
                     Exit Sub
                 End If

@@ -79,6 +79,8 @@ Partial Public Class frmSelvaDor
                     ' result URLs.
                     Globals.TextFetchGroup.Initial = CShort(Globals.TextFetchGroup.Providers.Count)
                 Next
+                ' The search's own group is kept for EndTextFetch to put back.
+                If Not CurrentGroupMain Is Globals.TextFetchGroup Then GroupBeforeFetch = CurrentGroupMain
                 CurrentGroupMain = Globals.TextFetchGroup
                 Globals.CurrentGroup = Globals.TextFetchGroup
                 ' Only the first min(count, BrowserLimit) entries are queued now. For example, 12
@@ -95,6 +97,16 @@ Partial Public Class frmSelvaDor
                 tmrGroup.Interval = Globals.WebLaunchDelay
                 tmrGroup.Start()
             End If
+        Catch ex As Exception
+            Globals.LogError(ex, Nothing, Nothing)
+        End Try
+    End Sub
+
+    Public Sub EndTextFetch()
+        Try
+            ' Tabs rebuilt after the fetch (resize, side list) come from the search's own group again.
+            CurrentGroupMain = GroupBeforeFetch
+            Globals.CurrentGroup = GroupBeforeFetch
         Catch ex As Exception
             Globals.LogError(ex, Nothing, Nothing)
         End Try
@@ -191,11 +203,12 @@ Partial Public Class frmSelvaDor
                     ' A text-fetch group stops each entry's own browser. Search providers are
                     ' instead flagged Killed, and their WebClient is disposed and cleared so it is
                     ' not reused.
-                    If Globals.ActiveGroup.TextFetch Then
+                    If CurrentGroupMain.TextFetch Then
                         pge.Browser.Stop()
                     Else
                         prov = FindProvider(pge.ProviderName)
                         If prov IsNot Nothing Then
+                            If prov.NextPageTimer IsNot Nothing Then prov.NextPageTimer.Stop()
                             prov.Killed = True
                             If prov.WebClient IsNot Nothing Then
                                 prov.WebClient.Dispose()

@@ -127,6 +127,7 @@ Partial Public Class frmSelvaDor
     ''' </summary>
     Private MenuTab As String
     Private CurrentGroupMain As ProviderGroup
+    Private GroupBeforeFetch As ProviderGroup
     ''' <summary>
     ''' Form-level fields start at False, 0 or Nothing. Any other starting value has to be set by
     ''' code before first use.
