@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Starts SelvaDor as its users start it, with this machine's stand-ins: the web servers stand-in on
 # 127.0.0.1 as http_proxy (so the code's own URLs stay as they are), the WebBrowser engine stand-in
-# (mono-webkit.dll beside SelvaDor.exe) and MONO_IOMAP=all for the "\" in the code's paths.
+# (mono-webkit.dll beside SelvaDor.exe), the browser stand-in as xdg-open's BROWSER and
+# MONO_IOMAP=all for the "\" in the code's paths.
 # Run it under a display or `xvfb-run -a`; arguments go to SelvaDor (a script name, for example).
 cd "$(dirname "$0")/.."
 root=$PWD
@@ -11,4 +12,6 @@ server=$!
 trap 'kill $server 2>/dev/null' EXIT
 export http_proxy=http://127.0.0.1:$port no_proxy=localhost,127.0.0.1
 export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all
+# Links and mailto go through Process.Start to xdg-open, which hands them to $BROWSER: the browser stand-in.
+export BROWSER="mono $root/stubs/Browser/bin/Debug/net48/Browser.exe"
 cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
