@@ -151,7 +151,7 @@ Partial Public Module Globals
                 ' Each level has its own Try, and the node is added before GetDirectories runs. An
                 ' unreadable subfolder still appears but has no children, and its siblings are
                 ' still listed.
-                ListFolders(fdi.FullName, TN.Nodes)
+                ListFolders(Path & "\" & fdi.Name, TN.Nodes)
             Next fdi
         Catch ex As Exception
             LogError(ex)
