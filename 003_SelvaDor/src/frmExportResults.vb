@@ -100,6 +100,7 @@ Public Class frmExportResults
     Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         Try
             ' Hiding rather than closing keeps the form and its fields for reuse.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex)

@@ -530,6 +530,10 @@ Partial Public Class frmMiniFind
             With frmExportResults
                 .CurrentView = ResultView
                 .CurrentGroup = CurrentGroupMini
+                ' A selection and provider lock left by a selected-results export of the full
+                ' window do not carry over: the whole view is exported.
+                .CurrentSelection = Nothing
+                .cboProviders.Enabled = True
                 .SetProvider("All Providers")
                 .Search = CurrentSearchEntry.ToString()
                 .Target = CurrentSearchEntry.SearchTarget()
