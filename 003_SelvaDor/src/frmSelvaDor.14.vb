@@ -43,9 +43,11 @@ Partial Public Class frmSelvaDor
         Try
             With RTFTarget
                 ' Font and color are set before appending so that the new text picks them up.
+                ' Line ends go in as one character, as rtfResults gets them from the Rtf, so
+                ' both boxes keep the same character positions (Mono keeps a CrLf as two).
                 .SelectionFont = Font
                 .SelectionColor = Color
-                .AppendText(Text)
+                .AppendText(Replace(Text, vbCrLf, vbLf))
             End With
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
