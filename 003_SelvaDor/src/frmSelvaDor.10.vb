@@ -543,7 +543,7 @@ Partial Public Class frmSelvaDor
         End Try
     End Sub
 
-    Private Sub tsmOpenLinkFlockE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmOpenLinkOperaE.Click
+    Private Sub tsmOpenLinkFlockE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmOpenLinkFlockE.Click
         Try
             NewFlockTab(Nothing, False)
         Catch ex As Exception

@@ -131,6 +131,8 @@ Partial Public Class frmSelvaDor
             PrintText = Text
             ' Set document to print
             dlgPrint.Document = pdPrint
+            ' A print controller left by an earlier preview would draw the pages there (Mono)
+            pdPrint.PrintController = New PrintControllerWithStatusDialog(New StandardPrintController)
             ' Show print dialog
             If NoDialog OrElse dlgPrint.ShowDialog = DialogResult.OK Then pdPrint.Print()
         Catch ex As Exception
@@ -145,6 +147,8 @@ Partial Public Class frmSelvaDor
             PrintText = Text
             ' Set document to print
             dlgPrintPreview.Document = pdPrint
+            ' A print controller left by an earlier print would send the preview to the printer (Mono)
+            pdPrint.PrintController = New PreviewPrintController
             ' Make sure it's a decent size
             dlgPrintPreview.Height = 800
             dlgPrintPreview.Width = 800

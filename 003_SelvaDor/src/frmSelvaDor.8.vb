@@ -292,7 +292,7 @@ Partial Public Class frmSelvaDor
         End Try
     End Sub
 
-    Private Sub tsmPrintSelectedResults_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles tsmPrintSelectedResultsM.Click
+    Private Sub tsmPrintSelectedResults_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles tsmPrintSelectedResultsM.Click, tsmPrintSelectedResultsE.Click
         Dim sResults As String = ""
 
         Try
