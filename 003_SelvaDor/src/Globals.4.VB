@@ -180,7 +180,7 @@ Partial Public Module Globals
 
             InfoFolders = InfoItem.GetDirectories()
             For Each diFile In InfoFolders
-                ListIEFolders(diFile.FullName, Node.Nodes)
+                ListIEFolders(Path & "\" & diFile.Name, Node.Nodes)
             Next
 
         Catch Excep As Exception

@@ -361,6 +361,9 @@ Partial Public Module Globals
             sWebThemesPath = sAppPath & "WebThemes\"
             sTexturesPath = sAppPath & "Textures\"
             sIEFavoritesPath = Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
+            ' Where the system names no Favorites folder (Mono), the one in the user's home is used,
+            ' as Windows places it.
+            If sIEFavoritesPath = Nothing Then sIEFavoritesPath = Environment.GetFolderPath(Environment.SpecialFolder.UserProfile) & "\Favorites"
             ' Only the Opera favourites path is built from a profile folder under the roaming
             ' application data folder.
             sOperaFavoritesPath = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\Opera\Opera\profile\"

@@ -11,6 +11,7 @@ Public Class frmFind
                         .Enabled = True
                         .Items.Add("Current Provider Tab")
                         .Items.Add("All Provider Tabs")
+                        .SelectedIndex = 0
                     End With
                 Case Globals.FindHosts.FH_SCRAPBOOK
                     cboWhere.Items.Clear()
@@ -19,6 +20,7 @@ Public Class frmFind
                         .Items.Add("Current Page")
                         .Items.Add("Current Book")
                         .Items.Add("All Books")
+                        .SelectedIndex = 0
                     End With
                 Case Else
                     cboWhere.Items.Clear()

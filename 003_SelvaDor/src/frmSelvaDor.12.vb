@@ -125,9 +125,9 @@ Partial Public Class frmSelvaDor
 
         Try
 
-            If ResultView = ResultViews.RV_WEB Then
+            If FavSource = FavSources.FS_TAB OrElse BrowserShowing() Then
 
-                ' In web view, FS_LINK takes the focused link element. Any other source takes the
+                ' With a web page showing, FS_LINK takes the focused link element. A tab takes its
                 ' provider page's address, with MenuTab as the title.
                 If FavSource = FavSources.FS_LINK Then
 
@@ -157,13 +157,13 @@ Partial Public Class frmSelvaDor
                         Select Case BrowserType
 
                             Case BrowserTypes.BT_EXPLORER
-                                AddIEFavorite(ExtractURL(CurrentBrowser.Url.ToString), MenuTab, Folder)
+                                AddIEFavorite(CurrentBrowser.Url.ToString, MenuTab, Folder)
 
                             Case BrowserTypes.BT_FIREFOX
-                                AddFireFoxFavorite(ExtractURL(CurrentBrowser.Url.ToString), MenuTab, Folder)
+                                AddFireFoxFavorite(CurrentBrowser.Url.ToString, MenuTab, Folder)
 
                             Case BrowserTypes.BT_OPERA
-                                AddOperaFavorite(ExtractURL(CurrentBrowser.Url.ToString), MenuTab, Folder)
+                                AddOperaFavorite(CurrentBrowser.Url.ToString, MenuTab, Folder)
 
                         End Select
 

@@ -548,8 +548,9 @@ Partial Public Class frmSelvaDor
         End Try
     End Sub
 
-    ' Check the site checker's page as it loads
-    Private Sub wbSiteCheck_ProgressChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserProgressChangedEventArgs) Handles wbSiteCheck.ProgressChanged
+    ' Check the site checker's page as it loads, or once it has loaded where the engine gives the
+    ' document only then
+    Private Sub wbSiteCheck_ProgressChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles wbSiteCheck.ProgressChanged, wbSiteCheck.DocumentCompleted
         Try
             ' Only do something when checking
             If bSiteChecking Then

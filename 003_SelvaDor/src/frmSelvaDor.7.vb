@@ -517,6 +517,9 @@ Partial Public Class frmSelvaDor
             Browser = New WebBrowser
             ' Script errors are suppressed so a hidden browser never raises a dialog.
             Browser.ScriptErrorsSuppressed = True
+            ' The web view's own menu replaces the engine's.
+            Browser.IsWebBrowserContextMenuEnabled = False
+            Browser.ContextMenuStrip = cmsBrowser
             AddHandler Browser.DocumentCompleted, AddressOf BrowserDocumentCompleted
             AddHandler Browser.NewWindow, AddressOf BrowserNewWindow
             AddHandler Browser.Navigated, AddressOf ActiveBrowserNavigated

@@ -1933,7 +1933,7 @@ Partial Class frmSelvaDor
         '
         Me.cboHybridMeta.AutoCompleteMode = System.Windows.Forms.AutoCompleteMode.SuggestAppend
         Me.cboHybridMeta.AutoCompleteSource = System.Windows.Forms.AutoCompleteSource.ListItems
-        Me.cboHybridMeta.ContextMenuStrip = Me.cmsHybridWeb
+        Me.cboHybridMeta.ContextMenuStrip = Me.cmsHybridMeta
         Me.cboHybridMeta.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboHybridMeta.FormattingEnabled = True
         Me.cboHybridMeta.Location = New System.Drawing.Point(108, 50)
