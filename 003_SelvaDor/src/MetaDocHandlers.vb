@@ -683,7 +683,7 @@ Module MetaDocHandlers
                         frmMiniFind.lblSearching.Refresh()
                     End If
                 End If
-                If ActiveGroup.Completed = ActiveGroup.Providers.Count Then
+                If ActiveGroup.Completed = ActiveGroup.Providers.Count And PendingGroup.Providers.Count = 0 Then
                     If SearchModeMini = SearchModes.SM_HYBRID Then
                         frmSearchHybrid.tmrTimeOut.Stop()
                         If bHybridMetaPhase Then
@@ -700,6 +700,7 @@ Module MetaDocHandlers
                         frmMiniFind.pnlProgress.Visible = False
                         frmSearchOMatic.pnlProgress.Visible = False
                         If Not bScriptRunning Then CreateWebResultsPages()
+                        WrapUpSearch()
                     End If
                 End If
             End If

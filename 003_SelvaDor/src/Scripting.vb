@@ -87,6 +87,8 @@ Module Scripting
 
             GroupTimer.Enabled = False
             GroupTimer.Interval = BrowserLaunchDelay
+            ' TimeOutTimer counts one tick a second for each active provider, against TimeOutLimit.
+            TimeOutTimer.Interval = 1000
             ExitTimer.Enabled = False
             ' This is the five-second gap between the end of a command-mode script and the
             ' application ending; see ExitTimerTick.
@@ -308,6 +310,8 @@ Module Scripting
 
                     Case sScrLogWrite
 
+                        ScriptWriteLogEntry(LineParamValue(ScriptStep))
+
                 End Select
 
             End If
@@ -475,6 +479,7 @@ Module Scripting
     Private Function OpenSearch(ByVal ParamLine As String) As String
 
         Dim SearchName As String = ""
+        Dim sKey As String
 
         Try
 
@@ -512,9 +517,15 @@ Module Scripting
                 '
                 ScriptGroup = FindProviderGroup(.ProviderGroup)
 
-                ' Use Search Term to initialize the search results
+                ' Use Search Term to initialize the search results; the values are copied into
+                ' AdvancedParams, the collection UrlLib was given at Init
                 '
-                If .SearchMode = SearchModes.SM_ADVANCED Then AdvancedParams = .AdvancedParams
+                If .SearchMode = SearchModes.SM_ADVANCED Then
+                    AdvancedParams.Clear()
+                    For Each sKey In AdvancedParamKeys
+                        AdvancedParams.Add(.AdvancedParams(sKey), sKey)
+                    Next
+                End If
 
             End With
 
@@ -632,6 +643,7 @@ Module Scripting
             ' AND activate the TimeOut timer to launch future pending providers 
             '
             GroupTimer.Enabled = True
+            TimeOutTimer.Enabled = True
 
             ' GroupTimer was enabled only after PendingGroup was filled, so its first tick finds
             ' the queue ready.
@@ -748,6 +760,7 @@ Module Scripting
             ' AND activate the TimeOut timer to launch future pending providers 
             '
             GroupTimer.Enabled = True
+            TimeOutTimer.Enabled = True
 
             Return "Starting Advanced Search: Group = " & ScriptGroup.Name & ", Target = " & ParamLine
 
@@ -1595,8 +1608,8 @@ Module Scripting
                     Return "Error in Program line, end quote missing"
                 End If
 
-                ' ProgName is the path without quotes and is used for the existence check.
-                ' ShortProg keeps the quotes and is what gets started.
+                ' ProgName is the path without quotes; it is checked and started. ShortProg keeps
+                ' the quotes for the messages.
                 ProgName = Trim(Mid(ProgLine, i + 1, j - i - 1))
                 ShortProg = Trim(Mid(ProgLine, i, j - i + 1))
 
@@ -1668,10 +1681,10 @@ Module Scripting
             If Wait Then
                 ' ShellandWait blocks the calling thread until the program exits, so the script
                 ' and the monitor window wait with it.
-                ShellandWait(ShortProg, Param)
+                ShellandWait(ProgName, Param)
                 Return "Executed (wait) " & ShortProg & " with parameters: " & Param
             Else
-                Process.Start(ShortProg, Param)
+                Process.Start(ProgName, Param)
                 Return "Executing (no wait) " & ShortProg & " with parameters: " & Param
             End If
 
@@ -1827,7 +1840,8 @@ Module Scripting
     ''' <summary>
     ''' Parses "Name=Value|Name=Value" into AdvancedParams, keyed by name. For
     ''' "title=cat|x|site=|title=dog" only title=cat is kept: "x" has no "=", "site=" has no value,
-    ''' and the second "title" is a duplicate, so the first one wins.
+    ''' and the second "title" is a duplicate, so the first one wins. When any pair is kept, the
+    ''' twelve keys of AdvancedParamKeys not given are added with empty values.
     ''' </summary>
     Private Sub ReadAdvancedParams(ByVal ParamLine As String)
 
@@ -1870,6 +1884,14 @@ Module Scripting
                     End If
 
                 Next
+
+                ' UrlLib's builders read all twelve keys, so the ones not given are added empty
+                '
+                If AdvancedParams.Count > 0 Then
+                    For Each sName In AdvancedParamKeys
+                        If Not AdvancedParams.Contains(sName) Then AdvancedParams.Add("", sName)
+                    Next
+                End If
 
             End If
 
@@ -2191,6 +2213,8 @@ Module Scripting
             ' Kill any providers at least pending
             '
             GroupTimer.Enabled = False
+            TimeOutTimer.Enabled = False
+            PauseTimer.Enabled = False
             ' GroupTimer was stopped first so no launch happens from the queue while it is being
             ' cleared.
             PendingGroup.Providers.Clear()

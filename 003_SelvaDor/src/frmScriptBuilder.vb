@@ -60,7 +60,7 @@ Public Class frmScriptBuilder
             ScriptCommands.Add(New ScriptCommand("ProviderLimit", "ProviderLimit [Limit]", "Sets the number of results to request from each Search Provider."))
             ScriptCommands.Add(New ScriptCommand("Open", "Open (file)", "Opens and runs a saved Search."))
             ScriptCommands.Add(New ScriptCommand("Search", "Search (target)", "Executes a Simple Search using the specified Target; or, if used in a Loop, using the next Loop Target."))
-            ScriptCommands.Add(New ScriptCommand("Advanced", "Advanced (all=|any=|exact=|not=|language=|region=|age=|content=|domain=|location=|format=|links=)", "Executes an Advanced Search using the specified Target; or, if used in a Loop, using the next Loop Target." & vbCrLf & "Ex: Advanced all=beer|not=wine"))
+            ScriptCommands.Add(New ScriptCommand("Advanced", "Advanced (allwords=|anywords=|exactphrase=|notwords=|language=|region=|age=|content=|domain=|location=|format=|linksto=)", "Executes an Advanced Search using the specified Target; or, if used in a Loop, using the next Loop Target." & vbCrLf & "Ex: Advanced allwords=beer|notwords=wine"))
             ScriptCommands.Add(New ScriptCommand("Export", "[Results/Ads] [Header/NoHeader] [Text/CSV/XML] [All/Provider] [file]", "Exports the current Search Results.  If no Search Provider is specified, the blended results are exported."))
             ScriptCommands.Add(New ScriptCommand("Print", "Print [Results/Ads] [Header/NoHeader] [All/Provider]", "Prints the current Search Results.  If no Search Provider is specified, the blended results are printed."))
             ScriptCommands.Add(New ScriptCommand("Rank", "Rank [URL]", "Finds Site Ranks for the specified URL in the current Search Results."))
@@ -402,16 +402,16 @@ Public Class frmScriptBuilder
             ' selection returns "".
             Select Case cboTargetTypes.SelectedIndex
                 Case 1 ' Advanced - All
-                    Return "All"
+                    Return "AllWords"
 
                 Case 2 ' Advanced - Any
-                    Return "Any"
+                    Return "AnyWords"
 
                 Case 3 ' Advanced - Exact
-                    Return "Exact"
+                    Return "ExactPhrase"
 
                 Case 4 ' Advanced - Not
-                    Return "Not"
+                    Return "NotWords"
 
                 Case 5 ' Advanced - Language
                     Return "Language"
@@ -435,7 +435,7 @@ Public Class frmScriptBuilder
                     Return "Format"
 
                 Case 12 ' Advanced - Links
-                    Return "Links"
+                    Return "LinksTo"
             End Select
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -709,6 +709,7 @@ Public Class frmScriptBuilder
         Dim GroupEntry As ProviderGroup
 
         Try
+            tscGroups.Items.Clear()
             For Each GroupEntry In Groups
                 ' Only groups for which GroupIsMeta returns true are offered.
                 If GroupIsMeta(GroupEntry) Then tscGroups.Items.Add(GroupEntry)
