@@ -149,6 +149,7 @@ Partial Class frmScriptBuilder
         'txtScript
         '
         Me.txtScript.Font = New System.Drawing.Font("Courier New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.txtScript.AcceptsReturn = True
         Me.txtScript.Location = New System.Drawing.Point(3, 23)
         Me.txtScript.Multiline = True
         Me.txtScript.Name = "txtScript"

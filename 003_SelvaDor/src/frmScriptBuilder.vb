@@ -143,8 +143,9 @@ Public Class frmScriptBuilder
             lblCommandSyntax.Width = pnlScriptCommands.Width - 332
             pnlInsertCommands.Left = pnlScriptCommands.Width - 78
             lblCommandHelp.Width = pnlScriptCommands.Width - 12
-            pnlScript.Size = New Size(Me.Width - 20, Me.Height - 520)
             pnlScriptCommands.Top = Me.Height - 146
+            ' The script panel ends 4 px above the commands panel, also where the font scaling moved its top
+            pnlScript.Size = New Size(Me.Width - 20, pnlScriptCommands.Top - pnlScript.Top - 4)
             txtScript.Size = New Size(pnlScript.Width - 8, pnlScript.Height - 28)
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -580,11 +581,10 @@ Public Class frmScriptBuilder
                         NewPos = .Text.Length
                     Else
                         Pos = .SelectionStart
-                        Line = .GetLineFromCharIndex(.SelectionStart)
                         ' Col is the index of the first character on the caret's line, so the
                         ' command goes in as a new whole line above the current one, whatever
                         ' column the caret was in.
-                        Col = .GetFirstCharIndexFromLine(Line)
+                        Col = .GetFirstCharIndexOfCurrentLine
                         .Text = .Text.Insert(Col, NewText)
                         NewPos = Col + Len(NewText)
                     End If

@@ -1,7 +1,8 @@
 Public Class frmScriptMonitor
 Private Sub frmScriptMonitor_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
     Try
-        Me.pnlScript.Size = New Size(Me.Width - 16, Me.Height - 74)
+        ' The script panel ends 2 px above the bottom panel, also where the font scaling moved its top
+        Me.pnlScript.Size = New Size(Me.Width - 16, Me.pnlBottom.Top - Me.pnlScript.Top - 2)
         ' Keeps the text box 8 px narrower and 28 px shorter than its panel, e.g. 764x406 gives
         ' 756x378, leaving room for the header label.
         Me.txtScript.Size = New Size(pnlScript.Width - 8, pnlScript.Height - 28)
