@@ -473,8 +473,8 @@ Module Scripting
     ''' <summary>
     ''' Loads a saved search from "&lt;sSearchesPath&gt;&lt;name&gt;.xml". Inside a LOOP the current
     ''' loop value is the name, and the parameter on the line is ignored. It makes the saved
-    ''' search's provider group the script group and, for advanced searches, copies its parameters,
-    ''' but it does not start a search.
+    ''' search's provider group the script group, its results the ones EXPORT, PRINT and RANK read
+    ''' and, for advanced searches, copies its parameters, but it does not start a search.
     ''' </summary>
     Private Function OpenSearch(ByVal ParamLine As String) As String
 
@@ -516,6 +516,10 @@ Module Scripting
                 ' Make the selected Provider Group active
                 '
                 ScriptGroup = FindProviderGroup(.ProviderGroup)
+
+                ' Point the result views at the loaded results, which EXPORT and PRINT read
+                '
+                If .Meta Then MakeDataViews(.MetaResults)
 
                 ' Use Search Term to initialize the search results; the values are copied into
                 ' AdvancedParams, the collection UrlLib was given at Init
