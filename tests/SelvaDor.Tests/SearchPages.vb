@@ -20,7 +20,7 @@ Public Class WebServersFixture
         psi.WorkingDirectory = NewFolder("webservers")
         prcServer = Process.Start(psi)
         prcServer.BeginOutputReadLine()
-        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
         Do
             Try
                 Using tcProbe As New Net.Sockets.TcpClient("127.0.0.1", iPort)
@@ -111,7 +111,7 @@ Friend Module SearchPages
         frmHost.Show()
         AddHandler wbPage.DocumentCompleted, Sub(sender, e) bDone = (wbPage.ReadyState = WebBrowserReadyState.Complete)
         If Html Is Nothing Then wbPage.Navigate(URL) Else wbPage.DocumentText = Html
-        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
         Do Until bDone OrElse sw.ElapsedMilliseconds > 30000
             Application.DoEvents()
             Threading.Thread.Sleep(5)
