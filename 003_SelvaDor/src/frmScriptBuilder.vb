@@ -377,11 +377,10 @@ Public Class frmScriptBuilder
     End Sub
 
     Private Sub btnInsertTarget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsertTarget.Click
-        Dim LineText As String, TargetText As String
+        Dim TargetText As String
 
         Try
             With txtScript
-                LineText = .Lines(.GetLineFromCharIndex(.GetFirstCharIndexOfCurrentLine))
                 ' A Simple target is inserted as it is.
                 If cboTargetTypes.SelectedIndex = 0 Then
                     TargetText = cboTarget.SelectedItem
