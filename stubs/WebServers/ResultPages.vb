@@ -3,12 +3,14 @@
 ' the next-page URL its parser builds) with a result page ranked from the corpus, laid out the way
 ' that provider's parser in ParseLib reads it. The body is written as lines joined by <BR>, so the
 ' page's text (Body.OuterText) comes out line for line, and links are written as IE wrote them
-' (upper-case tag, simple attributes unquoted, href last).
+' (upper-case tag, simple attributes unquoted, href last). A page with results also carries a few
+' sponsored entries for the query (ads.txt), where and as that provider's parser reads them.
 
 Module ResultPages
 
     Private Const Amp As String = "&amp;"
     Private ReadOnly sEngines As String() = {"Google", "Yahoo", "Ask", "Live Search"}
+    Private Const AdCount As Integer = 3
 
     ''' <summary>
     ''' The provider whose search address this request is, or "" for any other page.
@@ -248,9 +250,16 @@ Module ResultPages
                 colPage = colHits.GetRange(oQuery.Offset, Math.Min(oQuery.PageSize, colHits.Count - oQuery.Offset))
             End If
 
-            Dim oPage As New ResultPageBuilder(Provider, oQuery, colPage, colHits.Count)
+            Dim colAds As New List(Of CorpusEntry)
+            If colPage.Count > 0 Then
+                colAds = RankedEntries(oQuery, Provider, True)
+                If colAds.Count > AdCount Then colAds = colAds.GetRange(0, AdCount)
+            End If
+
+            Dim oPage As New ResultPageBuilder(Provider, oQuery, colPage, colHits.Count, colAds)
             Return New WebReply(oPage.Html(), Provider & " page: results " & oPage.FirstNumber & "-" & oPage.LastNumber & _
-                                " of " & colHits.Count & " for """ & oQuery.Text & """" & IIf(oPage.HasNext, ", next page linked", ""))
+                                " of " & colHits.Count & " for """ & oQuery.Text & """" & IIf(oPage.HasNext, ", next page linked", "") & _
+                                IIf(colAds.Count > 0, ", " & colAds.Count & " ads", ""))
         Catch ex As Exception
             LogError(ex, oRequest.URL)
         End Try
@@ -265,13 +274,16 @@ Module ResultPages
         Private oQuery As SearchQuery
         Private colPage As List(Of CorpusEntry)
         Private iTotal As Integer
+        Private colAds As List(Of CorpusEntry)
         Private colLines As New List(Of String)
 
-        Public Sub New(ByVal Provider As String, ByVal Query As SearchQuery, ByVal Page As List(Of CorpusEntry), ByVal Total As Integer)
+        Public Sub New(ByVal Provider As String, ByVal Query As SearchQuery, ByVal Page As List(Of CorpusEntry), ByVal Total As Integer, _
+                       ByVal Ads As List(Of CorpusEntry))
             sProvider = Provider
             oQuery = Query
             colPage = Page
             iTotal = Total
+            colAds = Ads
         End Sub
 
         Public ReadOnly Property FirstNumber() As Integer
@@ -325,6 +337,11 @@ Module ResultPages
 
         Private Function Link(ByVal Href As String, ByVal Text As String) As String
             Return "<A href=""" & Href & """>" & Text & "</A>"
+        End Function
+
+        ' An ad as one link whose text is its lines (title, description, address).
+        Private Function AdLink(ByVal Attributes As String, ByVal Href As String, ByVal ParamArray Lines As String()) As String
+            Return "<A " & Attributes & "href=""" & Href & """>" & String.Join("<BR>", Lines) & "</A>"
         End Function
 
         Private Function Engine(ByVal Entry As CorpusEntry) As String
@@ -385,9 +402,14 @@ Module ResultPages
             Add("Alexa Internet")
         End Sub
 
-        ' "AltaVista found" line from line 6 on; blocks of title, snippet, address; pager last.
+        ' "AltaVista found" line from line 6 on; blocks of title, snippet, address; pager last. Ads
+        ' come first, after "Sponsored Matches", in the same blocks.
         Private Sub AltaVistaPage()
             Add(Link("http://www.altavista.com/", "AltaVista"), "Web", "Images", "Video", "News", "")
+            If colAds.Count > 0 Then Add("Sponsored Matches")
+            For Each oAd As CorpusEntry In colAds
+                Add(Link(oAd.URL, HtmlText(oAd.Title)), HtmlText(oAd.Description), HtmlText(oAd.ShownURL), "")
+            Next
             Add("AltaVista found " & iTotal & " results")
             For Each oEntry As CorpusEntry In colPage
                 Add(Link(oEntry.URL, HtmlText(oEntry.Title)), HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL), "")
@@ -396,7 +418,8 @@ Module ResultPages
             Add("Result Page: " & PageNumber & IIf(HasNext, " " & Link("http://www.altavista.com/web/results?q=" & Q & Amp & "stq=" & NextOffset & SizeArg("nbq"), "Next &gt;&gt;"), ""))
         End Sub
 
-        ' AOL and Netscape: title links of class find, snippet, address with " - Cached".
+        ' AOL and Netscape: title links of class find, snippet, address with " - Cached". Ads follow:
+        ' redirect links (id redirLink0...) of title, snippet and address.
         Private Sub AOLPage(ByVal Home As String, ByVal Name As String)
             Add(Link(Home, Name) & " Search", "Web Results for " & Shown)
             If colPage.Count = 0 Then Add("Your search returned no results.", "")
@@ -404,13 +427,21 @@ Module ResultPages
                 Add("<A class=find href=""" & oEntry.URL & """>" & HtmlText(oEntry.Title) & "</A>", HtmlText(oEntry.Description), _
                     HtmlText(oEntry.ShownURL) & " - Cached", "")
             Next
+            For iAd As Integer = 0 To colAds.Count - 1
+                Add(AdLink("id=redirLink0" & (iAd + 1) & " ", "redir?src=ads" & Amp & "u=" & Uri.EscapeDataString(colAds(iAd).URL), _
+                           HtmlText(colAds(iAd).Title), HtmlText(colAds(iAd).Description), HtmlText(colAds(iAd).ShownURL)))
+            Next
             If HasNext Then Add(Link("search?query=" & Q & Amp & "page=" & (PageNumber + 1) & SizeArg("count_override"), "Next"))
             Add("Privacy Policy | Terms of Use", "Copyright " & Name)
         End Sub
 
-        ' Title links of class L4 with href last; the snippet is the line above the address.
+        ' Title links of class L4 with href last; the snippet is the line above the address. Ads come
+        ' first: links of class nu holding title, snippet and address.
         Private Sub AskPage()
             Add(Link("http://www.ask.com/", "Ask.com"), "Web results for " & Shown)
+            For Each oAd As CorpusEntry In colAds
+                Add(AdLink("class=nu ", oAd.URL, HtmlText(oAd.Title), HtmlText(oAd.Description), HtmlText(oAd.ShownURL)))
+            Next
             If colPage.Count = 0 Then Add("No results were found.", "")
             For Each oEntry As CorpusEntry In colPage
                 Add("<A class=L4 href=""" & oEntry.URL & """>" & HtmlText(oEntry.Title) & "</A>", HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL), "")
@@ -420,9 +451,14 @@ Module ResultPages
         End Sub
 
         ' After "Search Results": title, snippet, address with " - [Cache]", no blank lines; at
-        ' most the pager line follows the last result.
+        ' most the pager line follows the last result. Ads come before: links of class sponsored
+        ' holding the title and "snippet - address".
         Private Sub ClustyPage()
-            Add(Link("http://clusty.com/", "Clusty"), "Top " & iTotal & " results", "Search Results")
+            Add(Link("http://clusty.com/", "Clusty"))
+            For Each oAd As CorpusEntry In colAds
+                Add(AdLink("class=sponsored ", oAd.URL, HtmlText(oAd.Title), HtmlText(oAd.Description) & " - " & HtmlText(oAd.ShownURL)))
+            Next
+            Add("Top " & iTotal & " results", "Search Results")
             If colPage.Count = 0 Then Add("No documents were found for " & Shown & ".")
             For Each oEntry As CorpusEntry In colPage
                 Add(Link(oEntry.URL, HtmlText(oEntry.Title)), HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL) & " - [Cache]")
@@ -431,13 +467,18 @@ Module ResultPages
         End Sub
 
         ' After "Searched for": title, snippet, address, "Last crawled on:"; the arrow image
-        ' links the next page.
+        ' links the next page. Ads follow the results: title (through sa.entireweb.com), snippet,
+        ' address.
         Private Sub EntireWebPage()
             Add(Link("http://www.entireweb.com/", "EntireWeb"), "Searched for " & Shown, "")
             If colPage.Count = 0 Then Add("No results were found.", "")
             For Each oEntry As CorpusEntry In colPage
                 Add(Link(oEntry.URL, HtmlText(oEntry.Title)), HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL), _
                     "Last crawled on: 2010-03-" & Format(oEntry.Index Mod 28 + 1, "00"), "")
+            Next
+            For Each oAd As CorpusEntry In colAds
+                Add(Link("http://sa.entireweb.com/saredir?u=" & Uri.EscapeDataString(oAd.URL), HtmlText(oAd.Title)), _
+                    HtmlText(oAd.Description), HtmlText(oAd.ShownURL), "")
             Next
             Add("Results " & FirstNumber & " - " & LastNumber & " of " & iTotal & _
                 IIf(HasNext, " <A href=""/query?q=" & Q & Amp & "offset=" & NextOffset & SizeArg("n") & """><IMG src=""/img/button_arrow_right.gif""></A>", ""))
@@ -488,7 +529,7 @@ Module ResultPages
         End Sub
 
         ' Title links of class l with href last; snippet, then address with size, Cached and
-        ' Similar pages.
+        ' Similar pages. Ads come first: title links of id an1... through /aclk, snippet, address.
         Private Sub GooglePage()
             Add(Link("http://www.google.com/", "Google"))
             Add(Link("http://www.google.com/search?q=" & Q, "Web") & " " & Link("http://images.google.com/images?q=" & Q, "Images") & " " & _
@@ -498,6 +539,10 @@ Module ResultPages
             Else
                 Add("Results " & FirstNumber & " - " & LastNumber & " of about " & iTotal & " for " & Shown)
             End If
+            For iAd As Integer = 0 To colAds.Count - 1
+                Add("<A id=an" & (iAd + 1) & " href=""/aclk?sa=l" & Amp & "adurl=" & Uri.EscapeDataString(colAds(iAd).URL) & """>" & _
+                    HtmlText(colAds(iAd).Title) & "</A>", HtmlText(colAds(iAd).Description), HtmlText(colAds(iAd).ShownURL), "")
+            Next
             For Each oEntry As CorpusEntry In colPage
                 Add("<A class=l href=""" & oEntry.URL & """>" & HtmlText(oEntry.Title) & "</A>", HtmlText(oEntry.Description), _
                     HtmlText(oEntry.ShownURL) & " - " & (Len(oEntry.Description) \ 10 + 3) & "k - " & _
@@ -509,9 +554,14 @@ Module ResultPages
         End Sub
 
         ' After "matching results": blank, title, snippet, address, "Highlight - Found by"; at
-        ' least four lines after the last marker.
+        ' least four lines after the last marker. Ads come first, after "SPONSORED RESULTS" and a
+        ' blank: title, snippet, address, blank.
         Private Sub ixQuickPage()
             Add(Link("http://www.ixquick.com/", "ixquick"), "Web search", Shown, iTotal & " matching results", "")
+            If colAds.Count > 0 Then Add("SPONSORED RESULTS", "")
+            For Each oAd As CorpusEntry In colAds
+                Add(Link(oAd.URL, HtmlText(oAd.Title)), HtmlText(oAd.Description), HtmlText(oAd.ShownURL), "")
+            Next
             If colPage.Count = 0 Then Add("No results were found.", "")
             For Each oEntry As CorpusEntry In colPage
                 Add(Link(oEntry.URL, HtmlText(oEntry.Title)), HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL), _
@@ -547,6 +597,7 @@ Module ResultPages
 
         ' Thirteen navigation links come before the results, whose links carry ID=SERP and follow
         ' one another (each with its Cached page link); the header is "Results ..." after a blank.
+        ' Ads follow "Related searches": links of class sc_cbti holding title and snippet.
         Private Sub LiveSearchPage()
             Add(Link("http://www.live.com/", "Live Search"), Link("/results.aspx?q=" & Q, "Web"), Link("/images/results.aspx?q=" & Q, "Images"), _
                 Link("/video/results.aspx?q=" & Q, "Video"), Link("/news/results.aspx?q=" & Q, "News"), Link("http://maps.live.com/?q=" & Q, "Maps"))
@@ -565,22 +616,31 @@ Module ResultPages
                 iSerp += 2
             Next
             Add("Related searches")
+            For Each oAd As CorpusEntry In colAds
+                Add(AdLink("class=sc_cbti ", oAd.URL, HtmlText(oAd.Title), HtmlText(oAd.Description)))
+            Next
             If HasNext Then Add(Link("/results.aspx?q=" & Q & Amp & "first=" & (NextOffset + 1), "Next"))
             Add(Link("http://privacy.microsoft.com/", "Privacy") & " | " & Link("/legal.aspx", "Legal") & " | " & Link("http://help.live.com/", "Help"))
         End Sub
 
-        ' Title links of class large; the snippet follows the title line.
+        ' Title links of class large; the snippet follows the title line. Ads follow: links through
+        ' /c.php holding title and snippet.
         Private Sub LycosPage()
             Add(Link("http://www.lycos.com/", "Lycos"), "Web Results for " & Shown)
             If colPage.Count = 0 Then Add("No results were found.", "")
             For Each oEntry As CorpusEntry In colPage
                 Add("<A class=large href=""" & oEntry.URL & """>" & HtmlText(oEntry.Title) & "</A>", HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL), "")
             Next
+            For Each oAd As CorpusEntry In colAds
+                Add(AdLink("", "/c.php?u=" & Uri.EscapeDataString(oAd.URL), HtmlText(oAd.Title), HtmlText(oAd.Description)))
+            Next
             If HasNext Then Add(Link("?query=" & Q & Amp & "page2=" & PageNumber, "Next &gt;"))
             Add("Lycos search")
         End Sub
 
-        ' After " Search Results ": numbered title, snippet, address with " [engine]".
+        ' After " Search Results ": numbered title, snippet, address with " [engine]". Ads follow the
+        ' last address line with no blank between: "Sponsored Links", then per ad "address title -
+        ' snippet" and the address, then a blank.
         Private Sub MammaPage()
             Add(Link("http://www.mamma.com/", "Mamma"), "Web Search Results for " & Shown)
             If colPage.Count = 0 Then Add("No results were found.", "")
@@ -589,12 +649,20 @@ Module ResultPages
                 iRank += 1
                 Add(iRank & ". " & Link(oEntry.URL, HtmlText(oEntry.Title)), HtmlText(oEntry.Description), HtmlText(oEntry.ShownURL) & " [" & Engine(oEntry) & "]", "")
             Next
+            If colAds.Count > 0 Then
+                colLines(colLines.Count - 1) = "Sponsored Links"
+                For Each oAd As CorpusEntry In colAds
+                    Add(HtmlText(oAd.ShownURL) & " " & HtmlText(oAd.Title) & " - " & HtmlText(oAd.Description), HtmlText(oAd.ShownURL))
+                Next
+                Add("")
+            End If
             If HasNext Then Add(Link("http://www.mamma.com/Mamma?query=" & Q & Amp & "start=" & NextOffset & SizeArg("rpp"), "Next"))
             Add("Mamma meta search")
         End Sub
 
         ' After "Search Results ": numbered title, snippet, address with " [Found on engine]";
-        ' the "Result Page:" line ends the list.
+        ' the "Result Page:" line ends the list. Ads follow, numbered on, with "Sponsored by:" before
+        ' the address.
         Private Sub MetaCrawlerPage()
             Add(Link("http://www.metacrawler.com/", "MetaCrawler"), "Search Results for " & Shown)
             If colPage.Count = 0 Then Add("No results were found.", "")
@@ -604,12 +672,20 @@ Module ResultPages
                 Add(iRank & ". " & Link(oEntry.URL, HtmlText(oEntry.Title)), HtmlText(oEntry.Description), _
                     HtmlText(oEntry.ShownURL) & " [Found on " & Engine(oEntry) & "]", "")
             Next
+            For Each oAd As CorpusEntry In colAds
+                iRank += 1
+                Add(iRank & ". " & Link(oAd.URL, HtmlText(oAd.Title)), HtmlText(oAd.Description), "Sponsored by: " & HtmlText(oAd.ShownURL), "")
+            Next
             Add("Result Page: " & PageNumber & IIf(HasNext, " " & Link("http://www.metacrawler.com/metacrawler/ws/results/web/" & Q & "/" & (NextOffset + 1) & "/", "Next &gt;"), ""))
         End Sub
 
-        ' Title links through /click?u=; snippet and address (" - [ Found on ... ]") follow.
+        ' Title links through /click?u=; snippet and address (" - [ Found on ... ]") follow. Ads come
+        ' first: links holding a paragraph of class url with title and snippet.
         Private Sub SearchPage()
             Add(Link("http://www.search.com/", "Search.com"), "Web Search Results")
+            For Each oAd As CorpusEntry In colAds
+                Add(AdLink("", oAd.URL, "<P class=url>" & HtmlText(oAd.Title), HtmlText(oAd.Description) & "</P>"))
+            Next
             If colPage.Count = 0 Then Add("No results were found for " & Shown & ".", "")
             For Each oEntry As CorpusEntry In colPage
                 Add(Link("/click?u=" & Uri.EscapeDataString(oEntry.URL), HtmlText(oEntry.Title)), HtmlText(oEntry.Description), _
@@ -619,9 +695,17 @@ Module ResultPages
             Add("About Search.com | Help", "Privacy Policy")
         End Sub
 
-        ' After "Web Search Results: ": a number line ("1."), title, snippet, "URL:" line.
+        ' After "Web Search Results: ": a number line ("1."), title, snippet, "URL:" line. Ads come
+        ' before, after "Priority Submissions: ", seven lines each: number, title, blank, snippet,
+        ' "URL:" line, two blanks.
         Private Sub WalHelloPage()
-            Add(Link("http://www.walhello.info/", "Walhello"), "Web Search Results: " & Shown)
+            Add(Link("http://www.walhello.info/", "Walhello"))
+            If colAds.Count > 0 Then Add("Priority Submissions: " & Shown)
+            For iAd As Integer = 0 To colAds.Count - 1
+                Add((iAd + 1) & ".", Link(colAds(iAd).URL, HtmlText(colAds(iAd).Title)), "", HtmlText(colAds(iAd).Description), _
+                    "URL: " & HtmlText(colAds(iAd).ShownURL), "", "")
+            Next
+            Add("Web Search Results: " & Shown)
             If colPage.Count = 0 Then Add("No results were found.", "")
             Dim iRank As Integer = oQuery.Offset
             For Each oEntry As CorpusEntry In colPage

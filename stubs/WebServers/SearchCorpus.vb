@@ -1,6 +1,7 @@
 ' Stands in for the search providers' web servers, which are not reachable here: the index they
 ' search. corpus.txt beside the exe holds the pages (title, URL and description, one entry per
-' block of three lines); a query ranks them by the count of its words they hold.
+' block of three lines); a query ranks them by the count of its words they hold. ads.txt holds the
+' sponsored entries the providers show beside their results, in the same blocks, ranked the same way.
 
 Module SearchCorpus
 
@@ -51,6 +52,7 @@ Module SearchCorpus
     End Class
 
     Private colEntries As New List(Of CorpusEntry)
+    Private colAds As New List(Of CorpusEntry)
 
     ' Words too common to rank a page by.
     Private ReadOnly sStopWords As String() = {"a", "an", "and", "are", "as", "at", "be", "by", "for", "from", "how", "in", _
@@ -61,10 +63,11 @@ Module SearchCorpus
 
     ''' <summary>
     ''' Reads the corpus: blocks of title, URL and description lines, separated by blank lines.
-    ''' Lines starting with # are comments.
+    ''' Lines starting with # are comments. With Ads set they are the sponsored entries.
     ''' </summary>
-    Public Sub LoadCorpus(ByVal FileName As String)
+    Public Sub LoadCorpus(ByVal FileName As String, Optional ByVal Ads As Boolean = False)
         Dim colLines As New List(Of String)
+        Dim colTarget As List(Of CorpusEntry) = IIf(Ads, colAds, colEntries)
         Try
             For Each sLine As String In File.ReadAllLines(FileName)
                 If Left(Trim(sLine), 1) <> "#" Then colLines.Add(Trim(sLine))
@@ -76,7 +79,7 @@ Module SearchCorpus
                 If sLine = "" Then
                     If colBlock.Count >= 3 Then
                         Dim oEntry As New CorpusEntry
-                        oEntry.Index = colEntries.Count
+                        oEntry.Index = colTarget.Count
                         oEntry.Title = colBlock(0)
                         oEntry.URL = colBlock(1)
                         oEntry.Description = colBlock(2)
@@ -85,7 +88,7 @@ Module SearchCorpus
                         For Each sWord As String In TextWords(oEntry.ShownURL)
                             If Array.IndexOf(sAddressWords, sWord) < 0 Then oEntry.Words.Add(sWord)
                         Next
-                        colEntries.Add(oEntry)
+                        colTarget.Add(oEntry)
                     End If
                     colBlock.Clear()
                 Else
@@ -184,12 +187,14 @@ Module SearchCorpus
     ''' The pages holding at least one query word and no excluded word, on the asked site if one
     ''' is named, ranked by how many of their words match. Pages of equal count come in an order
     ''' of the provider's own: the corpus is rotated by a number taken from the provider's name.
+    ''' With Ads set the sponsored entries are ranked instead.
     ''' </summary>
-    Public Function RankedEntries(ByVal Query As SearchQuery, ByVal Provider As String) As List(Of CorpusEntry)
+    Public Function RankedEntries(ByVal Query As SearchQuery, ByVal Provider As String, Optional ByVal Ads As Boolean = False) As List(Of CorpusEntry)
         Dim colHits As New List(Of CorpusEntry)
         Dim dicScores As New Dictionary(Of CorpusEntry, Integer)
+        Dim colSource As List(Of CorpusEntry) = IIf(Ads, colAds, colEntries)
         Try
-            For Each oEntry As CorpusEntry In colEntries
+            For Each oEntry As CorpusEntry In colSource
                 Dim iScore As Integer = 0
                 Dim bExcluded As Boolean = False
                 For Each sPageWord As String In oEntry.Words
@@ -211,7 +216,7 @@ Module SearchCorpus
                 End If
             Next
 
-            Dim iCount As Integer = Math.Max(1, colEntries.Count)
+            Dim iCount As Integer = Math.Max(1, colSource.Count)
             Dim iTurn As Integer = 0
             For Each chLetter As Char In Provider
                 iTurn += AscW(chLetter) * 7

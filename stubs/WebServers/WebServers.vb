@@ -59,6 +59,7 @@ Module ProxyServer
             If Right(sDataPath, 1) <> Path.DirectorySeparatorChar Then sDataPath &= Path.DirectorySeparatorChar
 
             LoadCorpus(sDataPath & "corpus.txt")
+            LoadCorpus(sDataPath & "ads.txt", True)
             LoadFlaggedDomains(sDataPath & "flagged.txt")
 
             tlListener = New TcpListener(IPAddress.Loopback, iPort)

@@ -5,6 +5,10 @@ Public Class ParseLibTests
     Private Const Query As String = "guide"
     Private Const Matching As Integer = 11
 
+    ' The providers whose parsers read sponsored links (Yahoo's second layout never reaches its ads).
+    Private Shared ReadOnly Sponsoring As String() = {"AltaVista", "AOL", "Ask", "Clusty", "EntireWeb", "Google", "ixQuick", "LiveSearch",
+                                                      "Lycos", "Mamma", "MetaCrawler", "Netscape", "Search", "WalHello"}
+
     ' The 21 providers of MetaProviders.XML.
     Public Shared ReadOnly Property Providers As IEnumerable(Of Object())
         Get
@@ -25,14 +29,17 @@ Public Class ParseLibTests
 
         Dim colFirst As List(Of ParseLib.ParsedLink) = ParsePage(pLib, sParser, LoadPage(StartURL(drProvider, Query)), iSize, sNextURL)
         AssertCorpusResults(colFirst, Query)
-        Assert.Equal(CInt(iSize), colFirst.Count)
+        Assert.Equal(CInt(iSize), colFirst.Where(Function(plResult) Not plResult.Ad).Count())
         Assert.NotNull(sNextURL)
 
         Dim colLast As List(Of ParseLib.ParsedLink) = ParsePage(pLib, sParser, LoadPage(sNextURL), iSize, sNextURL)
         AssertCorpusResults(colLast, Query)
-        Assert.Equal(Matching - iSize, colLast.Count)
-        Assert.DoesNotContain(colLast(0).Title, colFirst.Select(Function(plResult) plResult.Title))
+        Assert.Equal(Matching - iSize, colLast.Where(Function(plResult) Not plResult.Ad).Count())
+        Assert.DoesNotContain(colLast.First(Function(plResult) Not plResult.Ad).Title, colFirst.Select(Function(plResult) plResult.Title))
         Assert.Null(sNextURL)
+
+        ' The ads beside the results, read by the parsers that read sponsored links.
+        Assert.Equal(Sponsoring.Contains(Name), colFirst.Concat(colLast).Any(Function(plResult) plResult.Ad))
     End Sub
 
     ' Its other layout: every result its own title and description, not the next one's.

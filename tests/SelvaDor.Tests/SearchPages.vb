@@ -139,11 +139,17 @@ Friend Module SearchPages
     End Function
 
     ' Each result is a corpus page holding the Wanted word, with the corpus' title, address (as
-    ' GroomURL gives it) and description (Ezilon's holds the whole result line).
+    ' GroomURL gives it) and description (Ezilon's holds the whole result line); each sponsored one
+    ' an ads.txt entry holding it.
     Friend Sub AssertCorpusResults(ByVal Results As List(Of ParseLib.ParsedLink), ByVal Wanted As String)
         Dim dicCorpus As Dictionary(Of String, String()) = Corpus()
+        Dim dicAds As Dictionary(Of String, String()) = Corpus("ads.txt")
         For Each plResult As ParseLib.ParsedLink In Results
-            Assert.False(plResult.Ad)
+            If plResult.Ad Then
+                Assert.True(dicAds.ContainsKey(plResult.Title), "not an ads.txt title: " & plResult.Title)
+                Assert.Contains(Wanted, LCase(plResult.Title & " " & String.Join(" ", dicAds(plResult.Title))))
+                Continue For
+            End If
             Assert.True(dicCorpus.ContainsKey(plResult.Title), "not a corpus title: " & plResult.Title)
             Dim sEntry() As String = dicCorpus(plResult.Title)
             Assert.Equal(Mid(sEntry(0), 8).TrimEnd("/"c), plResult.DislpayURL)
@@ -153,12 +159,13 @@ Friend Module SearchPages
     End Sub
 
     ''' <summary>
-    ''' The stand-in's corpus (corpus.txt beside WebServers.exe): title → (address, description).
+    ''' The stand-in's corpus (corpus.txt beside WebServers.exe, or its ads.txt): title → (address,
+    ''' description).
     ''' </summary>
-    Friend Function Corpus() As Dictionary(Of String, String())
+    Friend Function Corpus(Optional ByVal FileName As String = "corpus.txt") As Dictionary(Of String, String())
         Dim dicEntries As New Dictionary(Of String, String())
         Dim colLines As New List(Of String)
-        For Each sLine As String In File.ReadAllLines(Path.Combine(TestFolder(), "corpus.txt"))
+        For Each sLine As String In File.ReadAllLines(Path.Combine(TestFolder(), FileName))
             If Not sLine.StartsWith("#") AndAlso Trim(sLine) <> "" Then colLines.Add(Trim(sLine))
         Next
         For i As Integer = 0 To colLines.Count - 3 Step 3
