@@ -258,8 +258,7 @@ Module ResultPages
 
             Dim oPage As New ResultPageBuilder(Provider, oQuery, colPage, colHits.Count, colAds)
             Return New WebReply(oPage.Html(), Provider & " page: results " & oPage.FirstNumber & "-" & oPage.LastNumber & _
-                                " of " & colHits.Count & " for """ & oQuery.Text & """" & IIf(oPage.HasNext, ", next page linked", "") & _
-                                IIf(colAds.Count > 0, ", " & colAds.Count & " ads", ""))
+                                " of " & colHits.Count & " for """ & oQuery.Text & """" & IIf(oPage.HasNext, ", next page linked", ""))
         Catch ex As Exception
             LogError(ex, oRequest.URL)
         End Try
