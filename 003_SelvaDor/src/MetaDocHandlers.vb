@@ -683,6 +683,8 @@ Module MetaDocHandlers
                         frmMiniFind.lblSearching.Refresh()
                     End If
                 End If
+                ' A script moves its providers from PendingGroup into ActiveGroup one per tick, so its
+                ' search is done only when none is left pending
                 If ActiveGroup.Completed = ActiveGroup.Providers.Count And PendingGroup.Providers.Count = 0 Then
                     If SearchModeMini = SearchModes.SM_HYBRID Then
                         frmSearchHybrid.tmrTimeOut.Stop()
