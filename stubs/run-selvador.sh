@@ -11,4 +11,6 @@ server=$!
 trap 'kill $server 2>/dev/null' EXIT
 export http_proxy=http://127.0.0.1:$port no_proxy=localhost,127.0.0.1
 export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all
+# Mono 6.8 crashes in Xutf8LookupString on the first key typed when an input method is used.
+export MONO_WINFORMS_XIM_STYLE=disabled
 cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
