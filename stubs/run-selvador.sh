@@ -14,4 +14,6 @@ export http_proxy=http://127.0.0.1:$port no_proxy=localhost,127.0.0.1
 export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all
 # Links and mailto go through Process.Start to xdg-open, which hands them to $BROWSER: the browser stand-in.
 export BROWSER="mono $root/stubs/Browser/bin/Debug/net48/Browser.exe"
+# Mono 6.8 crashes in Xutf8LookupString on the first key typed when an input method is used.
+export MONO_WINFORMS_XIM_STYLE=disabled
 cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"

@@ -42,9 +42,8 @@ Partial Public Class frmSelvaDor
     Private Sub AddRTFText(ByVal Text As String, ByVal Font As Font, ByVal Color As Color, ByVal RTFTarget As RichTextBox)
         Try
             With RTFTarget
-                ' Font and color are set before appending so that the new text picks them up.
-                ' Line ends go in as one character, as rtfResults gets them from the Rtf, so
-                ' both boxes keep the same character positions (Mono keeps a CrLf as two).
+                ' Font and color are set before appending so that the new text picks them up. Line
+                ' breaks go in as one character, as rtfResults holds them after its Rtf is set.
                 .SelectionFont = Font
                 .SelectionColor = Color
                 .AppendText(Replace(Text, vbCrLf, vbLf))
