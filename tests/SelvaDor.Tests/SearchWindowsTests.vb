@@ -1,0 +1,163 @@
+''' <summary>
+''' The search windows' other jobs: a finished search entering the history and coming back from
+''' it, a saved search opened again, results exported, a twin combo's entry removed, a search
+''' stopped between pages.
+''' </summary>
+Public Class SearchWindowsTests
+
+    ' A program folder for the cache and result pages, as Globals.Init sets one up.
+    Private Function NewProgramFolder(ByVal Name As String) As String
+        Dim sFolder As String = NewFolder(Name)
+        Globals.sAppPath = sFolder & Path.DirectorySeparatorChar
+        Globals.sCachePath = Globals.sAppPath
+        Globals.sWebPagesPath = Globals.sAppPath
+        Globals.ResultLimitTotal = 1000
+        Return sFolder
+    End Function
+
+    ' A meta search entry of the target with each provider's links (title, URL) added as its
+    ' parser would add them, first link ranked highest.
+    Private Sub AddResults(ByVal Entry As SearchCacheEntry, ByVal Provider As String, ByVal ParamArray Links() As String)
+        Data.MakeDataViews(Entry.MetaResults)
+        Dim prvFinder As New Provider(Provider, "", True, False, "http://www." & LCase(Provider) & ".com/")
+        For i As Integer = 0 To UBound(Links) Step 2
+            Data.AddLink(Entry.MetaResults, prvFinder, Links(i), "About " & Links(i), Links(i + 1), CShort(10000 - i))
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub FinishedMiniSearchEntersTheHistoryAndIsRestoredFromIt()
+        Dim sFolder As String = NewProgramFolder("history")
+        Dim frmMain As frmSelvaDor = Global.SelvaDor.My.MyProject.Forms.frmSelvaDor
+        Globals.FormMode = Globals.FormModes.FM_MINI
+        Globals.SearchModeMini = Globals.SearchModes.SM_SIMPLE
+        Globals.ResultsDest = Globals.BrowserTypes.BT_NONE
+        Globals.PendingGroup.Providers.Clear()
+        Globals.ActiveGroup.Providers.Clear()
+        Globals.ActiveGroup.Completed = 0
+
+        ' The toolbar's search of "chess" by one provider, whose last page has come in.
+        Globals.CurrentSearchEntry.Init(True, "Quick Search", "chess")
+        AddResults(Globals.CurrentSearchEntry, "Google", "Chess Strategy for Beginners", "www.chessclub.org")
+        Globals.ActiveGroup.Providers.Add(New ProviderGroupEntry("Google"), "Google")
+        MetaDocHandlers.WrapUpDoc(New Provider("Google", "", True, False, "http://www.google.com/"))
+
+        Dim sName As String = Globals.CurrentSearchEntry.ToString()
+        Assert.Contains(sName, frmMain.tscSearches.Items.Cast(Of Object)().Select(Function(oItem) CStr(oItem)))
+        Assert.True(File.Exists(Path.Combine(sFolder, sName & ".xml")))
+
+        ' The next start lists the cache by name, and choosing the entry brings its search back.
+        Data.RestoreCacheList(False)
+        Assert.Equal({sName}, frmMain.tscSearches.Items.Cast(Of Object)().Select(Function(oItem) CStr(oItem)).ToArray())
+        Dim seRestored As New SearchCacheEntry
+        Data.ReadSearchEntry(Path.Combine(sFolder, sName & ".xml"), seRestored)
+        Assert.Equal("chess", seRestored.Target)
+        Assert.Equal("Quick Search", seRestored.ProviderGroup)
+        Assert.Equal("www.chessclub.org", CStr(seRestored.MetaResults.Tables("Links").Rows(0)("URL")))
+    End Sub
+
+    <Fact>
+    Public Sub SavedSearchOpensWithItsOwnResults()
+        Dim sFolder As String = NewProgramFolder("saved")
+        Dim sFile As String = Path.Combine(sFolder, "Travel.xml")
+
+        ' A search is saved while another one is showing.
+        Dim seSaved As New SearchCacheEntry
+        seSaved.Init(True, "Quick Search", "guide")
+        AddResults(seSaved, "Yahoo", "Travel Guide to Paris", "www.parisvisitor.com")
+        Globals.CurrentSearchEntry.Init(True, "Quick Search", "chess")
+        AddResults(Globals.CurrentSearchEntry, "Google", "Chess Strategy for Beginners", "www.chessclub.org")
+        Data.SaveSearchCacheEntry(seSaved, sFile, True)
+
+        Dim seOpened As New SearchCacheEntry
+        Data.ReadSearchEntry(sFile, seOpened)
+        Assert.Equal("guide", seOpened.Target)
+        Assert.Equal({"www.parisvisitor.com"}, seOpened.MetaResults.Tables("Links").Rows.Cast(Of DataRow)().Select(Function(drLink) CStr(drLink("URL"))).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ResultsExportAsCsvTextAndXmlInRankOrderOrByProvider()
+        Dim sFolder As String = NewProgramFolder("export")
+        Globals.CurrentSearchEntry.Init(True, "Quick Search", "guide")
+        AddResults(Globals.CurrentSearchEntry, "Google", "Travel Guide to Paris", "www.parisvisitor.com", "Coffee Brewing Guide", "www.coffeeguide.com")
+        AddResults(Globals.CurrentSearchEntry, "Yahoo", "Coffee Brewing Guide", "www.coffeeguide.com")
+        Dim sSearch As String = Globals.CurrentSearchEntry.ToString()
+
+        ' All providers: the page both found ranks first.
+        Dim sCsv As String = Path.Combine(sFolder, "all.csv")
+        Globals.ExportResultssCSV(Globals.ResultViews.RV_TEXT, sCsv, Globals.sAllProviders, True, False)
+        Assert.Equal({"""Title"",""Description"",""URL""",
+                      """Coffee Brewing Guide"",""About Coffee Brewing Guide"",""www.coffeeguide.com""",
+                      """Travel Guide to Paris"",""About Travel Guide to Paris"",""www.parisvisitor.com"""},
+                     File.ReadAllLines(sCsv).Where(Function(sLine) sLine <> "").ToArray())
+
+        ' One provider as text, under a header naming the search and the provider.
+        Dim sText As String = Path.Combine(sFolder, "yahoo.txt")
+        Globals.ExportResultsText(Globals.ResultViews.RV_TEXT, sText, "Yahoo", sSearch, "guide", True, False)
+        Dim sWritten As String = File.ReadAllText(sText)
+        Assert.Contains(sSearch, sWritten)
+        Assert.Contains("Provider: Yahoo", sWritten)
+        Assert.Contains("www.coffeeguide.com", sWritten)
+        Assert.DoesNotContain("www.parisvisitor.com", sWritten)
+
+        Dim sXml As String = Path.Combine(sFolder, "all.xml")
+        Globals.ExportResultsXML(Globals.ResultViews.RV_TEXT, sXml, Globals.sAllProviders, sSearch, "guide", True)
+        Dim xdResults As Xml.Linq.XDocument = Xml.Linq.XDocument.Load(sXml)
+        Assert.Equal("guide", xdResults.Root.Element("Target").Value)
+        Assert.Equal({"www.coffeeguide.com", "www.parisvisitor.com"}, xdResults.Root.Elements("Result").Select(Function(xeResult) xeResult.Element("URL").Value).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub RemovingTheLastTargetRemovesItFromBothWindows()
+        Dim frmMain As frmSelvaDor = Global.SelvaDor.My.MyProject.Forms.frmSelvaDor
+        Dim frmMini As frmMiniFind = Global.SelvaDor.My.MyProject.Forms.frmMiniFind
+        Globals.SearchModeMain = Globals.SearchModes.SM_SIMPLE
+        For Each cboTargets As ComboBox In {frmMain.cboSearchFor, frmMini.cboSearchFor}
+            cboTargets.Items.Clear()
+            cboTargets.Items.AddRange({"chess", "guide", "python"})
+        Next
+        frmMain.cboSearchFor.SelectedIndex = 2
+
+        ' Search Target's menu › Remove Target in the full window.
+        GetType(frmSelvaDor).GetMethod("tsmRemoveTarget_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {frmMain.tsmRemoveTarget, EventArgs.Empty})
+
+        Assert.Equal({"chess", "guide"}, frmMain.cboSearchFor.Items.Cast(Of Object)().Select(Function(oItem) CStr(oItem)).ToArray())
+        Assert.Equal({"chess", "guide"}, frmMini.cboSearchFor.Items.Cast(Of Object)().Select(Function(oItem) CStr(oItem)).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub StoppingASearchStopsTheNextPageWaitAndFreesTheBrowsers()
+        Dim frmMain As frmSelvaDor = Global.SelvaDor.My.MyProject.Forms.frmSelvaDor
+        Dim frmMini As frmMiniFind = Global.SelvaDor.My.MyProject.Forms.frmMiniFind
+        NewProgramFolder("stop")
+        ' A provider that pages, as Ask does, under a name of its own.
+        Dim prvAsk As New Provider("Slow Ask", "", True, False, "Ask", "http://www.ask.com/web?q=", "", 1, 10, 1, 100, "+", "10", "")
+        Globals.SearchModeMain = Globals.SearchModes.SM_SIMPLE
+        Globals.SearchModeMini = Globals.SearchModes.SM_SIMPLE
+        Globals.BaseProviders.Add(prvAsk, prvAsk.Name)
+        Dim beBusy As New BrowserEntry
+        beBusy.Browser = New WebBrowser()
+        Globals.BrowserPool.Add(beBusy)
+        Try
+            For Each frmSearch As Form In {CType(frmMain, Form), frmMini}
+                ' The provider's first page is in and its next page is waiting on its timer.
+                Globals.ActiveGroup.Providers.Clear()
+                Globals.ActiveGroup.Providers.Add(New ProviderGroupEntry(prvAsk.Name), prvAsk.Name)
+                GetType(frmSelvaDor).GetField("CurrentGroupMain", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmMain, New ProviderGroup("Quick Search"))
+                prvAsk.NextPageTimer.Interval = 60000
+                prvAsk.NextPageTimer.Start()
+                beBusy.Available = False
+
+                frmSearch.GetType().GetMethod("StopSearch", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmSearch, Nothing)
+
+                Assert.False(prvAsk.NextPageTimer.Enabled, frmSearch.Name & " left the next-page timer running")
+                Assert.True(beBusy.Available, frmSearch.Name & " left its browser busy")
+            Next
+        Finally
+            Globals.BaseProviders.Remove(prvAsk.Name)
+            Globals.BrowserPool.Remove(Globals.BrowserPool.Count)
+            Globals.ActiveGroup.Providers.Clear()
+        End Try
+    End Sub
+
+End Class
