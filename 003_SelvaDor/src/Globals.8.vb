@@ -362,11 +362,9 @@ Partial Public Module Globals
 
     Try
       WebColor = Hex(CurrentColor.ToArgb())
-      ' This strips alpha: FF336699 gives "336699". Results of 6 digits or fewer come back
-      ' unpadded, so ARGB 00000ABC gives "ABC".
-      If Len(WebColor) > 6 Then
-        Return Right(WebColor, 6)
-      End If
+      ' This strips alpha and pads to six digits: FF336699 gives "336699", FF000080 gives
+      ' "000080" and ARGB 00000ABC gives "000ABC".
+      Return Right("00000" & WebColor, 6)
     Catch ex As Exception
       LogError(ex, Nothing, Nothing)
     End Try

@@ -808,7 +808,10 @@ Public Class frmColorFont
     End Sub
     '
     Public Sub ShowStdColors(Optional ByVal PreserveIndex As Boolean = False)
+        Dim bWasUpdating As Boolean = bUpdatingControls
         Try
+            ' Refilling reselects an entry, which must not give the chosen element a colour.
+            bUpdatingControls = True
             Dim Idx As Int16 = 0
             If PreserveIndex Then Idx = lstStdColors.SelectedIndex
             Dim ci As ColorItem
@@ -838,6 +841,7 @@ Public Class frmColorFont
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
+        bUpdatingControls = bWasUpdating
     End Sub
     '
     Public Sub ShowWebColors(Optional ByVal PreserveIndex As Boolean = False)
@@ -1153,7 +1157,7 @@ Public Class frmColorFont
         Try
             If Not CurrentFont Is Nothing Then
                 ' The old working font is disposed before replacement. This is why the installed
-                ' and original result fonts are always separate clones and never this object.
+                ' and original fonts are always separate clones and never this object.
                 CurrentFont.Dispose()
                 CurrentFont = Nothing
             End If
@@ -1223,8 +1227,8 @@ Public Class frmColorFont
     '
     Private Sub GetCurrentValues()
         Try
-            ' The result fonts are cloned so that editing them here leaves the program-wide fonts
-            ' alone until InstallCurrentValues.
+            ' The fonts are cloned so that editing them here leaves the program-wide fonts alone
+            ' until InstallCurrentValues.
             tTitleFont = CType(TitleFont.Clone, Font)
             tDescFont = CType(DescFont.Clone, Font)
             tURLFont = CType(URLFont.Clone, Font)
@@ -1234,10 +1238,10 @@ Public Class frmColorFont
             tURLColor = URLColor
             tSourceColor = SourceColor
             tBackgroundColor = BackgroundColor
-            tGroupHeadFont = GroupHeadFont
-            tGroupTreeFont = GroupTreeFont
-            tSearchLabelFont = SearchLabelFont
-            tSearchCboFont = SearchCboFont
+            tGroupHeadFont = CType(GroupHeadFont.Clone, Font)
+            tGroupTreeFont = CType(GroupTreeFont.Clone, Font)
+            tSearchLabelFont = CType(SearchLabelFont.Clone, Font)
+            tSearchCboFont = CType(SearchCboFont.Clone, Font)
             tGroupHeadFore = GroupHeadFore
             tGroupHeadBack = GroupHeadBack
             tGroupTreeFore = GroupTreeFore
@@ -1264,10 +1268,10 @@ Public Class frmColorFont
             oURLColor = URLColor
             oSourceColor = SourceColor
             oBackgroundColor = BackgroundColor
-            oGroupHeadFont = GroupHeadFont
-            oGroupTreeFont = GroupTreeFont
-            oSearchLabelFont = SearchLabelFont
-            oSearchCboFont = SearchCboFont
+            oGroupHeadFont = CType(GroupHeadFont.Clone, Font)
+            oGroupTreeFont = CType(GroupTreeFont.Clone, Font)
+            oSearchLabelFont = CType(SearchLabelFont.Clone, Font)
+            oSearchCboFont = CType(SearchCboFont.Clone, Font)
             oGroupHeadFore = GroupHeadFore
             oGroupHeadBack = GroupHeadBack
             oGroupTreeFore = GroupTreeFore
@@ -1283,8 +1287,8 @@ Public Class frmColorFont
     '
     Private Sub InstallCurrentValues()
         Try
-            ' The result fonts are cloned on the way out because RemakeFont disposes the working
-            ' font on the next edit. Sharing the object would dispose the font the main window is
+            ' The fonts are cloned on the way out because RemakeFont disposes the working font on
+            ' the next edit. Sharing the object would dispose the font the main window is
             ' using.
             TitleFont = CType(tTitleFont.Clone, Font)
             DescFont = CType(tDescFont.Clone, Font)
@@ -1295,10 +1299,10 @@ Public Class frmColorFont
             URLColor = tURLColor
             SourceColor = tSourceColor
             BackgroundColor = tBackgroundColor
-            GroupHeadFont = tGroupHeadFont
-            GroupTreeFont = tGroupTreeFont
-            SearchLabelFont = tSearchLabelFont
-            SearchCboFont = tSearchCboFont
+            GroupHeadFont = CType(tGroupHeadFont.Clone, Font)
+            GroupTreeFont = CType(tGroupTreeFont.Clone, Font)
+            SearchLabelFont = CType(tSearchLabelFont.Clone, Font)
+            SearchCboFont = CType(tSearchCboFont.Clone, Font)
             '
             GroupHeadFore = tGroupHeadFore
             GroupHeadBack = tGroupHeadBack
@@ -1327,10 +1331,10 @@ Public Class frmColorFont
             tURLColor = oURLColor
             tSourceColor = oSourceColor
             tBackgroundColor = oBackgroundColor
-            tGroupHeadFont = oGroupHeadFont
-            tGroupTreeFont = oGroupTreeFont
-            tSearchLabelFont = oSearchLabelFont
-            tSearchCboFont = oSearchCboFont
+            tGroupHeadFont = CType(oGroupHeadFont.Clone, Font)
+            tGroupTreeFont = CType(oGroupTreeFont.Clone, Font)
+            tSearchLabelFont = CType(oSearchLabelFont.Clone, Font)
+            tSearchCboFont = CType(oSearchCboFont.Clone, Font)
             tGroupHeadFore = oGroupHeadFore
             tGroupHeadBack = oGroupHeadBack
             tGroupTreeFore = oGroupTreeFore

@@ -246,7 +246,10 @@ Partial Public Class frmColorFontWeb
         Dim clr As Color
         Dim Known As KnownColor
         Dim ItmColor As ColorItem
+        Dim bWasUpdating As Boolean = bUpdatingControls
         Try
+            ' Refilling reselects an entry, which must not give the chosen element a colour.
+            bUpdatingControls = True
             ' SelectedIndex is -1 when nothing is selected, hence the check below. The saved index
             ' is reused on the rebuilt list as a plain position, so it relies on the same order
             ' and at least as many items.
@@ -275,6 +278,7 @@ Partial Public Class frmColorFontWeb
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
+        bUpdatingControls = bWasUpdating
     End Sub
 
     Public Sub ShowWebColors(Optional ByVal PreserveIndex As Boolean = False)
@@ -500,9 +504,9 @@ Partial Public Class frmColorFontWeb
         Dim ndx As Short
         Try
             For ndx = 0 To CShort(cboFontWeight.Items.Count - 1)
-                ' Weights must match an item's text exactly, for example "normal" or "bold". Any
+                ' Weights match an item's text in any case, so a stored "bold" shows as "Bold". Any
                 ' other value leaves the selection unchanged.
-                If cboFontWeight.Items(ndx).ToString() = FontWeight Then
+                If StrComp(cboFontWeight.Items(ndx).ToString(), FontWeight, CompareMethod.Text) = 0 Then
                     cboFontWeight.SelectedIndex = ndx
                     Exit For
                 End If

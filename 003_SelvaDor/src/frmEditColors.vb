@@ -375,12 +375,17 @@ Public Class frmEditColors
 
                     SaveColors()
                     ShowColors(True)
+                    frmColorFont.ShowStdColors(True)
+                    frmColorFontWeb.ShowStdColors(True)
                 End If
             Else
                 ' Custom is True so that Init can later find this entry by name.
                 CustomColors.Add(New ColorItem(txtColorName.Text, lblSample.BackColor, True), txtColorName.Text)
                 SaveColors()
                 ShowColors(True)
+                ' The colour windows are hidden, not closed, so their lists are refilled here.
+                frmColorFont.ShowStdColors(True)
+                frmColorFontWeb.ShowStdColors(True)
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -397,6 +402,8 @@ Public Class frmEditColors
                     CustomColors.Remove(itm.Name)
                     SaveColors()
                     ShowColors(True)
+                    frmColorFont.ShowStdColors(True)
+                    frmColorFontWeb.ShowStdColors(True)
 
                 End If
             End If

@@ -444,6 +444,8 @@ Partial Public Class frmMiniFind
 
   Private Sub tsbExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsbExit.Click
 
+    ' The X saves as File > Exit does, unless Fast (no save) Exit on X-Click is set.
+    If Not bFastExit Then SaveOnExit()
     frmStartup.Close()
 
   End Sub

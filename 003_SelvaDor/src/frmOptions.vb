@@ -93,6 +93,11 @@ Public Class frmOptions
     Private Sub btnClearCache_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearCache.Click
         Try
             If MsgBox("Clear entire Results Cache?", MsgBoxStyle.OkCancel, "Confirm Cache Clear") = MsgBoxResult.Ok Then
+                ' The cached searches and the saved web pages go; the empty WebPages folder is made
+                ' again, and the full window's list of cached searches is refilled (now empty).
+                ClearFolder(sCachePath)
+                MkDir(sWebPagesPath)
+                RestoreCacheList(False)
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -317,8 +322,10 @@ Public Class frmOptions
             Else
                 SaveOptions()
                 ' The form is hidden rather than closed, so the same instance is reused.
-                ' ShowOptions fills the controls from the stored settings.
-                Me.Hide()
+                ' ShowOptions fills the controls from the stored settings. Setting the result
+                ' hides it and ends ShowDialog (a plain Hide leaves the main window disabled on
+                ' Mono).
+                Me.DialogResult = DialogResult.OK
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -444,6 +444,9 @@ Partial Public Class frmSelvaDor
 
         Try
 
+            ' The X saves as File > Exit does, unless Fast (no save) Exit on X-Click is set. An
+            ' Exit from a menu has saved already and closes this window through frmStartup.
+            If e.CloseReason = CloseReason.UserClosing And Not bFastExit Then SaveOnExit()
             frmStartup.Close()
 
         Catch ex As Exception
