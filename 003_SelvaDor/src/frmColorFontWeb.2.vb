@@ -331,11 +331,10 @@ Partial Public Class frmColorFontWeb
     Private Sub dlgFiles_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dlgFiles.SelectedIndexChanged
         Dim sFile As String
         Try
-            sFile = dlgFiles.Path
-            ' The slash is added only if missing, so a drive root such as "C:\" does not get a
-            ' doubled separator.
-            If Not Strings.Right(sFile, 1) = "\" Then sFile = sFile & "\"
-            sFile = sFile & dlgFiles.FileName
+            ' Combine adds the system's separator only if missing, so a drive root such as "C:\"
+            ' does not get a doubled one (and the image loader, which takes no "\" on Mono, finds
+            ' the file).
+            sFile = System.IO.Path.Combine(dlgFiles.Path, dlgFiles.FileName)
             ' If the image fails to load, the exception skips the lines below, and the stored
             ' texture path stays unchanged.
             pbTexture.Load(sFile)
