@@ -922,8 +922,8 @@ Public Class frmColorFont
         Try
             ' Draws a drop-down item of a color picker
             Dim ci As ColorItem = CType(lstWebColors.Items(e.Index), ColorItem)
-            ' Web colors need conversion
-            Dim hxcolor As String = Hex(ci.Value.ToArgb)
+            ' Web colors need conversion (the alpha digits, if any, are dropped)
+            Dim hxcolor As String = Strings.Right(Hex(ci.Value.ToArgb), 6)
             Do While Len(hxcolor) < 6
                 hxcolor = "0" + hxcolor
             Loop

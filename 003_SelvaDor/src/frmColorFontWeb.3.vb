@@ -360,10 +360,10 @@ Partial Public Class frmColorFontWeb
         Dim WebColor As Drawing.Color
         Try
             Color = CType(lstWebColors.Items(e.Index), ColorItem)
-            ' Web colours are held as 24-bit RGB with a zero alpha byte, and "FF" is put in front
-            ' so the swatch draws opaque. For example, ToArgb &H0000FF00 gives Hex "FF00", which
-            ' is padded to "00FF00" and then becomes "FF00FF00", opaque green.
-            Value = Hex(Color.Value.ToArgb)
+            ' The colour's 24-bit RGB, any alpha digits dropped, gets "FF" in front so the swatch
+            ' draws opaque. For example, ToArgb &H0000FF00 gives Hex "FF00", which is padded to
+            ' "00FF00" and then becomes "FF00FF00", opaque green; &HFF0000FF gives "0000FF".
+            Value = Strings.Right(Hex(Color.Value.ToArgb), 6)
             While Len(Value) < 6 : Value = "0" & Value : End While
             Value = "FF" & Value
             WebColor = Drawing.Color.FromArgb(Int32.Parse(Value, Globalization.NumberStyles.HexNumber))
@@ -430,9 +430,8 @@ Partial Public Class frmColorFontWeb
             If Not ColorHex Is Nothing Then
                 ColorHex = ColorHex.Replace("#", "")
                 ' Matching below compares the full ARGB value, alpha included. A six-digit string
-                ' parses with a zero alpha byte, so "1589FF" becomes &H001589FF and only equals an
-                ' item whose ToArgb has that same zero alpha.
-                iColorValue = Integer.Parse(ColorHex, Globalization.NumberStyles.HexNumber)
+                ' is read as opaque, so "1589FF" becomes &HFF1589FF, as the listed colours are.
+                iColorValue = IntValue(ColorHex)
                 clr = Color.FromArgb(iColorValue)
                 fStdFound = ShowColorValue(lstStdColors, clr)
                 fWebFound = ShowColorValue(lstWebColors, clr)
