@@ -34,8 +34,10 @@ Public Class frmKickStart
 
         Next
 
-        ' End then quits at once, so the form is never shown.
-        Process.Start(sAppPath & "\SelvaDor.exe")
+        ' End then quits at once, so the form is never shown. The path is joined with the
+        ' system's separator: Mono takes the folder of a "\"-joined path for the parent folder and
+        ' then finds none of SelvaDor's libraries.
+        Process.Start(System.IO.Path.Combine(sAppPath, "SelvaDor.exe"))
         End
     End Sub
 End Class

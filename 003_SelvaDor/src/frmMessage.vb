@@ -13,8 +13,9 @@ Public Class frmMessage
     Private Sub frmMessage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
             ' Only an Application.Exit call is let through; any other close is cancelled and the
-            ' form hidden, so it is never disposed and can be shown again.
-            If e.CloseReason <> CloseReason.ApplicationExitCall Then
+            ' form hidden, so it is never disposed and can be shown again. A dialog's close only
+            ' hides it already, and a Hide instead leaves the window that opened it disabled on Mono.
+            If e.CloseReason <> CloseReason.ApplicationExitCall And Not Me.Modal Then
                 e.Cancel = True
                 Me.Hide()
             End If
@@ -33,7 +34,9 @@ Public Class frmMessage
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            Me.Hide()
+            ' Setting the result hides the dialog and ends ShowDialog; a plain Hide leaves the
+            ' window that opened it disabled on Mono.
+            Me.DialogResult = DialogResult.OK
         Catch ex As Exception
             Globals.LogError(ex, Nothing, Nothing)
         End Try

@@ -265,7 +265,9 @@ Public Class frmUpdate
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            Me.Hide()
+            ' Setting the result hides the dialog and ends ShowDialog; a plain Hide leaves the
+            ' window that opened it disabled on Mono.
+            Me.DialogResult = DialogResult.OK
 
         Catch ex As Exception
             Globals.LogError(ex, Nothing, Nothing)
