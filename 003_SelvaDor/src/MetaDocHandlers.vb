@@ -683,7 +683,9 @@ Module MetaDocHandlers
                         frmMiniFind.lblSearching.Refresh()
                     End If
                 End If
-                If ActiveGroup.Completed = ActiveGroup.Providers.Count Then
+                ' A script moves its providers from PendingGroup into ActiveGroup one per tick, so its
+                ' search is done only when none is left pending
+                If ActiveGroup.Completed = ActiveGroup.Providers.Count And PendingGroup.Providers.Count = 0 Then
                     If SearchModeMini = SearchModes.SM_HYBRID Then
                         frmSearchHybrid.tmrTimeOut.Stop()
                         If bHybridMetaPhase Then
@@ -700,6 +702,7 @@ Module MetaDocHandlers
                         frmMiniFind.pnlProgress.Visible = False
                         frmSearchOMatic.pnlProgress.Visible = False
                         If Not bScriptRunning Then CreateWebResultsPages()
+                        WrapUpSearch()
                     End If
                 End If
             End If

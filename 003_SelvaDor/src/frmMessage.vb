@@ -34,9 +34,8 @@ Public Class frmMessage
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
         Try
-            ' Setting the result hides the dialog and ends ShowDialog; a plain Hide leaves the
-            ' window that opened it disabled on Mono.
             Me.DialogResult = DialogResult.OK
+            Me.Hide()
         Catch ex As Exception
             Globals.LogError(ex, Nothing, Nothing)
         End Try

@@ -322,10 +322,9 @@ Public Class frmOptions
             Else
                 SaveOptions()
                 ' The form is hidden rather than closed, so the same instance is reused.
-                ' ShowOptions fills the controls from the stored settings. Setting the result
-                ' hides it and ends ShowDialog (a plain Hide leaves the main window disabled on
-                ' Mono).
+                ' ShowOptions fills the controls from the stored settings.
                 Me.DialogResult = DialogResult.OK
+                Me.Hide()
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

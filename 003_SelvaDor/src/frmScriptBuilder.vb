@@ -60,7 +60,7 @@ Public Class frmScriptBuilder
             ScriptCommands.Add(New ScriptCommand("ProviderLimit", "ProviderLimit [Limit]", "Sets the number of results to request from each Search Provider."))
             ScriptCommands.Add(New ScriptCommand("Open", "Open (file)", "Opens and runs a saved Search."))
             ScriptCommands.Add(New ScriptCommand("Search", "Search (target)", "Executes a Simple Search using the specified Target; or, if used in a Loop, using the next Loop Target."))
-            ScriptCommands.Add(New ScriptCommand("Advanced", "Advanced (all=|any=|exact=|not=|language=|region=|age=|content=|domain=|location=|format=|links=)", "Executes an Advanced Search using the specified Target; or, if used in a Loop, using the next Loop Target." & vbCrLf & "Ex: Advanced all=beer|not=wine"))
+            ScriptCommands.Add(New ScriptCommand("Advanced", "Advanced (allwords=|anywords=|exactphrase=|notwords=|language=|region=|age=|content=|domain=|location=|format=|linksto=)", "Executes an Advanced Search using the specified Target; or, if used in a Loop, using the next Loop Target." & vbCrLf & "Ex: Advanced allwords=beer|notwords=wine"))
             ScriptCommands.Add(New ScriptCommand("Export", "[Results/Ads] [Header/NoHeader] [Text/CSV/XML] [All/Provider] [file]", "Exports the current Search Results.  If no Search Provider is specified, the blended results are exported."))
             ScriptCommands.Add(New ScriptCommand("Print", "Print [Results/Ads] [Header/NoHeader] [All/Provider]", "Prints the current Search Results.  If no Search Provider is specified, the blended results are printed."))
             ScriptCommands.Add(New ScriptCommand("Rank", "Rank [URL]", "Finds Site Ranks for the specified URL in the current Search Results."))
@@ -143,8 +143,9 @@ Public Class frmScriptBuilder
             lblCommandSyntax.Width = pnlScriptCommands.Width - 332
             pnlInsertCommands.Left = pnlScriptCommands.Width - 78
             lblCommandHelp.Width = pnlScriptCommands.Width - 12
-            pnlScript.Size = New Size(Me.Width - 20, Me.Height - 520)
             pnlScriptCommands.Top = Me.Height - 146
+            ' The script panel ends 4 px above the commands panel, also where the font scaling moved its top
+            pnlScript.Size = New Size(Me.Width - 20, pnlScriptCommands.Top - pnlScript.Top - 4)
             txtScript.Size = New Size(pnlScript.Width - 8, pnlScript.Height - 28)
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -250,6 +251,7 @@ Public Class frmScriptBuilder
     Private Sub tsmExitScriptMonitor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmExitScriptMonitor.Click
         Try
             ' Hide rather than Close keeps the form instance, with its script text and file name.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -375,11 +377,10 @@ Public Class frmScriptBuilder
     End Sub
 
     Private Sub btnInsertTarget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnInsertTarget.Click
-        Dim LineText As String, TargetText As String
+        Dim TargetText As String
 
         Try
             With txtScript
-                LineText = .Lines(.GetLineFromCharIndex(.GetFirstCharIndexOfCurrentLine))
                 ' A Simple target is inserted as it is.
                 If cboTargetTypes.SelectedIndex = 0 Then
                     TargetText = cboTarget.SelectedItem
@@ -402,16 +403,16 @@ Public Class frmScriptBuilder
             ' selection returns "".
             Select Case cboTargetTypes.SelectedIndex
                 Case 1 ' Advanced - All
-                    Return "All"
+                    Return "AllWords"
 
                 Case 2 ' Advanced - Any
-                    Return "Any"
+                    Return "AnyWords"
 
                 Case 3 ' Advanced - Exact
-                    Return "Exact"
+                    Return "ExactPhrase"
 
                 Case 4 ' Advanced - Not
-                    Return "Not"
+                    Return "NotWords"
 
                 Case 5 ' Advanced - Language
                     Return "Language"
@@ -435,7 +436,7 @@ Public Class frmScriptBuilder
                     Return "Format"
 
                 Case 12 ' Advanced - Links
-                    Return "Links"
+                    Return "LinksTo"
             End Select
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -580,11 +581,10 @@ Public Class frmScriptBuilder
                         NewPos = .Text.Length
                     Else
                         Pos = .SelectionStart
-                        Line = .GetLineFromCharIndex(.SelectionStart)
                         ' Col is the index of the first character on the caret's line, so the
                         ' command goes in as a new whole line above the current one, whatever
                         ' column the caret was in.
-                        Col = .GetFirstCharIndexFromLine(Line)
+                        Col = .GetFirstCharIndexOfCurrentLine
                         .Text = .Text.Insert(Col, NewText)
                         NewPos = Col + Len(NewText)
                     End If
@@ -645,6 +645,7 @@ Public Class frmScriptBuilder
     Private Sub btnExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnExit.Click
         Try
             ' Hide rather than Close keeps the form instance, with its script text and file name.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -709,6 +710,7 @@ Public Class frmScriptBuilder
         Dim GroupEntry As ProviderGroup
 
         Try
+            tscGroups.Items.Clear()
             For Each GroupEntry In Groups
                 ' Only groups for which GroupIsMeta returns true are offered.
                 If GroupIsMeta(GroupEntry) Then tscGroups.Items.Add(GroupEntry)
