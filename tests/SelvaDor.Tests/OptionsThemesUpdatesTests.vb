@@ -12,9 +12,24 @@ Public Class OptionsThemesUpdatesTests
         Return sAppPath
     End Function
 
+    ''' <summary>
+    ''' Runs Check with Advanced.xml's version 1.0 known, as LoadAdvancedEntryTables records it,
+    ''' and leaves DataVersions as it found it for the tests that load Advanced.xml themselves.
+    ''' </summary>
+    Private Sub WithAdvancedVersion(ByVal Check As Action)
+        Dim bAdded As Boolean = Not DataVersions.Contains("Advanced")
+        If bAdded Then DataVersions.Add("1.0", "Advanced")
+        Try
+            Check()
+        Finally
+            If bAdded Then DataVersions.Remove("Advanced")
+        End Try
+    End Sub
+
     <Fact>
     Public Sub OptionsOfEveryTabSurviveARestart()
         NewProgramFolder("options")
+        Dim sAccessList As String = AccessList, sAccessPwd As String = AccessPwd
         ResultLimitProvider = 25 : bFastExit = True                 ' General
         FetchTextLimit = 1500 : bMiniTopmost = False                ' Windows
         sUserBrowserName = "OtherBrowser"                           ' External Programs
@@ -34,6 +49,7 @@ Public Class OptionsThemesUpdatesTests
         Assert.Equal(45, TimeOutLimit)
         Assert.Equal("News.Reference", AccessList)
         Assert.Equal("pw", AccessPwd)
+        AccessList = sAccessList : AccessPwd = sAccessPwd
     End Sub
 
     <Fact>
@@ -111,29 +127,34 @@ Public Class OptionsThemesUpdatesTests
             frm.Init()
             Assert.Equal("Bold", frm.cboFontWeight.SelectedItem)
         End Using
+        WebTitleFontWeight = "normal"
     End Sub
 
     <Fact>
     Public Sub UpdateIsNeededOnlyForANewerVersion()
-        If Not DataVersions.Contains("Advanced") Then DataVersions.Add("1.0", "Advanced")
         Dim UpdateNeeded As MethodInfo = GetType(frmUpdate).GetMethod("UpdateNeeded", BindingFlags.NonPublic Or BindingFlags.Instance)
-        Using frm As New frmUpdate
-            Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "1", "2010-03-15", "Advanced.xml")})))
-            Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "0", "2010-02-01", "Advanced.xml")})))
-            Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "0", "9", "2009-12-01", "ParseLib.dll")})))
-            Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "2", "0", "2011-01-01", "ParseLib.dll")})))
-        End Using
+        WithAdvancedVersion(
+            Sub()
+                Using frm As New frmUpdate
+                    Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "1", "2010-03-15", "Advanced.xml")})))
+                    Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "0", "2010-02-01", "Advanced.xml")})))
+                    Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "0", "9", "2009-12-01", "ParseLib.dll")})))
+                    Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "2", "0", "2011-01-01", "ParseLib.dll")})))
+                End Using
+            End Sub)
     End Sub
 
     <Fact>
     Public Sub AboutShowsTheTrialDaysAndTheComponentVersions()
-        If Not DataVersions.Contains("Advanced") Then DataVersions.Add("1.0", "Advanced")
-        Using frm As New abMain
-            frm.Init()
-            Assert.Matches("^Trial mode - \d+ days remaining", frm.TextBoxDescription.Text)
-            Assert.Contains("Parser Library:  1.0", frm.TextBoxDescription.Text)
-            Assert.Contains("Advanced Parameter Metadata:  1.0", frm.TextBoxDescription.Text)
-        End Using
+        WithAdvancedVersion(
+            Sub()
+                Using frm As New abMain
+                    frm.Init()
+                    Assert.Matches("^Trial mode - \d+ days remaining", frm.TextBoxDescription.Text)
+                    Assert.Contains("Parser Library:  1.0", frm.TextBoxDescription.Text)
+                    Assert.Contains("Advanced Parameter Metadata:  1.0", frm.TextBoxDescription.Text)
+                End Using
+            End Sub)
     End Sub
 
 End Class
