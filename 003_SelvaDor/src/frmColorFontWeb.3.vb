@@ -246,7 +246,10 @@ Partial Public Class frmColorFontWeb
         Dim clr As Color
         Dim Known As KnownColor
         Dim ItmColor As ColorItem
+        Dim bWasUpdating As Boolean = bUpdatingControls
         Try
+            ' Refilling reselects an entry, which must not give the chosen element a colour.
+            bUpdatingControls = True
             ' SelectedIndex is -1 when nothing is selected, hence the check below. The saved index
             ' is reused on the rebuilt list as a plain position, so it relies on the same order
             ' and at least as many items.
@@ -275,6 +278,7 @@ Partial Public Class frmColorFontWeb
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
+        bUpdatingControls = bWasUpdating
     End Sub
 
     Public Sub ShowWebColors(Optional ByVal PreserveIndex As Boolean = False)
@@ -356,10 +360,10 @@ Partial Public Class frmColorFontWeb
         Dim WebColor As Drawing.Color
         Try
             Color = CType(lstWebColors.Items(e.Index), ColorItem)
-            ' Web colours are held as 24-bit RGB with a zero alpha byte, and "FF" is put in front
-            ' so the swatch draws opaque. For example, ToArgb &H0000FF00 gives Hex "FF00", which
-            ' is padded to "00FF00" and then becomes "FF00FF00", opaque green.
-            Value = Hex(Color.Value.ToArgb)
+            ' The colour's 24-bit RGB, any alpha digits dropped, gets "FF" in front so the swatch
+            ' draws opaque. For example, ToArgb &H0000FF00 gives Hex "FF00", which is padded to
+            ' "00FF00" and then becomes "FF00FF00", opaque green; &HFF0000FF gives "0000FF".
+            Value = Strings.Right(Hex(Color.Value.ToArgb), 6)
             While Len(Value) < 6 : Value = "0" & Value : End While
             Value = "FF" & Value
             WebColor = Drawing.Color.FromArgb(Int32.Parse(Value, Globalization.NumberStyles.HexNumber))
@@ -426,9 +430,8 @@ Partial Public Class frmColorFontWeb
             If Not ColorHex Is Nothing Then
                 ColorHex = ColorHex.Replace("#", "")
                 ' Matching below compares the full ARGB value, alpha included. A six-digit string
-                ' parses with a zero alpha byte, so "1589FF" becomes &H001589FF and only equals an
-                ' item whose ToArgb has that same zero alpha.
-                iColorValue = Integer.Parse(ColorHex, Globalization.NumberStyles.HexNumber)
+                ' is read as opaque, so "1589FF" becomes &HFF1589FF, as the listed colours are.
+                iColorValue = IntValue(ColorHex)
                 clr = Color.FromArgb(iColorValue)
                 fStdFound = ShowColorValue(lstStdColors, clr)
                 fWebFound = ShowColorValue(lstWebColors, clr)
@@ -500,9 +503,9 @@ Partial Public Class frmColorFontWeb
         Dim ndx As Short
         Try
             For ndx = 0 To CShort(cboFontWeight.Items.Count - 1)
-                ' Weights must match an item's text exactly, for example "normal" or "bold". Any
+                ' Weights match an item's text in any case, so a stored "bold" shows as "Bold". Any
                 ' other value leaves the selection unchanged.
-                If cboFontWeight.Items(ndx).ToString() = FontWeight Then
+                If StrComp(cboFontWeight.Items(ndx).ToString(), FontWeight, CompareMethod.Text) = 0 Then
                     cboFontWeight.SelectedIndex = ndx
                     Exit For
                 End If
