@@ -202,7 +202,6 @@ Module MetaDocHandlers
                                 End If
                             End If
                         End If
-                        Browser.Dispose()
                         Browser = Nothing
                         TextFetchGroup.Providers.Remove(LastGroupIdx)
                         Exit For
@@ -683,7 +682,9 @@ Module MetaDocHandlers
                         frmMiniFind.lblSearching.Refresh()
                     End If
                 End If
-                If ActiveGroup.Completed = ActiveGroup.Providers.Count Then
+                ' A script moves its providers from PendingGroup into ActiveGroup one per tick, so its
+                ' search is done only when none is left pending
+                If ActiveGroup.Completed = ActiveGroup.Providers.Count And PendingGroup.Providers.Count = 0 Then
                     If SearchModeMini = SearchModes.SM_HYBRID Then
                         frmSearchHybrid.tmrTimeOut.Stop()
                         If bHybridMetaPhase Then
@@ -700,6 +701,7 @@ Module MetaDocHandlers
                         frmMiniFind.pnlProgress.Visible = False
                         frmSearchOMatic.pnlProgress.Visible = False
                         If Not bScriptRunning Then CreateWebResultsPages()
+                        WrapUpSearch()
                     End If
                 End If
             End If
@@ -800,6 +802,7 @@ Module MetaDocHandlers
             frmSelvaDor.pnlTabProgress.Visible = False
             frmSelvaDor.pnlProgress.Visible = False
             frmSelvaDor.ReformatResults("TFBrowserDocumentCompleted", True)
+            frmSelvaDor.EndTextFetch()
             ActiveGroup.Providers.Clear()
 
             SaveSearchCacheEntry(Nothing, Nothing, True)

@@ -93,6 +93,11 @@ Public Class frmOptions
     Private Sub btnClearCache_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearCache.Click
         Try
             If MsgBox("Clear entire Results Cache?", MsgBoxStyle.OkCancel, "Confirm Cache Clear") = MsgBoxResult.Ok Then
+                ' The cached searches and the saved web pages go; the empty WebPages folder is made
+                ' again, and the full window's list of cached searches is refilled (now empty).
+                ClearFolder(sCachePath)
+                MkDir(sWebPagesPath)
+                RestoreCacheList(False)
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -108,7 +108,7 @@ Partial Public Class frmSelvaDor
             ' All validation runs before StopSearch and rtfResults.Clear, so a rejected entry
             ' leaves the previous search and its results intact.
             If SearchModeMain = SearchModes.SM_SIMPLE Or SearchModeMain = SearchModes.SM_MATIC Then
-                If Trim(cboSearchFor.Text) = Nothing Then
+                If Trim(IIf(SearchModeMain = SearchModes.SM_MATIC, cboSearchMatic.Text, cboSearchFor.Text)) = Nothing Then
                     MsgBox("Please enter a Search Target")
                     Exit Sub
                 End If
@@ -517,6 +517,9 @@ Partial Public Class frmSelvaDor
             Browser = New WebBrowser
             ' Script errors are suppressed so a hidden browser never raises a dialog.
             Browser.ScriptErrorsSuppressed = True
+            ' The web view's own menu replaces the engine's.
+            Browser.IsWebBrowserContextMenuEnabled = False
+            Browser.ContextMenuStrip = cmsBrowser
             AddHandler Browser.DocumentCompleted, AddressOf BrowserDocumentCompleted
             AddHandler Browser.NewWindow, AddressOf BrowserNewWindow
             AddHandler Browser.Navigated, AddressOf ActiveBrowserNavigated
