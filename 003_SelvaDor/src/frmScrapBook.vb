@@ -1600,9 +1600,8 @@ Public Class frmScrapBook
         ' the PrintPage event handler.
         Try
             PrintText = Text
-            ' Mono's preview keeps its own controller on the document, and its print dialog wraps
-            ' whichever it finds, so printing starts again from the standard one.
-            pdPrint.PrintController = New System.Drawing.Printing.StandardPrintController
+            ' A print controller left by an earlier preview would draw the pages there (Mono)
+            pdPrint.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
 
             dlgPrint.Document = pdPrint
             If dlgPrint.ShowDialog() = DialogResult.OK Then
@@ -1618,9 +1617,8 @@ Public Class frmScrapBook
         ' Assign PrintText.  This string will be printed by
         ' the PrintPage event handler.
         PrintText = Text
-        ' With no controller on the document Mono's preview puts in its own, rather than printing
-        ' through the one the last print left there.
-        pdPrint.PrintController = Nothing
+        ' A print controller left by an earlier print would send the preview to the printer (Mono)
+        pdPrint.PrintController = New System.Drawing.Printing.PreviewPrintController
         dlgPrintPreview.Document = pdPrint
         dlgPrintPreview.Height = 800
         dlgPrintPreview.Width = 800
