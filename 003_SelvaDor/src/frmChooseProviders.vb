@@ -60,6 +60,7 @@ Public Class frmChooseProviders
     Private Sub btnOK_Click(sender As System.Object, e As System.EventArgs) Handles btnOK.Click
         Try
             SaveSearchProviders()
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
 
         Catch ex As Exception

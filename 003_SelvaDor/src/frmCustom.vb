@@ -175,6 +175,10 @@ Partial Public Class frmCustom
         Try
             If CheckPath() = False Then Exit Sub
             With frmSaveSearch
+                ' The folder and include-results panel are set for a form search, not left as the
+                ' last main-window save set them; form searches have no results to include.
+                .CurrentBasePath = sFormsPath & CurrentSearchForm.Name & "\Searches\"
+                .pnlInclude.Visible = False
                 ListSearchFolders(sFormsPath & CurrentSearchForm.Name & "\Searches\", .tvwFolders)
                 .txtName.Focus()
                 .TopMost = bMiniTopmost
@@ -221,6 +225,7 @@ Partial Public Class frmCustom
     ''' </summary>
     Private Sub tsmExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmExit.Click
         Try
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex)
@@ -310,7 +315,7 @@ Partial Public Class frmCustom
                         For ix = 0 To .lstEntries.Items.Count - 1
                             MenuCombo.Items.Add(.lstEntries.Items(ix))
                         Next
-                        MenuCombo.SelectedIndex = .lstEntries.SelectedIndex + 1
+                        MenuCombo.SelectedIndex = .lstEntries.SelectedIndex
                         If FormMode = FormModes.FM_MAIN Then
                             SaveFormSearchTerms(frmSelvaDor.pnlSearchForm)
                         Else
@@ -362,6 +367,7 @@ Partial Public Class frmCustom
         Try
             ' Saves the current site checks to the form-wide .pvd file before hiding.
             SaveSearchProviders()
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
         Catch ex As Exception
             LogError(ex)
@@ -607,7 +613,7 @@ Partial Public Class frmCustom
             lblStatus.Text = ""
             If Not ActiveGroup Is Nothing Then
                 For Each GroupEntry As ProviderGroupEntry In ActiveGroup.Providers
-                    prov = CurrentFormProviders(GroupEntry.ProviderName)
+                    prov = FindProvider(GroupEntry.ProviderName)
                     If Not prov Is Nothing Then
                         prov.Killed = True
                         If Not prov.WebClient Is Nothing Then

@@ -32,6 +32,7 @@ Public Class frmGroupMembers
                     ' KeyPreview routes keys to the form first; this stops the focused control
                     ' also receiving them.
                     e.SuppressKeyPress = True
+                    Me.DialogResult = DialogResult.OK
                     Me.Hide()
             End Select
 
@@ -55,6 +56,7 @@ Public Class frmGroupMembers
 
     Private Sub btnDone_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDone.Click
         Try
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
 
         Catch ex As Exception

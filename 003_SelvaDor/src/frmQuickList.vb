@@ -28,6 +28,7 @@ Public Class frmQuickList
                 ' the two lists.
                 If CategoryMatches(ProviderGroup) And Not InQuickList(ProviderGroup) Then
                     Dim itm As ListViewItem = lvwGroups.Items.Add(ProviderGroup.Name)
+                    itm.SubItems.Add(ProviderGroup.Desc)
                     itm.Tag = ProviderGroup
                 End If
             Next
@@ -55,9 +56,9 @@ Public Class frmQuickList
 
     Private Function InQuickList(ByVal ProviderGroup As ProviderGroup) As Boolean
         Try
-            For Each p As ProviderGroup In lstQuickList.Items
-                ' Entries are compared by Name, so a different object with the same name still
-                ' counts as present.
+            For Each p As Object In lstQuickList.Items
+                ' Entries, groups or providers, are compared by Name, so a different object with
+                ' the same name still counts as present.
                 If p.Name = ProviderGroup.Name Then
                     Return True
                 End If
@@ -72,9 +73,9 @@ Public Class frmQuickList
     Public Sub ShowQuickList()
         Try
             lstQuickList.Items.Clear()
-            ' The shortlist is seeded from the compact window's dropdown only. Each item is cast
-            ' to ProviderGroup.
-            For Each p As ProviderGroup In My.Forms.frmMiniFind.cboQuickList.Items
+            ' The shortlist is seeded from the compact window's dropdown only. Items are groups or
+            ' providers, as the saved quick list holds both.
+            For Each p As Object In My.Forms.frmMiniFind.cboQuickList.Items
                 lstQuickList.Items.Add(p)
             Next
             If lstQuickList.Items.Count > 0 Then
@@ -160,9 +161,8 @@ Public Class frmQuickList
             If lvwGroups.SelectedItems.Count > 0 Then
                 For Each itm As ListViewItem In lvwGroups.SelectedItems
                     If Not InCbo(lstQuickList, itm.Text) Then
-                        ' The Tag holds the ProviderGroup, not the text. Other code in this form
-                        ' casts shortlist items to ProviderGroup, so only those objects may be
-                        ' added.
+                        ' The Tag holds the ProviderGroup, not the text, so the shortlist keeps
+                        ' objects like the search windows' quick lists.
                         lstQuickList.Items.Add(itm.Tag)
                     End If
                 Next
@@ -278,6 +278,7 @@ Public Class frmQuickList
             ' Both search windows receive the same list, so their dropdowns stay in step.
             CopyCbo(lstQuickList, My.Forms.frmMiniFind.cboQuickList, False)
             CopyCbo(lstQuickList, My.Forms.frmSelvaDor.cboQuickList, False)
+            Me.DialogResult = DialogResult.OK
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -287,6 +288,7 @@ Public Class frmQuickList
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
         Try
             ' Hides without copying. The main windows keep their previous dropdown contents.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

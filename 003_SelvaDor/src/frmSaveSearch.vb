@@ -36,10 +36,11 @@ Public Class frmSaveSearch
                 lviCurrent = New ListViewItem(FileNameOnly(fiCurrent.Name, Globals.FileNameExt.EXT_DROP))
                 lviCurrent.Tag = fiCurrent.FullName
                 ' Rows 3 and 4 of "Common" fill the Search Group and Description columns by
-                ' position. A file with fewer rows throws, and the loop stops with earlier items
-                ' kept.
-                lviCurrent.SubItems.Add(Data.ColValue(dtSearch.Rows(3), "Value", Nothing))
-                lviCurrent.SubItems.Add(Data.ColValue(dtSearch.Rows(4), "Value", Nothing))
+                ' position. A form search's file holds only its field values and no "Common".
+                If dtSearch IsNot Nothing Then
+                    lviCurrent.SubItems.Add(Data.ColValue(dtSearch.Rows(3), "Value", Nothing))
+                    lviCurrent.SubItems.Add(Data.ColValue(dtSearch.Rows(4), "Value", Nothing))
+                End If
                 Me.lvwSearches.Items.Add(lviCurrent)
             Next
 

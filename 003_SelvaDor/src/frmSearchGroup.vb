@@ -6,6 +6,8 @@ Public Class frmSearchGroup
 
     Public Sub New()
         InitializeComponent()
+        ' The test search uses the Available list until the other list gets focus or runs a Find.
+        lvwCurrent = lvwAvailable
     End Sub
 
 
@@ -336,8 +338,6 @@ Public Class frmSearchGroup
         Dim Provider As Provider = Nothing
         Dim StartURL As String
         Try
-            ' lvwCurrent stays Nothing until one list gets focus or a Find runs; before that this
-            ' line throws and the error is only logged.
             If lvwCurrent.SelectedItems.Count > 0 Then
                 Provider = lvwCurrent.SelectedItems(0).Tag
                 If Not Provider Is Nothing Then

@@ -596,6 +596,7 @@ Public Class frmSearchHybrid
         Try
             ' The form is hidden, not closed, so the instance and its selections remain for the
             ' next use.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex)

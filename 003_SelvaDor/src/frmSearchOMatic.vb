@@ -219,6 +219,7 @@ Public Class frmSearchOMatic
         Try
             ' The form is hidden, not closed, so its state and the running provider group stay
             ' alive.
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch exError As Exception
             LogError(exError, Nothing, Nothing)

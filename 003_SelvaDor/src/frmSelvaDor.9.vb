@@ -57,6 +57,11 @@ Partial Public Class frmSelvaDor
                         MsgBox("Please enter a Search Target (All Words, Exact Phrase, or Any Words)")
                         Return Nothing
                     End If
+                ElseIf SearchModeMain = SearchModes.SM_HYBRID Then
+                    If Trim(cboSearchHybrid.Text) = Nothing Then
+                        MsgBox("Please enter a Search Target")
+                        Return Nothing
+                    End If
                 Else
                     If FormSearchTerms(pnlSearchForm) = Nothing Then
                         MsgBox("No search terms have been entered.")
@@ -66,6 +71,9 @@ Partial Public Class frmSelvaDor
             End If
             If SearchModeMain = SearchModes.SM_SIMPLE Then
                 Entry.Init(GroupIsMeta(CurrentGroupMain), CurrentGroupMain.Name, cboSearchFor.Text)
+            ElseIf SearchModeMain = SearchModes.SM_HYBRID Then
+                ' A hybrid search is saved as its meta phase: the meta group and the target.
+                Entry.Init(GroupIsMeta(cboHybridMeta.SelectedItem), cboHybridMeta.Text, cboSearchHybrid.Text)
             Else
                 If SearchModeMain = SearchModes.SM_ADVANCED Then
                     BuildAdvancedParamCollection()
