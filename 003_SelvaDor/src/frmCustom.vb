@@ -367,7 +367,7 @@ Partial Public Class frmCustom
         Try
             ' Saves the current site checks to the form-wide .pvd file before hiding.
             SaveSearchProviders()
-            Me.DialogResult = DialogResult.OK
+            Me.DialogResult = DialogResult.Cancel
             Me.Hide()
         Catch ex As Exception
             LogError(ex)

@@ -32,7 +32,7 @@ Public Class frmGroupMembers
                     ' KeyPreview routes keys to the form first; this stops the focused control
                     ' also receiving them.
                     e.SuppressKeyPress = True
-                    Me.DialogResult = DialogResult.OK
+                    Me.DialogResult = DialogResult.Cancel
                     Me.Hide()
             End Select
 
