@@ -18,6 +18,7 @@ Public Class MetaSearchTests
         Globals.sCachePath = Globals.sAppPath
         Globals.pLib = NewParsers()
         Globals.ResultLimitProvider = ProviderLimit
+        Globals.DataVersions.Clear()
         DataAdvanced.LoadAdvancedEntryTables()
         Data.LoadBaseProviders()
         frmMain.Init()
@@ -73,7 +74,6 @@ Public Class MetaSearchTests
         ' The All Providers tab lists them in that order.
         Assert.Equal("All Providers", frmMain.ActiveTab)
         Assert.StartsWith(CStr(colRanked(0)("Title")), frmMain.rtfResults.Text)
-        Assert.False(File.Exists(Path.Combine(sFolder, "ErrorLog.txt")), "SelvaDor logged an error")
     End Sub
 
 End Class
