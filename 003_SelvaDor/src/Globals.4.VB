@@ -147,7 +147,7 @@ Partial Public Module Globals
                     .Visible = Visible
                     frmSelvaDor.tsmScrapBook.Checked = Visible
                     If Visible Then
-                        frmScrapBook.Size = .Size
+                        If Not .Size.IsEmpty Then frmScrapBook.Size = .Size
                         frmScrapBook.Location = .Location
                     End If
                 End If

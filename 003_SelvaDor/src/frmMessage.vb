@@ -12,9 +12,9 @@ Public Class frmMessage
 
     Private Sub frmMessage_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
-            ' Only an Application.Exit call is let through; any other close is cancelled and the
-            ' form hidden, so it is never disposed and can be shown again.
-            If e.CloseReason <> CloseReason.ApplicationExitCall Then
+            ' Only an Application.Exit call or the end of ShowDialog (which keeps the form) is let
+            ' through; any other close is cancelled and the form hidden, so it is never disposed.
+            If e.CloseReason <> CloseReason.ApplicationExitCall And Not Me.Modal Then
                 e.Cancel = True
                 Me.Hide()
             End If
