@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Starts SelvaDor as its users start it, with this machine's stand-ins: the web servers stand-in on
 # 127.0.0.1 as http_proxy (so the code's own URLs stay as they are), the WebBrowser engine stand-in
-# (mono-webkit.dll beside SelvaDor.exe) and MONO_IOMAP=all for the "\" in the code's paths.
+# (mono-webkit.dll beside SelvaDor.exe), MONO_IOMAP=all for the "\" in the code's paths and
+# stubs/fonts.conf, which draws the forms' Windows fonts with metric-matching Liberation Sans.
 # Run it under a display or `xvfb-run -a`; arguments go to SelvaDor (a script name, for example).
 cd "$(dirname "$0")/.."
 root=$PWD
@@ -10,5 +11,5 @@ port=${SELVADOR_PROXY_PORT:-8480}
 server=$!
 trap 'kill $server 2>/dev/null' EXIT
 export http_proxy=http://127.0.0.1:$port no_proxy=localhost,127.0.0.1
-export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all
+export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all FONTCONFIG_FILE=$root/stubs/fonts.conf
 cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
