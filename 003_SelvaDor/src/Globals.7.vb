@@ -123,7 +123,7 @@ Partial Public Module Globals
     Public Sub ListSearchFolders(ByVal BasePath As String, ByVal Tree As TreeView)
         Try
             Tree.Nodes.Clear()
-            ListFolders(sSearchesPath, Tree.Nodes)
+            ListFolders(BasePath, Tree.Nodes)
             Tree.ExpandAll()
             ' Nodes(0) is the root node added by ListFolders. If no root was added, this throws
             ' and is only logged.

@@ -18,7 +18,7 @@ Public Class KickStartTests
         Assert.Empty(Directory.GetFiles(Path.Combine(sFolder, "Updates")))
         Assert.Equal("new copy", File.ReadAllText(Path.Combine(sFolder, "ParseLib.dll")))
         Assert.True(File.Exists(Path.Combine(sFolder, "Advanced.xml")))
-        Dim sw As Stopwatch = Stopwatch.StartNew()
+        Dim sw As System.Diagnostics.Stopwatch = System.Diagnostics.Stopwatch.StartNew()
         Do Until File.Exists(Path.Combine(sFolder, "started.txt")) OrElse sw.ElapsedMilliseconds > 10000
             Threading.Thread.Sleep(100)
         Loop
