@@ -543,7 +543,7 @@ Partial Module Data
       Dim s As String
 
       For Each f In arFiles
-        s = f.ToString()
+        s = f.Name
         ' The extension is removed case-insensitively so the list shows bare search names.
         If UCase(Right(s, 4)) = ".XML" Then s = Left(s, Len(s) - 4)
         frmSelvaDor.tscSearches.Items.Add(s)
