@@ -1,8 +1,9 @@
 #!/usr/bin/env bash
 # Starts SelvaDor as its users start it, with this machine's stand-ins: the web servers stand-in on
 # 127.0.0.1 as http_proxy (so the code's own URLs stay as they are), the WebBrowser engine stand-in
-# (mono-webkit.dll beside SelvaDor.exe), the browser stand-in as xdg-open's BROWSER and
-# MONO_IOMAP=all for the "\" in the code's paths.
+# (mono-webkit.dll beside SelvaDor.exe), the browser stand-in as xdg-open's BROWSER,
+# MONO_IOMAP=all for the "\" in the code's paths and stubs/fonts.conf, which draws the forms'
+# Windows fonts with metric-matching Liberation Sans.
 # Run it under a display or `xvfb-run -a`; arguments go to SelvaDor (a script name, for example).
 cd "$(dirname "$0")/.."
 root=$PWD
@@ -11,7 +12,7 @@ port=${SELVADOR_PROXY_PORT:-8480}
 server=$!
 trap 'kill $server 2>/dev/null' EXIT
 export http_proxy=http://127.0.0.1:$port no_proxy=localhost,127.0.0.1
-export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all
+export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all FONTCONFIG_FILE=$root/stubs/fonts.conf
 # Links and mailto go through Process.Start to xdg-open, which hands them to $BROWSER: the browser stand-in.
 export BROWSER="mono $root/stubs/Browser/bin/Debug/net48/Browser.exe"
 # Mono 6.8 crashes in Xutf8LookupString on the first key typed when an input method is used.

@@ -28,8 +28,9 @@ Public Class MetaSearchTests
         pgGroup.Providers.Add(New ProviderGroupEntry("Google"), "Google")
         pgGroup.Providers.Add(New ProviderGroupEntry("Yahoo"), "Yahoo")
 
-        ' View › Standard Mode, the group chosen in the quick list, a target, then Find.
+        ' View › Standard Mode, simple search, the group chosen in the quick list, a target, then Find.
         Globals.SetFormMode(Globals.FormModes.FM_MAIN)
+        frmMain.SetSearchMode(Globals.SearchModes.SM_SIMPLE)
         frmMain.cboQuickList.SelectedIndex = frmMain.cboQuickList.Items.Add(pgGroup)
         frmMain.cboSearchFor.Text = "guide"
         GetType(frmSelvaDor).GetMethod("btnFindSimple_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {frmMain.btnFindSimple, EventArgs.Empty})
