@@ -406,6 +406,8 @@ Partial Public Class frmMiniFind
       ' Progress and position counters are reset before tmrGroup starts. tmrGroup fires every
       ' WebLaunchDelay milliseconds.
       CurrentGroupMini.Completed = 0
+      ActiveGroup.Providers.Clear()
+      ActiveGroup.Completed = 0
 
       GroupIndex = 0
       GroupTarget = ""

@@ -287,6 +287,8 @@ Partial Public Class frmSelvaDor
         Try
             ' The page-size pass runs the "Set Page Sizes" group through the normal group
             ' launcher. Each provider's start page is opened with an empty query.
+            ' As StartSearch does, the last search is stopped first, its providers and browsers let go.
+            StopSearch()
             Dim g As ProviderGroup = FindProviderGroup("Set Page Sizes", Nothing)
             CurrentGroupMain = g
             CurrentGroup = CurrentGroupMain

@@ -107,6 +107,7 @@ Partial Public Class frmSelvaDor
             ' Tabs rebuilt after the fetch (resize, side list) come from the search's own group again.
             CurrentGroupMain = GroupBeforeFetch
             Globals.CurrentGroup = GroupBeforeFetch
+            tspViewMode.Enabled = Globals.GroupIsMeta(GroupBeforeFetch)
         Catch ex As Exception
             Globals.LogError(ex, Nothing, Nothing)
         End Try

@@ -34,6 +34,11 @@ Namespace Mono.WebKit
                 pageView = New TextBox With {.Multiline = True, .ReadOnly = True, .BackColor = Color.White, .BorderStyle = BorderStyle.None,
                                              .ScrollBars = ScrollBars.Vertical, .Dock = DockStyle.Fill}
                 hostControl.Controls.Add(pageView)
+                ' The page's text is all the control shows, so the control's own menu is the text's menu.
+                pageView.ContextMenu = Nothing      ' Mono's TextBox has an edit menu, which comes before a ContextMenuStrip
+                pageView.ContextMenuStrip = hostControl.ContextMenuStrip
+                AddHandler hostControl.ContextMenuStripChanged, Sub(sender, e) pageView.ContextMenuStrip = hostControl.ContextMenuStrip
+                AddHandler pageView.MouseDown, AddressOf PageViewMouseDown
                 ' Mono's WebBrowser.DocumentTitle gives "" until WebBrowser.Document has been read after
                 ' the load; reading it before any other handler of DocumentCompleted lets it answer as IE's.
                 AddHandler hostControl.DocumentCompleted, Sub(sender, e)
@@ -42,6 +47,24 @@ Namespace Mono.WebKit
             End If
             Return True
         End Function
+
+        ' A press on a link's text focuses that link, as a press in a laid-out page does; elsewhere the
+        ' body is the active element again.
+        Private Sub PageViewMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+            Dim index As Integer = pageView.GetCharIndexFromPosition(e.Location)
+            Dim start As Integer = 0
+            currentDocument.activeElement = Nothing
+            For Each link As DomElement In currentDocument.bodyElement.ByTag("a")
+                Dim text As String = link.InnerText
+                Dim found As Integer = If(text.Length = 0, -1, pageView.Text.IndexOf(text, start, StringComparison.Ordinal))
+                If found < 0 Then Continue For
+                If index >= found AndAlso index < found + text.Length Then
+                    link.Focus()
+                    Return
+                End If
+                start = found + text.Length
+            Next
+        End Sub
 
         Public Sub Shutdown()
             isShutDown = True

@@ -4,7 +4,8 @@ Public Class MetaSearchTests
     ''' <summary>
     ''' The full window's simple search of a group of Google and Yahoo: the Find button's handler
     ''' queries both through hidden WebBrowsers, their pages are parsed, and the results are merged
-    ''' into one ranked list shown in the "All Providers" tab.
+    ''' into one ranked list shown in the "All Providers" tab. Fetch Text then adds a result's
+    ''' page text to its description.
     ''' </summary>
     <Fact>
     Public Sub MetaSearchOfAGroupMergesAndRanksTwoProvidersResults()
@@ -75,6 +76,18 @@ Public Class MetaSearchTests
         ' The All Providers tab lists them in that order.
         Assert.Equal("All Providers", frmMain.ActiveTab)
         Assert.StartsWith(CStr(colRanked(0)("Title")), frmMain.rtfResults.Text)
+
+        ' Fetch Text on the top result: its page's text joins its description, and the view switch
+        ' of the search's results is back once the fetch is done.
+        frmMain.rtfResults.Select(0, 0)
+        GetType(frmSelvaDor).GetMethod("tsmFetchText_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {frmMain.tsmFetchText, EventArgs.Empty})
+        sw.Restart()
+        Do Until Globals.TextFetchGroup.Providers.Count = 0 OrElse sw.ElapsedMilliseconds > 60000
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+        Assert.Contains(" {FT:} ", CStr(Data.FindLink(CStr(colRanked(0)("URL")))("Desc")))
+        Assert.True(frmMain.tspViewMode.Enabled)
     End Sub
 
 End Class

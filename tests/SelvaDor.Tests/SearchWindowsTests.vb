@@ -160,4 +160,40 @@ Public Class SearchWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub SetPageSizesAfterASearchQueuesItsEnginesInPlaceOfTheSearch()
+        Dim frmMain As frmSelvaDor = Global.SelvaDor.My.MyProject.Forms.frmSelvaDor
+        NewProgramFolder("pagesizes")
+        ' An engine with a page size, in the group Tools > Set Page Sizes opens.
+        Dim prvSized As New Provider("Sized Ask", "", True, False, "Ask", "http://www.ask.com/web?q=~~~&n=$$$", "", 1, 10, 1, 100, "+", "10", "")
+        Dim pgSizes As New ProviderGroup("Set Page Sizes")
+        pgSizes.Providers.Add(New ProviderGroupEntry(prvSized.Name), prvSized.Name)
+        Globals.BaseProviders.Add(prvSized, prvSized.Name)
+        ' In place of the shipped group, if an earlier test loaded it.
+        Dim pgShipped As ProviderGroup = FindProviderGroup(pgSizes.Name)
+        If pgShipped IsNot Nothing Then Globals.BaseProviderGroups.Remove(pgSizes.Name)
+        Globals.BaseProviderGroups.Add(pgSizes, pgSizes.Name)
+        Try
+            ' The last search of that engine is done, its entry still in the active group.
+            Globals.PendingGroup.Providers.Clear()
+            Globals.ActiveGroup.Providers.Clear()
+            Globals.ActiveGroup.Providers.Add(New ProviderGroupEntry(prvSized.Name), prvSized.Name)
+            GetType(frmSelvaDor).GetField("CurrentGroupMain", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmMain, New ProviderGroup("Quick Search"))
+
+            GetType(frmSelvaDor).GetMethod("tsmSetPageSizes_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {frmMain.tsmSetPageSizes, EventArgs.Empty})
+            frmMain.tmrGroup.Stop()
+
+            ' The launcher takes the engine from the queue into the emptied active group.
+            Assert.Equal(0, Globals.ActiveGroup.Providers.Count)
+            Dim pgeQueued As ProviderGroupEntry = Globals.PendingGroup.Providers(prvSized.Name)
+            Assert.StartsWith("http://www.ask.com/web?q=&n=", pgeQueued.URL)
+        Finally
+            Globals.BaseProviders.Remove(prvSized.Name)
+            Globals.BaseProviderGroups.Remove(pgSizes.Name)
+            If pgShipped IsNot Nothing Then Globals.BaseProviderGroups.Add(pgShipped, pgSizes.Name)
+            Globals.PendingGroup.Providers.Clear()
+            Globals.ActiveGroup.Providers.Clear()
+        End Try
+    End Sub
+
 End Class
