@@ -18,3 +18,5 @@ export BROWSER="mono $root/stubs/Browser/bin/Debug/net48/Browser.exe"
 # Mono 6.8 crashes in Xutf8LookupString on the first key typed when an input method is used.
 export MONO_WINFORMS_XIM_STYLE=disabled
 cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
+# After Check for Updates > Download Now, KickStart starts SelvaDor again: the server stays while one runs.
+while pgrep -f "SelvaDor.exe|KickStart.exe" >/dev/null; do sleep 2; done
