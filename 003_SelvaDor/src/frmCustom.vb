@@ -206,12 +206,12 @@ Partial Public Class frmCustom
                         End If
                     Next
                     ds.Tables.Add(dt)
-                    ds.WriteXml(.tvwFolders.SelectedNode.Tag & "\" & .txtName.Text & ".xml")
+                    ds.WriteXml(.CurrentFolder & "\" & .txtName.Text & ".xml")
                     dt.Dispose()
                     dt = Nothing
                     ds.Dispose()
                     ds = Nothing
-                    SaveSearchProviders(.tvwFolders.SelectedNode.Tag & "\" & .txtName.Text)
+                    SaveSearchProviders(.CurrentFolder & "\" & .txtName.Text)
                 End If
             End With
         Catch ex As Exception

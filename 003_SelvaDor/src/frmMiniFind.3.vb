@@ -621,7 +621,7 @@ Partial Public Class frmMiniFind
                         scThis.Desc = .txtDescription.Text
 
                         sFilterFile = FixFileName(sFilterFile)
-                        sSearchFile = .tvwFolders.SelectedNode.Tag
+                        sSearchFile = .CurrentFolder
 
 
                         ' Makes sure a separator comes before the file name, e.g. folder

@@ -4,6 +4,9 @@
 ''' </summary>
 Public Class frmSaveSearch
     Public CurrentBasePath As String
+    ' The chosen folder, kept by TestExit: Mono destroys the dialog's handles when ShowDialog
+    ' returns, and its TreeView then answers SelectedNode with the node selected before showing.
+    Public CurrentFolder As String
 #Region " Resources "
 #End Region
 #Region " Locals "
@@ -132,7 +135,8 @@ Public Class frmSaveSearch
             If Len(strName) = 0 Then
                 MsgBox("The Search cannot be saved without a name")
             Else
-                strName = Me.tvwFolders.SelectedNode.Tag & "\" & Globals.FixFileName(strName) & ".xml"
+                CurrentFolder = Me.tvwFolders.SelectedNode.Tag
+                strName = CurrentFolder & "\" & Globals.FixFileName(strName) & ".xml"
                 ' Dir returns "" when nothing matches, and "" equals Nothing for strings. So this
                 ' is true only when the file already exists.
                 If Dir(strName) <> Nothing Then

@@ -606,7 +606,7 @@ Partial Public Class frmSelvaDor
                     sName = Globals.FixFileName(sName)
                     ' The folder path gets a trailing backslash before the file name is appended.
                     ' For example, "Work" and "My Search" give "Work\My Search.xml".
-                    sFolder = CStr(fSave.tvwFolders.SelectedNode.Tag)
+                    sFolder = fSave.CurrentFolder
                     If Strings.Right(sFolder, 1) <> "\" Then
                         sFolder &= "\"
                     End If
