@@ -348,6 +348,9 @@ Partial Public Class frmMiniFind
 
     Private Sub StopSearch()
         Try
+            ' A search shows its progress panel until it is wrapped up, so one already wrapped up
+            ' (finished, or ended by Stop) is not saved and listed a second time.
+            Dim bSearching As Boolean = pnlProgress.Visible
             pnlProgress.Visible = False
             ResetBrowsers()
 
@@ -369,7 +372,7 @@ Partial Public Class frmMiniFind
                         End If
                     End If
                 Next
-                WrapUpSearch()
+                If bSearching Then WrapUpSearch()
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
