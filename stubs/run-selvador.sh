@@ -19,4 +19,4 @@ export BROWSER="mono $root/stubs/Browser/bin/Debug/net48/Browser.exe"
 export MONO_WINFORMS_XIM_STYLE=disabled
 cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
 # After Check for Updates > Download Now, KickStart starts SelvaDor again: the server stays while one runs.
-while pgrep -f "SelvaDor.exe|KickStart.exe" >/dev/null; do sleep 2; done
+while pgrep -f "$PWD.(SelvaDor|KickStart)\.exe" >/dev/null; do sleep 2; done

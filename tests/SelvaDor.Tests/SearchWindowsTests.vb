@@ -45,6 +45,10 @@ Public Class SearchWindowsTests
         Dim sName As String = Globals.CurrentSearchEntry.ToString()
         Assert.Contains(sName, frmMain.tscSearches.Items.Cast(Of Object)().Select(Function(oItem) CStr(oItem)))
         Assert.True(File.Exists(Path.Combine(sFolder, sName & ".xml")))
+        ' The toolbar's next search first stops this one, which does not file it a second time.
+        Dim frmMini As frmMiniFind = Global.SelvaDor.My.MyProject.Forms.frmMiniFind
+        GetType(frmMiniFind).GetMethod("StopSearch", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMini, Nothing)
+        Assert.Single(frmMain.tscSearches.Items.Cast(Of Object)().Where(Function(oItem) CStr(oItem) = sName))
 
         ' The next start lists the cache by name, and choosing the entry brings its search back.
         Data.RestoreCacheList(False)
