@@ -286,6 +286,7 @@ Partial Public Class frmSelvaDor
             ' Found keeps its default of 0 when the start was past the end. With the search
             ' not limited to the current tab, that case moves on to the next tab.
             If WhereIndex = 0 Or Found > 0 Then
+                If Found <> -1 Then rtfResults.Select(Found, Len(Target)) 'Mono's Find leaves the match unselected
                 Return Found
             Else
                 If ProviderIndex < AllTabs.Count Then
@@ -315,6 +316,7 @@ Partial Public Class frmSelvaDor
         Try
             If MatchCase Then Options += RichTextBoxFinds.MatchCase
             If WholeWord Then Options += RichTextBoxFinds.WholeWord
+            rtfResults.SelectionLength = 0 'Mono fails to draw a selection kept through the text loads below
             Do While I <= AllTabs.Count
                 Debug.WriteLine("Searching: " & AllTabs(I).Name)
                 BuildMetaProviderResults("ExtendedFind", AllTabs(I).Name, HoldResults)
@@ -323,7 +325,9 @@ Partial Public Class frmSelvaDor
                     ChangeToTab(AllTabs(I))
                     ' After ChangeToTab, rtfResults holds that tab's results, so the search
                     ' runs again from the start to get the position shown to the user.
-                    Return rtfResults.Find(Target, Options)
+                    Dim Found As Integer = rtfResults.Find(Target, Options)
+                    If Found <> -1 Then rtfResults.Select(Found, Len(Target)) 'Mono's Find leaves the match unselected
+                    Return Found
                 End If
                 I += 1
             Loop

@@ -196,4 +196,18 @@ Public Class SearchWindowsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FindAndFindNextSelectEachMatchInTheResults()
+        Dim frmMain As frmSelvaDor = Global.SelvaDor.My.MyProject.Forms.frmSelvaDor
+        Global.SelvaDor.My.MyProject.Forms.frmFind.SetSearchChoices(Globals.FindHosts.FH_RESULTS)
+        frmMain.rtfResults.Text = "Jaguar Tours" & vbLf & "See a jaguar by the river" & vbLf
+
+        ' Find First, then Find Next from past the selection, as frmFind calls them.
+        Assert.Equal(0, frmMain.Find("jaguar"))
+        Assert.Equal("Jaguar", frmMain.rtfResults.SelectedText)
+        Assert.Equal(19, frmMain.Find("jaguar", frmMain.rtfResults.SelectionStart + frmMain.rtfResults.SelectionLength + 1))
+        Assert.Equal("jaguar", frmMain.rtfResults.SelectedText)
+        Assert.Equal(-1, frmMain.Find("jaguar", frmMain.rtfResults.SelectionStart + frmMain.rtfResults.SelectionLength + 1))
+    End Sub
+
 End Class
