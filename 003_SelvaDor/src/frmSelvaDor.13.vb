@@ -695,6 +695,7 @@ Partial Public Class frmSelvaDor
 
             End If
 
+            rtfResults.SelectionLength = 0 'Mono fails to draw a selection kept through the text loads below
             ' At zoom 1 the shadow text is copied as is. Otherwise the zoom is set on both boxes,
             ' because it is not kept through the Rtf load.
             If ResultsZoom = 1 Then

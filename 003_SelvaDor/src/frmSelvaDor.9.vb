@@ -316,7 +316,6 @@ Partial Public Class frmSelvaDor
         Try
             If MatchCase Then Options += RichTextBoxFinds.MatchCase
             If WholeWord Then Options += RichTextBoxFinds.WholeWord
-            rtfResults.SelectionLength = 0 'Mono fails to draw a selection kept through the text loads below
             Do While I <= AllTabs.Count
                 Debug.WriteLine("Searching: " & AllTabs(I).Name)
                 BuildMetaProviderResults("ExtendedFind", AllTabs(I).Name, HoldResults)
