@@ -253,7 +253,7 @@ Partial Public Class frmSelvaDor
     ''' through ExtendedFind. Returns the match position or -1.
     ''' </summary>
     Public Function Find(ByVal Target As String, Optional ByVal Start As Integer = -1, Optional ByVal MatchCase As Boolean = False, Optional ByVal WholeWord As Boolean = False) As Integer
-        Dim Found As Integer
+        Dim Found As Integer = -1
         Dim Options As Windows.Forms.RichTextBoxFinds = RichTextBoxFinds.None
         Dim WhereIndex As Int16 = frmFind.cboWhere.SelectedIndex
         Dim ProviderIndex As Int16
@@ -283,9 +283,9 @@ Partial Public Class frmSelvaDor
             Else
                 Found = rtfResults.Find(Target, Options)
             End If
-            ' Found keeps its default of 0 when the start was past the end. With the search
+            ' Found keeps its default of -1 when the start was past the end. With the search
             ' not limited to the current tab, that case moves on to the next tab.
-            If WhereIndex = 0 Or Found > 0 Then
+            If WhereIndex = 0 Or Found <> -1 Then
                 If Found <> -1 Then rtfResults.Select(Found, Len(Target)) 'Mono's Find leaves the match unselected
                 Return Found
             Else

@@ -208,6 +208,10 @@ Public Class SearchWindowsTests
         Assert.Equal(19, frmMain.Find("jaguar", frmMain.rtfResults.SelectionStart + frmMain.rtfResults.SelectionLength + 1))
         Assert.Equal("jaguar", frmMain.rtfResults.SelectedText)
         Assert.Equal(-1, frmMain.Find("jaguar", frmMain.rtfResults.SelectionStart + frmMain.rtfResults.SelectionLength + 1))
+        ' In All Provider Tabs, a match at the very start is found on this tab too.
+        Global.SelvaDor.My.MyProject.Forms.frmFind.cboWhere.SelectedIndex = 1
+        Assert.Equal(0, frmMain.Find("jaguar"))
+        Assert.Equal("Jaguar", frmMain.rtfResults.SelectedText)
     End Sub
 
 End Class
