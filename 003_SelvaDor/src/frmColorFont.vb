@@ -136,17 +136,17 @@ Public Class frmColorFont
                 AddHandler lstStdColors.MeasureItem, AddressOf MeasureItemHandler
                 AddHandler lstWebColors.DrawItem, AddressOf DrawWebColorItemHandler
                 AddHandler lstWebColors.MeasureItem, AddressOf MeasureItemHandler
-                ' Clear Applied Flag
-                bApplied = False
-                ' Get the current values
-                GetCurrentValues()
-                ' Keep the original values
-                GetOriginalValues()
                 ' Default to no selecting group
                 cboSearchFor.SelectedIndex = 0
                 ' You can create the graphics object at any time, so create it here
                 If g Is Nothing Then g = rtfResults.CreateGraphics
             End If
+            ' Clear Applied Flag
+            bApplied = False
+            ' Get the current values
+            GetCurrentValues()
+            ' Keep the original values
+            GetOriginalValues()
             ' Update contents of search group treeview
             CloneTreeview()
             '

@@ -5,8 +5,8 @@ Partial Public Class frmColorFontWeb
 
     ''' <summary>
     ''' Sets up the window and the sample, and may be called more than once. The first call loads
-    ''' the sample and color data, hooks the owner-draw handlers and reads the values. Later calls
-    ''' only refresh the controls and settings.
+    ''' the sample and color data, and hooks the owner-draw handlers. Every call reads the values in
+    ''' use and refreshes the controls and settings.
     ''' </summary>
     Public Sub Init()
         Try
@@ -27,10 +27,12 @@ Partial Public Class frmColorFontWeb
                 AddHandler lstStdColors.MeasureItem, AddressOf MeasureItemHandler
                 AddHandler lstWebColors.DrawItem, AddressOf DrawWebColorItemHandler
                 AddHandler lstWebColors.MeasureItem, AddressOf MeasureItemHandler
-                bApplied = False
-                Call GetCurrentValues()
-                Call GetOriginalValues()
             End If
+
+            ' Each showing starts from the settings in use, which Reset and Cancel then return to.
+            bApplied = False
+            Call GetCurrentValues()
+            Call GetOriginalValues()
 
             ' Falls back to the first entry when nothing is selected, so the apply methods always
             ' have a selection to read.

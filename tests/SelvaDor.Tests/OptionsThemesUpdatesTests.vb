@@ -93,6 +93,26 @@ Public Class OptionsThemesUpdatesTests
     End Sub
 
     <Fact>
+    Public Sub CancelOnALaterShowingKeepsTheThemeAppliedBefore()
+        NewProgramFolder("cancel")
+        TitleColor = Color.Blue
+        Using frm As New frmColorFont
+            frm.Init()
+            frm.Show()
+            frm.optSetTitle.Checked = True
+            frm.lstStdColors.SelectedItem = frm.lstStdColors.Items.Cast(Of ColorItem)().First(Function(ci) ci.Name = "Crimson")
+            frm.btnApply.PerformClick()
+            frm.btnOK.PerformClick()
+            ' Shown again and cancelled: the colours in use are the ones it puts back.
+            frm.Init()
+            frm.Show()
+            frm.btnCancel.PerformClick()
+
+            Assert.Equal(Color.Crimson.ToArgb, TitleColor.ToArgb)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CustomColourSavedIsListedInTheOpenColourWindow()
         NewProgramFolder("colours")
         Dim frmColours As frmColorFont = SelvaDor.My.MyProject.Forms.frmColorFont
