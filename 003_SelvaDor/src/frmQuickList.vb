@@ -179,7 +179,8 @@ Public Class frmQuickList
                 Dim idx As Int16 = lst.SelectedIndices(0)
                 ' Does nothing when the first selected item is already at the top.
                 If idx > 0 Then
-                    For Each idx In lst.SelectedIndices
+                    ' ShiftItem changes the selection, so the selected indices are taken first.
+                    For Each idx In New ArrayList(lst.SelectedIndices)
                         ShiftItem(idx, -1)
                     Next
                 End If
@@ -192,9 +193,12 @@ Public Class frmQuickList
         Try
             Dim lst As ListBox = lstQuickList
             If lst.SelectedItems.Count > 0 Then
-                Dim idx As Int16 = lst.SelectedIndices(0)
+                Dim idx As Int16 = lst.SelectedIndices(lst.SelectedIndices.Count - 1)
                 If idx < lst.Items.Count - 1 Then
-                    For Each idx In lst.SelectedIndices
+                    ' The lowest selected entry moves first, so no entry is moved twice.
+                    Dim Selected As New ArrayList(lst.SelectedIndices)
+                    Selected.Reverse()
+                    For Each idx In Selected
                         ShiftItem(idx, 1)
                     Next
                 End If

@@ -129,6 +129,29 @@ Public Class GroupsFormsTests
     End Sub
 
     <Fact>
+    Public Sub QuickListManagerShiftsEverySelectedEntryOnePlace()
+        Dim frm As frmQuickList = Global.SelvaDor.My.MyProject.Forms.frmQuickList
+        Dim hList As IntPtr = frm.lstQuickList.Handle
+        With frm.lstQuickList
+            .Items.Clear()
+            .Items.AddRange(New Object() {"Quick Search", "Look It Up", "Watch", "Headlines"})
+            .SetSelected(1, True)
+            .SetSelected(2, True)
+
+            Click(frm, "btnShiftUp_Click")
+
+            Assert.Equal({"Look It Up", "Watch", "Quick Search", "Headlines"}, .Items.Cast(Of String)())
+            .ClearSelected()
+            .SetSelected(0, True)
+            .SetSelected(1, True)
+
+            Click(frm, "btnShiftDown_Click")
+
+            Assert.Equal({"Quick Search", "Look It Up", "Watch", "Headlines"}, .Items.Cast(Of String)())
+        End With
+    End Sub
+
+    <Fact>
     Public Sub FormSearchOpensTheChosenSitesWithTheFieldsFilledAndKeepsTheFieldHistory()
         Dim sFolder As String = ProgramFolder("forms")
         UseRecordingBrowser(sFolder)
