@@ -493,6 +493,7 @@ Partial Public Module Globals
             frmMiniFind.ShowGroups()
             frmSelvaDor.ShowHybridMetaGroups(False)
             frmSearchHybrid.ShowHybridMetaGroups(False)
+            frmSearchHybrid.ShowMatchingHybridGroups()
             frmScrapBook.ShowBooks()
 
             ' User config is loaded before windows are restored.
