@@ -251,7 +251,10 @@ Partial Public Class frmSelvaDor
 
     Private Sub tsmSaveSearch_Click(ByVal sender As System.Object, ByVal e As EventArgs) Handles tsmSaveSearch.Click
         Try
-            If SearchGroupSelected() Then
+            ' A form search is saved with its checked sites, as btnFindForm searches them, not a group.
+            If SearchModeMain = SearchModes.SM_FORM Then
+                If CustomProviderSelected() Then SaveSearch()
+            ElseIf SearchGroupSelected() Then
                 SaveSearch()
             End If
         Catch ex As Exception
