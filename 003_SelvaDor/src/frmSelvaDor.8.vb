@@ -254,7 +254,8 @@ Partial Public Class frmSelvaDor
             ' A form search is saved with its checked sites, as btnFindForm searches them, not a group.
             If SearchModeMain = SearchModes.SM_FORM Then
                 If CustomProviderSelected() Then SaveSearch()
-            ElseIf SearchGroupSelected() Then
+            ElseIf SearchModeMain = SearchModes.SM_MATIC OrElse SearchGroupSelected() Then
+                ' Search-o-Matic picks its own random group, as btnFindoMatic searches without one.
                 SaveSearch()
             End If
         Catch ex As Exception

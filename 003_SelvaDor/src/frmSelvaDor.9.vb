@@ -40,8 +40,8 @@ Partial Public Class frmSelvaDor
         Try
             If SearchModeMain = SearchModes.SM_SIMPLE Or SearchModeMain = SearchModes.SM_MATIC Then
                 ' Comparing with Nothing treats Nothing as an empty string, so a blank or
-                ' whitespace-only target is rejected.
-                If Trim(cboSearchFor.Text) = Nothing Then
+                ' whitespace-only target is rejected. Search-o-Matic's target is in its own box.
+                If Trim(IIf(SearchModeMain = SearchModes.SM_MATIC, cboSearchMatic.Text, cboSearchFor.Text)) = Nothing Then
                     MsgBox("Please enter a Search Target")
                     Return Nothing
                 End If
