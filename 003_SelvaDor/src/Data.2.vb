@@ -349,6 +349,17 @@ Partial Module Data
   End Sub
 
 
+  ' The results shown go with an entry about to be saved only when it is the search that found them.
+  Public Sub TakeShownResults(ByVal SearchEntry As SearchCacheEntry)
+    Try
+      With CurrentSearchEntry
+        If SearchEntry.Meta AndAlso .Meta AndAlso SearchEntry.SearchMode = .SearchMode AndAlso SearchEntry.ProviderGroup = .ProviderGroup AndAlso SearchEntry.SearchTarget = .SearchTarget Then SearchEntry.MetaResults = .MetaResults.Copy
+      End With
+    Catch ex As Exception
+      LogError(ex)
+    End Try
+  End Sub
+
   Public Sub SaveSearchCacheEntry(Optional ByVal SearchEntry As SearchCacheEntry = Nothing, _
   Optional ByVal FileName As String = Nothing, Optional ByVal IncludeMeta As Boolean = True)
 

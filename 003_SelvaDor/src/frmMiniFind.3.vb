@@ -595,8 +595,7 @@ Partial Public Class frmMiniFind
 
             If scThis Is Nothing = False Then
 
-                ' The results shown go with the entry only when it is the search that found them.
-                If scThis.Meta AndAlso CurrentSearchEntry.Meta AndAlso scThis.SearchMode = CurrentSearchEntry.SearchMode AndAlso scThis.ProviderGroup = CurrentSearchEntry.ProviderGroup AndAlso scThis.SearchTarget = CurrentSearchEntry.SearchTarget Then scThis.MetaResults = CurrentSearchEntry.MetaResults.Copy
+                TakeShownResults(scThis)
 
                 With frmSaveSearch
                     .txtName.Text = scThis.ToString()

@@ -596,8 +596,7 @@ Partial Public Class frmSelvaDor
             ' No dialog is shown when there is no entry to save.
             Dim sc As SearchCacheEntry = SavedSearchEntry()
             If sc IsNot Nothing Then
-                ' The results shown go with the entry only when it is the search that found them.
-                If sc.Meta AndAlso Globals.CurrentSearchEntry.Meta AndAlso sc.SearchMode = Globals.CurrentSearchEntry.SearchMode AndAlso sc.ProviderGroup = Globals.CurrentSearchEntry.ProviderGroup AndAlso sc.SearchTarget = Globals.CurrentSearchEntry.SearchTarget Then sc.MetaResults = Globals.CurrentSearchEntry.MetaResults.Copy
+                Data.TakeShownResults(sc)
                 Dim fSave As frmSaveSearch = frmSaveSearch
                 fSave.txtName.Text = sc.ToString
                 fSave.CurrentBasePath = Globals.sSearchesPath
