@@ -864,7 +864,7 @@ Partial Module Data
                 ' frmMiniFind
                 With frmMiniFind
                     SetSavedIndex(.cboSearchFor, dtUserData, cSearchForIdxT)
-                    .lblProvidersCover.Visible = BoolVal(GetNamedColumn(dtUserData, cProvidersCoverVis, TorF(.lblProvidersCover.Visible)))
+                    .ShowFullList(BoolVal(GetNamedColumn(dtUserData, cProvidersCoverVis, TorF(.lblProvidersCover.Visible))))
                     SetSavedIndex(.tscCategories, dtUserData, cCategoriesIdx)
                     SetSavedIndex(.cboAge, dtUserData, cAgeIdxT)
                     SetSavedIndex(.cboAllWords, dtUserData, cAllWordsIdxT)

@@ -277,17 +277,18 @@ Partial Public Module Globals
         Try
             With cbo
                 If .Items.Count > 0 Then
-                    TargetText = UCase(TargetText)
                     For iItem = 0 To .Items.Count - 1
-                        ' This match ignores case but not spaces. With no match, the first item is
-                        ' selected and the function falls through to return False.
-                        If UCase(.Items(iItem).ToString) = TargetText Then
+                        ' This match ignores case but not spaces. With no match, a fixed list
+                        ' selects its first item, a box the user types in shows the text itself,
+                        ' and the function falls through to return False.
+                        If UCase(.Items(iItem).ToString) = UCase(TargetText) Then
                             .SelectedIndex = iItem
                             Return True
                         End If
                     Next
-                    .SelectedIndex = 0
+                    If .DropDownStyle = ComboBoxStyle.DropDownList Then .SelectedIndex = 0
                 End If
+                If .DropDownStyle <> ComboBoxStyle.DropDownList Then .SelectedIndex = -1 : .Text = TargetText
             End With
         Catch ex As Exception
             LogError(ex)

@@ -320,6 +320,8 @@ Partial Public Class frmMiniFind
 
         Try
 
+            ' A search still running is stopped and filed before its entry is replaced.
+            StopSearch()
             CurrentSearchEntry.Clear()
 
             ReadSearchEntry(FullName, CurrentSearchEntry)
@@ -363,6 +365,17 @@ Partial Public Class frmMiniFind
                         If .Meta = True Then
 
                             If CurrentGroupMini Is Nothing = False Then
+                                ' The pages are made for the opened search's own providers, each
+                                ' linking to its page of that search.
+                                ActiveGroup.Providers.Clear()
+                                If .SearchMode = SearchModes.SM_ADVANCED Then BuildAdvancedParamCollection()
+                                For Each pgeSource As ProviderGroupEntry In CurrentGroupMini.Providers
+                                    Dim pProvider As Provider = FindProvider(pgeSource.ProviderName)
+                                    If pProvider IsNot Nothing Then
+                                        If .SearchMode = SearchModes.SM_ADVANCED Then pProvider.RefreshURL = aLib.AdvancedSearchURL(pProvider.Name, 10S) Else pProvider.RefreshURL = PrepURL(pProvider.StartURL, .Target, pProvider)
+                                        ActiveGroup.Providers.Add(New ProviderGroupEntry(pgeSource.ProviderName, pProvider.RefreshURL), pgeSource.ProviderName)
+                                    End If
+                                Next
                                 MakeDataViews(.MetaResults)
                                 CreateWebResultsPages()
                             End If

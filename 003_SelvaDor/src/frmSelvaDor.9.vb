@@ -533,6 +533,10 @@ Partial Public Class frmSelvaDor
                         Case SearchModes.SM_FORM
                             LoadForm(sFormsPath & .FormName & "\" & .FormName & ".xml")
                             RestoreFormSearchTermCollection(.FormTerms, pnlSearchForm)
+                            ' The sites chosen are the ones the search was saved with.
+                            For Each li As ListViewItem In frmChooseProviders.lvwProviders.Items
+                                li.Checked = .Providers.Cast(Of String).Contains(li.SubItems(1).Text)
+                            Next
                     End Select
                     If .Meta Then
                         tspViewMode.Enabled = True

@@ -80,6 +80,60 @@ Public Class SearchWindowsTests
     End Sub
 
     <Fact>
+    Public Sub OpenedToolbarSearchShowsItsOwnWordsAndBlanksAndWritesItsOwnPages()
+        Dim sFolder As String = NewProgramFolder("opened")
+        Dim frmMini As frmMiniFind = Global.SelvaDor.My.MyProject.Forms.frmMiniFind
+        Globals.ResultsDest = Globals.BrowserTypes.BT_NONE
+        Dim prvEngine As New Provider("Opened Engine", "", True, False, "http://www.google.com/search?q=")
+        Dim pgSimple As New ProviderGroup("Opened Simple")
+        pgSimple.Providers.Add(New ProviderGroupEntry(prvEngine.Name), prvEngine.Name)
+        ' The advanced search's group is listed in the toolbar only, so no pages are made for it.
+        Dim pgAdvanced As New ProviderGroup("Opened Advanced")
+        Globals.BaseProviders.Add(prvEngine, prvEngine.Name)
+        Globals.BaseProviderGroups.Add(pgSimple, pgSimple.Name)
+        frmMini.cboQuickList.Items.AddRange({pgSimple, pgAdvanced})
+        Dim miRestore As MethodInfo = GetType(frmMiniFind).GetMethod("RestoreSearchCacheEntry", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Try
+            ' Each box shows the first word of its history, none of them the saved search's.
+            For Each cboWords As ComboBox In {frmMini.cboSearchFor, frmMini.cboAllWords, frmMini.cboExactPhrase, frmMini.cboNotWords}
+                cboWords.Items.Clear()
+                cboWords.Items.AddRange({"astronomy", "travel", "home repair", "paris"})
+                cboWords.SelectedIndex = 0
+            Next
+
+            ' A simple search saved with its results comes back with its words, and its pages are
+            ' its own engine's results, linking to that engine's page of the search.
+            Dim seSimple As New SearchCacheEntry
+            seSimple.Init(True, pgSimple.Name, "solar system")
+            AddResults(seSimple, prvEngine.Name, "Solar System Facts", "www.solarfacts.org")
+            Data.SaveSearchCacheEntry(seSimple, Path.Combine(sFolder, "simple.xml"), True)
+            miRestore.Invoke(frmMini, {Path.Combine(sFolder, "simple.xml"), False})
+            Assert.Equal("solar system", frmMini.cboSearchFor.Text)
+            Dim sPage As String = File.ReadAllText(Directory.GetFiles(sFolder, prvEngine.Name & ".htm", SearchOption.AllDirectories).Single())
+            Assert.Contains("www.solarfacts.org", sPage)
+            Assert.Contains("http://www.google.com/search?q=solar", sPage)
+
+            ' An advanced search of one word: the boxes saved blank stay blank.
+            Dim colParams As New Collection
+            For Each sKey As String In {"Age", "AllWords", "AnyWords", "Content", "Domain", "ExactPhrase", "Format", "Language", "LinksTo", "Location", "NotWords", "Region"}
+                colParams.Add(If(sKey = "AllWords", "python", ""), sKey)
+            Next
+            Dim seAdvanced As New SearchCacheEntry
+            seAdvanced.Init(pgAdvanced.Name, colParams)
+            Data.SaveSearchCacheEntry(seAdvanced, Path.Combine(sFolder, "advanced.xml"), False)
+            miRestore.Invoke(frmMini, {Path.Combine(sFolder, "advanced.xml"), False})
+            Assert.Equal({"python", "", ""}, {frmMini.cboAllWords.Text, frmMini.cboExactPhrase.Text, frmMini.cboNotWords.Text})
+        Finally
+            Globals.BaseProviders.Remove(prvEngine.Name)
+            Globals.BaseProviderGroups.Remove(pgSimple.Name)
+            frmMini.cboQuickList.Items.Remove(pgSimple)
+            frmMini.cboQuickList.Items.Remove(pgAdvanced)
+            Globals.ActiveGroup.Providers.Clear()
+            frmMini.SetSearchMode(Globals.SearchModes.SM_SIMPLE)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ResultsExportAsCsvTextAndXmlInRankOrderOrByProvider()
         Dim sFolder As String = NewProgramFolder("export")
         Globals.CurrentSearchEntry.Init(True, "Quick Search", "guide")
