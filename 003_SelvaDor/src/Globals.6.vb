@@ -83,15 +83,15 @@ Partial Public Module Globals
 
         ' < Result - Title
         xmlWriter.WriteStartElement("Title")
-        xmlWriter.WriteString(Title)
+        xmlWriter.WriteRaw(Title)
         xmlWriter.WriteEndElement()
         ' < Result - Description
         xmlWriter.WriteStartElement("Desc")
-        xmlWriter.WriteString(Desc)
+        xmlWriter.WriteRaw(Desc)
         xmlWriter.WriteEndElement()
         ' < Result - URL
         xmlWriter.WriteStartElement("URL")
-        xmlWriter.WriteString(URL)
+        xmlWriter.WriteRaw(URL)
         xmlWriter.WriteEndElement()
         xmlWriter.WriteEndElement()
     Catch ex As Exception

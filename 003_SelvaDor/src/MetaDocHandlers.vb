@@ -757,7 +757,8 @@ Module MetaDocHandlers
                 .pnlTabsOuter.Top = 0
             End With
 
-            If CommandMode Or
+            ' The page-size pass is no search of the user's, so it is not filed either.
+            If CommandMode Or (CurrentGroup IsNot Nothing AndAlso CurrentGroup.Name = "Set Page Sizes") Or
                (FormMode = FormModes.FM_MINI And
                   (SearchModeMini = SearchModes.SM_MATIC Or
                    SearchModeMini = SearchModes.SM_HYBRID)) Or
@@ -769,10 +770,15 @@ Module MetaDocHandlers
                 If bScriptRunning And bScriptNoShow Then
                     frmSelvaDor.tscSearches.Items.Add(CurrentSearchEntry.ToString)
                 Else
-                    bSavingCacheEntry = True
+                    ' The full window's own search is showing already. A toolbar meta search is
+                    ' loaded into its tabs and results (as at start, its search boxes left as they
+                    ' are), so its tabs show that search and not the browsers the toolbar reused.
+                    bSavingCacheEntry = FormMode = FormModes.FM_MAIN Or Not CurrentSearchEntry.Meta
+                    bRestoringCache = True
                     frmSelvaDor.tscSearches.SelectedIndex =
                     frmSelvaDor.tscSearches.Items.Add(CurrentSearchEntry.ToString)
                     bSavingCacheEntry = False
+                    bRestoringCache = False
                 End If
             End If
 

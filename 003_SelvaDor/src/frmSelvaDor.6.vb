@@ -48,10 +48,12 @@ Partial Public Class frmSelvaDor
                     tsmGroupMembersS.Visible = True
                     tsmEditGroupS.Visible = True
                     tsmAddToQuickListS.Visible = True
+                    tsmDeleteGroupS.Visible = True
                 Else
                     tsmGroupMembersS.Visible = False
                     tsmEditGroupS.Visible = False
                     tsmAddToQuickListS.Visible = False
+                    tsmDeleteGroupS.Visible = False
                 End If
 
                 ' A right-click does not change a TreeView's selection on its own. Selecting the

@@ -137,7 +137,7 @@ Public Class SearchWindowsTests
     Public Sub ResultsExportAsCsvTextAndXmlInRankOrderOrByProvider()
         Dim sFolder As String = NewProgramFolder("export")
         Globals.CurrentSearchEntry.Init(True, "Quick Search", "guide")
-        AddResults(Globals.CurrentSearchEntry, "Google", "Travel Guide to Paris", "www.parisvisitor.com", "Coffee Brewing Guide", "www.coffeeguide.com")
+        AddResults(Globals.CurrentSearchEntry, "Google", "Travel Guide to Paris & Lyon's <Best>", "www.parisvisitor.com", "Coffee Brewing Guide", "www.coffeeguide.com")
         AddResults(Globals.CurrentSearchEntry, "Yahoo", "Coffee Brewing Guide", "www.coffeeguide.com")
         Dim sSearch As String = Globals.CurrentSearchEntry.ToString()
 
@@ -146,7 +146,7 @@ Public Class SearchWindowsTests
         Globals.ExportResultssCSV(Globals.ResultViews.RV_TEXT, sCsv, Globals.sAllProviders, True, False)
         Assert.Equal({"""Title"",""Description"",""URL""",
                       """Coffee Brewing Guide"",""About Coffee Brewing Guide"",""www.coffeeguide.com""",
-                      """Travel Guide to Paris"",""About Travel Guide to Paris"",""www.parisvisitor.com"""},
+                      """Travel Guide to Paris & Lyon's <Best>"",""About Travel Guide to Paris & Lyon's <Best>"",""www.parisvisitor.com"""},
                      File.ReadAllLines(sCsv).Where(Function(sLine) sLine <> "").ToArray())
 
         ' One provider as text, under a header naming the search and the provider.
@@ -158,11 +158,14 @@ Public Class SearchWindowsTests
         Assert.Contains("www.coffeeguide.com", sWritten)
         Assert.DoesNotContain("www.parisvisitor.com", sWritten)
 
+        ' Read back, the XML gives each result's own text.
+
         Dim sXml As String = Path.Combine(sFolder, "all.xml")
         Globals.ExportResultsXML(Globals.ResultViews.RV_TEXT, sXml, Globals.sAllProviders, sSearch, "guide", True)
         Dim xdResults As Xml.Linq.XDocument = Xml.Linq.XDocument.Load(sXml)
         Assert.Equal("guide", xdResults.Root.Element("Target").Value)
         Assert.Equal({"www.coffeeguide.com", "www.parisvisitor.com"}, xdResults.Root.Elements("Result").Select(Function(xeResult) xeResult.Element("URL").Value).ToArray())
+        Assert.Equal("Travel Guide to Paris & Lyon's <Best>", xdResults.Root.Elements("Result").Last().Element("Title").Value)
     End Sub
 
     <Fact>
@@ -245,6 +248,14 @@ Public Class SearchWindowsTests
             Assert.Equal(0, Globals.ActiveGroup.Providers.Count)
             Dim pgeQueued As ProviderGroupEntry = Globals.PendingGroup.Providers(prvSized.Name)
             Assert.StartsWith("http://www.ask.com/web?q=&n=", pgeQueued.URL)
+
+            ' Its page in, the pass ends and leaves the search history as it was.
+            Dim iSearches As Integer = frmMain.tscSearches.Items.Count
+            Globals.FormMode = Globals.FormModes.FM_MAIN
+            Globals.ActiveGroup.Providers.Add(pgeQueued, prvSized.Name)
+            MetaDocHandlers.WrapUpDoc(prvSized)
+            Assert.Equal(iSearches, frmMain.tscSearches.Items.Count)
+            Assert.Empty(Directory.GetFiles(Globals.sCachePath, "*.xml"))
         Finally
             Globals.BaseProviders.Remove(prvSized.Name)
             Globals.BaseProviderGroups.Remove(pgSizes.Name)
