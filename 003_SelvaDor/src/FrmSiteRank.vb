@@ -415,6 +415,8 @@ Partial Public Class frmSiteRank
         Try
             PrintText = Text
             dlgPrint.Document = pdPrint
+            ' A print controller left by an earlier preview would draw the pages there (Mono)
+            pdPrint.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
             If dlgPrint.ShowDialog = Windows.Forms.DialogResult.OK Then
                 pdPrint.Print()
             End If
@@ -427,6 +429,8 @@ Partial Public Class frmSiteRank
     Private Sub PrintPreviewDoc(ByVal Text As String)
         Try
             PrintText = Text
+            ' A print controller left by an earlier print would send the preview to the printer (Mono)
+            pdPrint.PrintController = New System.Drawing.Printing.PreviewPrintController
             With dlgPrintPreview
                 .Document = pdPrint
                 .Height = 800

@@ -306,7 +306,7 @@ Module Scripting
 
                     Case sScrLog
 
-                        SetLog(LineParamValue(ScriptStep))
+                        Monitor(SetLog(LineParamValue(ScriptStep)))
 
                     Case sScrLogWrite
 
@@ -1794,6 +1794,8 @@ Module Scripting
             ' Open the Log File in Append mode
             '
             swLog = New IO.StreamWriter(File, True)
+            ' Each line reaches the file at once, so what was logged stays when Stop ends the program.
+            swLog.AutoFlush = True
 
             ' Write a line into the file indicating that it has now been opened
             '

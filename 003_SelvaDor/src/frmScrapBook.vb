@@ -703,6 +703,7 @@ Public Class frmScrapBook
                 ' The same applies to StdColor below.
                 StdFont = FontDialog.Font
                 rtfScraps.SelectionFont = FontDialog.Font
+                bPageDirty = True
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -714,6 +715,7 @@ Public Class frmScrapBook
             If ColorDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 StdColor = ColorDialog.Color
                 rtfScraps.SelectionColor = ColorDialog.Color
+                bPageDirty = True
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -738,6 +740,7 @@ Public Class frmScrapBook
                     Case 3 : .SelectionAlignment = HorizontalAlignment.Right
                 End Select
             End With
+            bPageDirty = True
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

@@ -662,6 +662,8 @@ Public Class frmScriptBuilder
             PrintText = Text
             ' Show dialog to allow user to cancel
             dlgPrint.Document = pdPrint
+            ' A print controller left by an earlier preview would draw the pages there (Mono)
+            pdPrint.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
             If dlgPrint.ShowDialog = DialogResult.OK Then pdPrint.Print()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -672,6 +674,8 @@ Public Class frmScriptBuilder
         ' Reset for the same reason as in PrintDoc, since pdPrintPage consumes PrintText.
         PrintText = Text
         dlgPrintPreview.Document = pdPrint
+        ' A print controller left by an earlier print would send the preview to the printer (Mono)
+        pdPrint.PrintController = New System.Drawing.Printing.PreviewPrintController
         dlgPrintPreview.Height = 800
         dlgPrintPreview.Width = 800
         dlgPrintPreview.ShowDialog()

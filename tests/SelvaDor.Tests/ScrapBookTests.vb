@@ -116,6 +116,22 @@ Public Class ScrapBookTests
     End Sub
 
     <Fact>
+    Public Sub FormattingAloneIsSavedWithThePage()
+        Dim frm As SelvaDor.frmScrapBook = NewScrapBook("Styles")
+        frm.OpenScrapBook("Styles")
+        Scraps(frm).Text = "A centred title"
+        frm.SaveCurrentPage("test")
+        Dim sPage As String = SelvaDor.Globals.sScrapPath & "Styles\pg000001.rtf"
+        File.Delete(sPage)
+
+        ' Format › Alignment › Center on the whole page, then the book is saved: the page is written.
+        Scraps(frm).SelectAll()
+        Run(frm, "AlignClick", Member(frm, "tsmAlignCenter"), EventArgs.Empty)
+        frm.SaveCurrentPage("test")
+        Assert.True(File.Exists(sPage))
+    End Sub
+
+    <Fact>
     Public Sub ReplaceTypesOverEveryMatchOnThePageAndThePageIsSaved()
         Dim frm As SelvaDor.frmScrapBook = NewScrapBook("Pets")
         frm.OpenScrapBook("Pets")

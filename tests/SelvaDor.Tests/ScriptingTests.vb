@@ -80,6 +80,30 @@ Public Class ScriptingTests
     End Sub
 
     <Fact>
+    Public Sub ScriptLogTellsTheMonitorOfASecondLogAndHoldsEachLineAsItIsWritten()
+        Dim sDir As String = NewFolder("scriptlog") & "/"
+        Globals.sAppPath = sDir
+        ' Its timers set up as at start, so the pause ends.
+        Scripting.InitScripting()
+        Scripting.StartScript(String.Join(vbCrLf, {"Log " & sDir & "first.log", "Log " & sDir & "second.log", "LogWrite kept", "Pause 2", "LogWrite resumed"}), "log.scr")
+
+        ' Paused: what was logged is in the file already, as it must be when Stop ends the program.
+        Assert.True(Scripting.bScriptRunning)
+        Using srLog As New StreamReader(New FileStream(sDir & "first.log", FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Assert.Contains("kept", srLog.ReadToEnd())
+        End Using
+        Assert.Contains("Log File is already opened.", Global.SelvaDor.My.MyProject.Forms.frmScriptMonitor.txtScript.Text)
+        Assert.False(File.Exists(sDir & "second.log"))
+
+        Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
+        Do While Scripting.bScriptRunning AndAlso sw.ElapsedMilliseconds < 30000
+            Application.DoEvents()
+            Threading.Thread.Sleep(5)
+        Loop
+        Assert.False(Scripting.bScriptRunning)
+    End Sub
+
+    <Fact>
     Public Sub CommandLineScriptSearchesExportsRanksFilesThemAndExits()
         ' SelvaDor's program folder, with RankTracker.exe beside SelvaDor.exe as the build puts it.
         Dim sFolder As String = NewFolder("selvador-script")
