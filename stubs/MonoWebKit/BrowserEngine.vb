@@ -13,7 +13,7 @@ Namespace Mono.WebKit
         Private ReadOnly browserWindow As BrowserWindow
         Private navigationId As Integer
         Private isShutDown As Boolean
-        Private hostControl As System.Windows.Forms.WebBrowser
+        Friend hostControl As System.Windows.Forms.WebBrowser
         Private pageView As TextBox      ' the page is shown as its text
 
         Public Sub New()
@@ -329,8 +329,10 @@ Namespace Mono.WebKit
             GoIndex(index)
         End Sub
 
+        ' Mono's WebBrowser.Refresh() (IfExpired: None) drops the document, and Mono's Control.OnEnabledChanged
+        ' calls it whenever a dialog disables or enables the window: the page shown has not expired, only its document comes back.
         Public Sub Reload(ByVal options As ReloadOption) Implements INavigation.Reload
-            GoIndex(index)
+            If options <> ReloadOption.None Then GoIndex(index) Else GetType(WebBrowserBase).GetField("documentReady", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(browser.hostControl, True)
         End Sub
 
         Public Sub [Stop]() Implements INavigation.Stop
