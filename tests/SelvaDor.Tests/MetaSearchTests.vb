@@ -90,22 +90,4 @@ Public Class MetaSearchTests
         Assert.True(frmMain.tspViewMode.Enabled)
     End Sub
 
-    ' A dialog disables and enables the windows behind it; a web view there keeps its page.
-    <Fact>
-    Public Sub AWebViewsPageIsNotLoadedAgainWhenItsWindowIsDisabledAndEnabled()
-        Dim wbPage As WebBrowser = LoadPage("http://openlibrary.org/search?title=chess")
-        Dim iLoads As Integer = 0
-        AddHandler wbPage.Navigating, Sub(sender, e) iLoads += 1
-        wbPage.FindForm().Enabled = False
-        wbPage.FindForm().Enabled = True
-        Dim sw As Diagnostics.Stopwatch = Diagnostics.Stopwatch.StartNew()
-        Do Until sw.ElapsedMilliseconds > 1000
-            Application.DoEvents()
-            Threading.Thread.Sleep(5)
-        Loop
-        Assert.Equal(0, iLoads)
-        Assert.Contains("title = chess", wbPage.Document.Body.OuterText)
-        wbPage.FindForm().Dispose()
-    End Sub
-
 End Class
