@@ -34,8 +34,8 @@ Public Class EvaluationMonitor
         Try
             If File.Exists(sStoreFile) Then
                 sLines = File.ReadAllLines(sStoreFile)
-                ' A first-use date that can't be read is taken from when the file was last written.
-                dFirstUse = ReadDate(sLines, 0, File.GetLastWriteTime(sStoreFile).Date)
+                ' A first-use date that can't be read starts no fresh trial, as below.
+                dFirstUse = ReadDate(sLines, 0, Today.AddYears(-1))
                 dLastUse = ReadDate(sLines, 1, dFirstUse)
             End If
             If dLastUse < Today Then dLastUse = Today
@@ -43,7 +43,9 @@ Public Class EvaluationMonitor
             Directory.CreateDirectory(Path.GetDirectoryName(sStoreFile))
             File.WriteAllLines(sStoreFile, New String() {dFirstUse.ToString(DATE_FORMAT, CultureInfo.InvariantCulture), dLastUse.ToString(DATE_FORMAT, CultureInfo.InvariantCulture)})
         Catch ex As Exception
-            ' Where the dates can be neither read nor stored, the count runs from what was read.
+            ' A store that can't be read or written (a folder in its place) starts no fresh trial:
+            ' the first use is taken as a year back, past the end of the evaluation.
+            dFirstUse = Today.AddYears(-1)
         End Try
     End Sub
 
