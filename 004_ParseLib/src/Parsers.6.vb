@@ -310,7 +310,7 @@ Partial Public Class Parsers
             For Each Elem In Links
                 ti = InStr(Elem.OuterHtml, PartialURL, CompareMethod.Text)
                 If ti Then
-                    n = InStr(ti + 1, Elem.OuterHtml, "'", CompareMethod.Text)
+                    n = InStr(ti + 1, Elem.OuterHtml, """", CompareMethod.Text)
                     If n Then Return Mid(Elem.OuterHtml, ti, n - ti)
                 End If
             Next

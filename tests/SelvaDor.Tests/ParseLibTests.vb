@@ -79,4 +79,35 @@ Public Class ParseLibTests
         Assert.Equal("http://www.mamma.com/Mamma?query=guide&start=10", sNextURL)
     End Sub
 
+    ' Lycos' second layout: title, description and address lines after the "(Info)" line, an address cut short.
+    <Fact>
+    Public Sub LycosSecondLayoutReadsItsResultsAndSetsTheNextPage()
+        AssertSecondLayoutReadsTwoGuides("LycosParser", "http://search.lycos.com/?query=guide&page2=1",
+            "<HTML><BODY>Web Results for guide (Info)<BR>" & vbCrLf &
+            "<A href=""http://www.homerepair.com/guide"">Home Repair Guide</A><BR>Fix it yourself.<BR>www.homerepair.com/gu...<BR>" & vbCrLf &
+            "<A href=""http://www.maps.example/guide"">Map Guide</A><BR>Find the way.<BR>www.maps.example/guide<BR>" & vbCrLf &
+            "SPONSORED LINKS<BR><A href=""?query=guide&amp;page2=1"">Next &gt;</A>" & vbCrLf &
+            "</BODY></HTML>")
+    End Sub
+
+    ' Yahoo's second layout: the first title on the "WEB RESULTS" line, an address cut short.
+    <Fact>
+    Public Sub YahooSecondLayoutReadsItsResultsAndSetsTheNextPage()
+        AssertSecondLayoutReadsTwoGuides("YahooParser", "http://search.yahoo.com/search?p=guide&b=11",
+            "<HTML><BODY>WEB RESULTS <A href=""http://www.homerepair.com/guide"">Home Repair Guide</A><BR>Fix it yourself.<BR>www.homerepair.com/guide - Cached<BR>" & vbCrLf &
+            "<A href=""http://www.maps.example/guide"">Map Guide</A><BR>Find the way.<BR>www.maps.example/gu... - Cached<BR>" & vbCrLf &
+            "SPONSOR RESULTS<BR><A href=""http://search.yahoo.com/search?p=guide&amp;b=11"">Next &gt;</A>" & vbCrLf &
+            "</BODY></HTML>")
+    End Sub
+
+    ' The parser reads the page's two guides (title, description, whole address) and its next page.
+    Private Sub AssertSecondLayoutReadsTwoGuides(ByVal Parser As String, ByVal NextURL As String, ByVal Html As String)
+        Dim sNextURL As String = Nothing
+        Dim colResults As List(Of ParseLib.ParsedLink) = ParsePage(NewParsers(), Parser, LoadPage(Nothing, Html), 10, sNextURL)
+        Assert.Equal({"Home Repair Guide", "Map Guide"}, colResults.Select(Function(plResult) plResult.Title))
+        Assert.Equal({"Fix it yourself.", "Find the way."}, colResults.Select(Function(plResult) plResult.Desc))
+        Assert.Equal({"www.homerepair.com/guide", "www.maps.example/guide"}, colResults.Select(Function(plResult) plResult.DislpayURL))
+        Assert.Equal(NextURL, sNextURL)
+    End Sub
+
 End Class
