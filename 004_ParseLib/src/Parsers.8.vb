@@ -292,7 +292,6 @@ Partial Public Class Parsers
             Dim TempNum As Short
             Dim SubNum As Integer
             Dim Source As String
-            Dim LineNum2 As Short
 
             'Find the start of the web searches
             While LineNum < UBound(Lines) AndAlso InStr(Lines(LineNum), "WEB RESULTS") = 0
@@ -414,21 +413,13 @@ Partial Public Class Parsers
                     LinkCount += 1
                     LineNum += 3
 
+                    ' A "more results from" line after the URL is passed over.
+                    If InStr(Lines(LineNum), "more results from ", CompareMethod.Text) <> 0 Then LineNum += 1
                     ' A sponsor marker at the start of the line after the URL ends the web
                     ' results.
                     If InStr(Trim(Lines(LineNum)), "SPONSOR RESULTS", CompareMethod.Text) = 1 Then
                         Exit While
                     End If
-                    LineNum2 = LineNum
-                    ' This scans every remaining line, not just the next one, and jumps to the
-                    ' line after the first "more results from" it finds.
-                    While LineNum2 < UBound(Lines) - 3
-                        If InStr(Lines(LineNum2), "more results from ", CompareMethod.Text) <> 0 Then
-                            LineNum = LineNum2 + 1
-                            Exit While
-                        End If
-                        LineNum2 += 1
-                    End While
                 End If
             End While
 

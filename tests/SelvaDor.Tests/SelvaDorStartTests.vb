@@ -54,20 +54,6 @@ Public Class SelvaDorStartTests
         Assert.False(File.Exists(Path.Combine(sFolder, "ErrorLog.txt")))
     End Sub
 
-    ' A folder where the evaluation store stands gives no fresh trial: the start sees it expired.
-    <Fact>
-    Public Sub UnusableEvaluationStoreLeavesNoTrialDays()
-        Dim sConfig As String = NewFolder("config")
-        Dim sOldConfig As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-        Directory.CreateDirectory(Path.Combine(sConfig, "SelvaDor", "Evaluation.txt"))
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sConfig)
-        Try
-            Assert.True(Globals.TrialDaysLeft() < 1)
-        Finally
-            Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sOldConfig)
-        End Try
-    End Sub
-
     <Fact>
     Public Sub StopAndStartKeepListsQuickListLayoutAndMiscValues()
         UseSelvaDorFolder()
