@@ -286,9 +286,13 @@ Partial Public Module Globals
                             Return True
                         End If
                     Next
-                    If .DropDownStyle = ComboBoxStyle.DropDownList Then .SelectedIndex = 0
                 End If
-                If .DropDownStyle <> ComboBoxStyle.DropDownList Then .SelectedIndex = -1 : .Text = TargetText
+                If .DropDownStyle <> ComboBoxStyle.DropDownList Then
+                    .SelectedIndex = -1
+                    .Text = TargetText
+                ElseIf .Items.Count > 0 Then
+                    .SelectedIndex = 0
+                End If
             End With
         Catch ex As Exception
             LogError(ex)
