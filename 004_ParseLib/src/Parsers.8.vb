@@ -329,9 +329,8 @@ Partial Public Class Parsers
                         TempPos1 = InStr(Title, "WEB RESULTS")
                         If TempPos1 <> 0 Then
                             ' "WEB RESULTS" is 11 characters, so this keeps only what follows the
-                            ' marker. For example, "WEB RESULTS Foo" (15 characters, marker at 1)
-                            ' keeps the last 4, " Foo".
-                            Title = Right(Title, Len(Title) - TempPos1 - 10)
+                            ' marker. For example, "WEB RESULTS Foo" keeps "Foo".
+                            Title = Trim(Right(Title, Len(Title) - TempPos1 - 10))
                         End If
                     End If
                     If InStr(Lines(LineNum + 1), " - View as HTML") > 0 Then LineNum += 1

@@ -90,11 +90,11 @@ Public Class ParseLibTests
             "</BODY></HTML>")
     End Sub
 
-    ' Yahoo's second layout: the first title on the "WEB RESULTS" line, an address cut short, more from a site.
+    ' Yahoo's second layout: the first title on the "WEB RESULTS" line, addresses cut short, more from a site.
     <Fact>
     Public Sub YahooSecondLayoutReadsItsResultsAndSetsTheNextPage()
         AssertSecondLayoutReadsTwoGuides("YahooParser", "http://search.yahoo.com/search?p=guide&b=11",
-            "<HTML><BODY>WEB RESULTS <A href=""http://www.homerepair.com/guide"">Home Repair Guide</A><BR>Fix it yourself.<BR>www.homerepair.com/guide - Cached<BR>" & vbCrLf &
+            "<HTML><BODY>WEB RESULTS <A href=""http://www.homerepair.com/guide"">Home Repair Guide</A><BR>Fix it yourself.<BR>www.homerepair.com/gu... - Cached<BR>" & vbCrLf &
             "<A href=""http://www.maps.example/guide"">Map Guide</A><BR>Find the way.<BR>www.maps.example/gu... - Cached<BR>More results from www.maps.example<BR>" & vbCrLf &
             "SPONSOR RESULTS<BR>Guide Books<BR>Great deals.<BR>ads.example.com<BR><A href=""http://search.yahoo.com/search?p=guide&amp;b=11"">Next &gt;</A>" & vbCrLf &
             "</BODY></HTML>")
