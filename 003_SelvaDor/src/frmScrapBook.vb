@@ -913,6 +913,9 @@ Public Class frmScrapBook
 
                 curPage = CType(cboPages.SelectedItem, Classes.PageEntry)
 
+                ' The box is given its window before the page goes in: when the window is made (on a
+                ' hidden form, at its first show) Mono's RichTextBox gives the whole text its own font.
+                If Not rtfScraps.IsHandleCreated Then rtfScraps.Handle.ToString()
                 rtfScraps.Clear()
                 ' LoadFile fires TextChanged, which sets bPageDirty. The flag is cleared again
                 ' only after the load, so a freshly opened page is not counted as edited.

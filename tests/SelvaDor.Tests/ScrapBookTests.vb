@@ -148,4 +148,22 @@ Public Class ScrapBookTests
         Assert.Equal("A cats sat; a cats ran.", Scraps(frm).Text.TrimEnd())
     End Sub
 
+    <Fact>
+    Public Sub APageOpenedWhileTheWindowIsHiddenShowsItsOwnFontsAndColours()
+        Dim frm As SelvaDor.frmScrapBook = NewScrapBook("Trip")
+        File.WriteAllText(SelvaDor.Globals.sScrapPath & "Trip\pg000001.rtf",
+            "{\rtf1{\fonttbl{\f0 Arial;}}{\colortbl ;\red255\green0\blue0;}\f0\fs16 Alpha \fs24\b \cf1 bravo\cf0\b0\fs16  charlie\par}")
+        ' As at the start: the last book's page is opened before the window is first shown.
+        frm.OpenScrapBook("Trip")
+        frm.Show()
+        Try
+            Scraps(frm).Select(6, 5)
+            Assert.True(Scraps(frm).SelectionFont.Bold)
+            Assert.Equal(12, CInt(Scraps(frm).SelectionFont.Size))
+            Assert.Equal(Drawing.Color.Red.ToArgb(), Scraps(frm).SelectionColor.ToArgb())
+        Finally
+            frm.Hide()
+        End Try
+    End Sub
+
 End Class
