@@ -165,9 +165,8 @@ Partial Module Data
     Public Sub DumpLinkTables(ByVal dsLinks As DataSet)
         'diagnostic for large DS
         Dim dt As DataTable, dtPL As DataTable, dr As DataRow
-        ' With a Short counter, a table over 32,767 rows overflows the loop, and the overflow is
-        ' caught and logged.
-        Dim i As Short
+        ' An Integer counter covers every row index a DataTable can hold.
+        Dim i As Integer
 
         ' These lookups sit outside the Try, so a Nothing dsLinks throws to the caller. A missing
         ' table instead gives Nothing here and fails inside the Try.
