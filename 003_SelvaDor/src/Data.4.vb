@@ -189,9 +189,10 @@ Partial Module Data
         Try
             With FontValue
                 ' Fields go in the order FontFromDesc reads them: name, size, bold, underline.
-                ' Italic and strikeout are not written, so they are lost on a round trip. A name
-                ' containing a semicolon would shift the later fields.
-                Return .Name & ";" & .Size.ToString & ";" & TorF(.Bold) & ";" & TorF(.Underline)
+                ' Italic and strikeout are not written, so they are lost on a round trip. The size
+                ' is written with a dot decimal separator. A name containing a semicolon would
+                ' shift the later fields.
+                Return .Name & ";" & .Size.ToString(System.Globalization.CultureInfo.InvariantCulture) & ";" & TorF(.Bold) & ";" & TorF(.Underline)
             End With
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -206,7 +207,7 @@ Partial Module Data
         ' Turn an XML encoded font into a font
 
         Dim FontName As String = "Tahoma"
-        Dim FontSize As Short = 10
+        Dim FontSize As Single = 10
         Dim Bold As Boolean = False
         Dim Underline As Boolean = False
         Dim StyleAdder As FontStyle = FontStyle.Regular
@@ -216,11 +217,10 @@ Partial Module Data
             Bits = FontLine.Split(CChar(";"))
             If Bits IsNot Nothing Then
                 FontName = Bits(0)
-                ' Size is cut to a whole number. Val("10.5") is 10.5 and CShort rounds half to
-                ' even, giving 10, while "11.5" gives 12. A culture that writes "10,5" is read as
-                ' 10, since Val stops at the comma. Text with no number yields size 0, which the
-                ' Font constructor rejects, so the result is Nothing.
-                If UBound(Bits) > 0 Then FontSize = CShort(Val(Bits(1)))
+                ' Size keeps its fraction, so "10.5" is 10.5. A comma decimal separator, as
+                ' written by older saves in some cultures, is read as a dot. Text with no number
+                ' yields size 0, which the Font constructor rejects, so the result is Nothing.
+                If UBound(Bits) > 0 Then FontSize = CSng(Val(Bits(1).Replace(",", ".")))
                 If UBound(Bits) > 1 Then Bold = BoolVal(Bits(2))
                 If UBound(Bits) > 2 Then Underline = BoolVal(Bits(3))
             End If
