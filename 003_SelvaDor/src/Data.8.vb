@@ -365,7 +365,9 @@ Friend Module DataAdvanced
         Try
 
             ' With no providers in the group, the loop is skipped and the row is accepted.
+            Dim bChecked As Boolean = False
             For Each ProviderEntry As ProviderGroupEntry In ProviderGroup.Providers
+                bChecked = True
 
                 'if target doesn't contain provider, return false
                 If Not drSource.Table.Columns.Contains(ProviderEntry.ProviderName) Then Return False
@@ -385,7 +387,7 @@ Friend Module DataAdvanced
             Next
 
             'matched all alements
-            Return True
+            Return MatchAll Or Not bChecked
 
         Catch ex As Exception
 
