@@ -308,8 +308,9 @@ Partial Public Module Globals
     End Function
 
     Public Function GetVersionFile() As DataSet
+        Dim wbfVersion As WebClient = Nothing
         Try
-            Dim wbfVersion As New WebClient
+            wbfVersion = New WebClient
             wbfVersion.DownloadFile("http://dl.example/updates/app/versions.xml", sAppPath & "Versions.xml")
             wbfVersion.Dispose()
             wbfVersion = Nothing
@@ -320,13 +321,15 @@ Partial Public Module Globals
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
+        Finally
+            If wbfVersion IsNot Nothing Then wbfVersion.Dispose()
         End Try
         Return Nothing
 
     End Function
 
     Public Function GetUpdateInfoFile(ByVal FileName As String) As Boolean
-        Dim wbfUpdateInfo As WebClient
+        Dim wbfUpdateInfo As WebClient = Nothing
         Try
             wbfUpdateInfo = New WebClient
             wbfUpdateInfo.DownloadFile("http://dl.example/updates/app/" & FileName, sAppPath & FileName)
@@ -335,12 +338,14 @@ Partial Public Module Globals
             Return True
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
+        Finally
+            If wbfUpdateInfo IsNot Nothing Then wbfUpdateInfo.Dispose()
         End Try
         Return False
     End Function
 
     Public Function GetUpdateFile(ByVal FileName As String) As Boolean
-        Dim wbfUpdate As WebClient
+        Dim wbfUpdate As WebClient = Nothing
         Try
             wbfUpdate = New WebClient
             wbfUpdate.DownloadFile("http://dl.example/updates/app/" & FileName, sUpdatePath & FileName)
@@ -349,6 +354,8 @@ Partial Public Module Globals
             Return True
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
+        Finally
+            If wbfUpdate IsNot Nothing Then wbfUpdate.Dispose()
         End Try
         Return False
 
