@@ -135,17 +135,18 @@ Partial Module Globals
         Dim idx As Short
         Try
             Pane = CurrentSearchForm.Panes.Item(1)
-            ' Terms are paired with fields by position in Pane.Fields, and non-text fields still
-            ' use up an index.
-            iCount = Min(Pane.Fields.Count, SearchTerms.Count)
-            For idx = 1 To iCount
+            ' Terms are paired with text combos in field order, so non-text fields do not use up
+            ' a term.
+            iCount = 0
+            For idx = 1 To Pane.Fields.Count
                 Field = Pane.Fields.Item(idx)
                 If Field.FieldType = SearchForms.Field.FieldTypes.FT_TEXT Then
                     Control = SearchForms.FindControl(Field.Name, pnlForm)
                     If Control IsNot Nothing Then
                         If TypeOf (Control) Is ComboBox Then
                             cboControl = Control
-                            SetCbo(cboControl, SearchTerms.Item(idx))
+                            iCount += 1
+                            If iCount <= SearchTerms.Count Then SetCbo(cboControl, SearchTerms.Item(iCount))
                         End If
                     End If
                 End If
