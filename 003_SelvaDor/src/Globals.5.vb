@@ -59,17 +59,17 @@ Partial Public Module Globals
                 strURL = Trim(Left(strURL, Len(strURL) - 1))
             End If
 
-            If InStr(URL, "http://", CompareMethod.Text) <> 0 Then
+            If InStr(strURL, "http://", CompareMethod.Text) = 1 Then
                 Return Right(strURL, Len(strURL) - 7)
-            ElseIf InStr(URL, "https://", CompareMethod.Text) <> 0 Then
+            ElseIf InStr(strURL, "https://", CompareMethod.Text) = 1 Then
                 Return Right(strURL, Len(strURL) - 8)
-            ElseIf InStr(URL, "http:", CompareMethod.Text) <> 0 Then
+            ElseIf InStr(strURL, "http:", CompareMethod.Text) = 1 Then
                 Return Right(strURL, Len(strURL) - 5)
-            ElseIf InStr(URL, "https:", CompareMethod.Text) <> 0 Then
+            ElseIf InStr(strURL, "https:", CompareMethod.Text) = 1 Then
                 Return Right(strURL, Len(strURL) - 6)
-            ElseIf InStr(URL, "http", CompareMethod.Text) <> 0 Then
+            ElseIf InStr(strURL, "http", CompareMethod.Text) = 1 AndAlso Not (Mid(strURL, 5, 1) Like "[A-Za-z0-9.-]") Then
                 Return Right(strURL, Len(strURL) - 4)
-            ElseIf InStr(URL, "https", CompareMethod.Text) <> 0 Then
+            ElseIf InStr(strURL, "https", CompareMethod.Text) = 1 AndAlso Not (Mid(strURL, 6, 1) Like "[A-Za-z0-9.-]") Then
                 Return Right(strURL, Len(strURL) - 5)
             Else
                 Return strURL
@@ -486,7 +486,7 @@ Partial Public Module Globals
             End If
 
             If Provider = sAllProviders Then
-                If dvLinkRank IsNot Nothing Then
+                If (ResultView = ResultViews.RV_ADS AndAlso dvAdLinkRank IsNot Nothing) OrElse (ResultView <> ResultViews.RV_ADS AndAlso dvLinkRank IsNot Nothing) Then
                     If ResultView = ResultViews.RV_ADS Then
                         ' All-providers output follows the rank-sorted views, capped at
                         ' ResultLimitTotal. A limit of 0 writes no Result elements.
