@@ -34,9 +34,9 @@ Partial Public Module Globals
     Public Const svMeta = "MetaProvider"
     Public Const svData = "Data"
     Public Declare Function OpenIcon Lib "user32" ( _
-            ByVal hwnd As Long) As Long
+            ByVal hwnd As IntPtr) As Integer
     Public Declare Function SetForegroundWindow Lib "user32" ( _
-            ByVal hwnd As Long) As Long
+            ByVal hwnd As IntPtr) As Integer
     Public pLib As New ParseLib.Parsers
     Public aLib As New UrlLib.Adv
     Public Const DomainEnds = ".com.org.net.gov.mil"
