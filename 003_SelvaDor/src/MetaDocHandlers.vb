@@ -68,7 +68,7 @@ Module MetaDocHandlers
                                      ">###VIEW###</a>"
     Private PageViewWeb As String = "<a class=ViewL href=" &
                                      Qt("###RefreshURL###") &
-                                     " Web ></a>"
+                                     "> Web</a>"
     Private PageLinks As String = "<span class=" &
                                      Qt("Other") & ">" &
                                      "Other Result Pages: " &
@@ -168,7 +168,7 @@ Module MetaDocHandlers
                 Browser.Stop()
 
                 If Not BodyLines Is Nothing Then
-                    While TextIdx < UBound(BodyLines)
+                    While TextIdx <= UBound(BodyLines)
                         If Len(BodyLines(TextIdx)) > 24 Then
                             PageText &= BodyLines(TextIdx) & " "
                             If Len(PageText) > 1000 Then Exit While
