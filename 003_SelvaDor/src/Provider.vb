@@ -58,7 +58,7 @@ Public Class Provider
                     If InStr(Sizing, "x", CompareMethod.Text) = Nothing Then
                         Sizes.Add(Val(Sizing))
                     Else
-                        Dim values As String() = Sizing.Split("x"c)
+                        Dim values As String() = Sizing.Split("x"c, "X"c)
                         For I As Short = 0 To CShort(UBound(values))
                             ' Val stores Doubles and yields 0 for an empty or non-numeric
                             ' part, so "120x" adds 120 and then 0.
