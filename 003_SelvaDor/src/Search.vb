@@ -45,6 +45,8 @@ Module Search
             ' if URL doesn't include one of the placeholders, see if we should just tack one on the end
             If InStr(URL, "~~~") = 0 And InStr(URL, "```") = 0 And InStr(URL, "@@@") = 0 Then URL &= "~~~" 'default to append target at end i.e. Google
             ' replace the Target Search Term placeholder with the search terms
+            ' Spaces are kept as spaces here so the space mask below still applies to them.
+            Target = Replace(HttpUtility.UrlEncode(Target), "+", " ")
             URL = Replace(URL, "```", Target)
             ' Both ``` and ~~~ take the target. A template holding only @@@ gets no ~~~
             ' appended, so the target is left out.
