@@ -8,11 +8,14 @@ Public Module SearchForms
         Try
             'Create base form
             HostPanel.Controls.Clear()
-            ' Every pane's controls go into the same HostPanel. Its size is overwritten each pass,
-            ' so the last pane's bounds plus 8 decide the width.
+            ' Every pane's controls go into the same HostPanel. Its size is the largest bounds of
+            ' all panes, plus 8 on the width.
+            Dim MaxBounds As New Size(0, 0)
             For Each Pane In SearchForm.Panes
                 CreatePaneFields(SearchForm, Pane, HostPanel)
-                HostPanel.Size = PaneBounds(Pane, ProgressPanel)
+                Dim Bounds As Size = PaneBounds(Pane, ProgressPanel)
+                MaxBounds = New Size(Math.Max(MaxBounds.Width, Bounds.Width), Math.Max(MaxBounds.Height, Bounds.Height))
+                HostPanel.Size = MaxBounds
                 HostPanel.Width += 8
             Next
 
