@@ -39,6 +39,7 @@ Module SendRanks
             Next
 
             wbResults.Navigate(sBaseURL)
+            Return True
         Catch ex As Exception
             MsgBox(ex.ToString)
             Return False
