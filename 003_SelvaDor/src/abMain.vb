@@ -46,6 +46,7 @@ Public NotInheritable Class abMain
         .Text = .Text & "  Web MetaData:  " & ComponentVersion("Data") & vbCrLf
         .Visible = True
       End With
+      Return True
     Catch ex As Exception
       LogError(ex)
     End Try
