@@ -153,9 +153,9 @@ Module Classes
             If bNumeric Then
               ' AltSort swaps the operands, which reverses the sort order.
               If m_bAltSort Then
-                Return (CDbl(m2.SubItems(mColumn).Text) - CDbl(m1.SubItems(mColumn).Text))
+                Return CDbl(m2.SubItems(mColumn).Text).CompareTo(CDbl(m1.SubItems(mColumn).Text))
               Else
-                Return (m1.SubItems(mColumn).Text - m2.SubItems(mColumn).Text)
+                Return CDbl(m1.SubItems(mColumn).Text).CompareTo(CDbl(m2.SubItems(mColumn).Text))
               End If
             Else
               If m_bAltSort Then
