@@ -64,10 +64,11 @@ Partial Public Class frmColorFontWeb
             ' The flag is set last, so the timer and the file and back mode handlers render the
             ' sample only once setup has finished.
             bInitialized = True
-            bUpdatingControls = False
 
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
+        Finally
+            bUpdatingControls = False
         End Try
 
     End Sub
