@@ -909,10 +909,13 @@ Public Class frmColorFont
             e.DrawBackground()
             e.DrawFocusRectangle()
             ' draw colorbox
-            e.Graphics.FillRectangle(New SolidBrush(ci.Value), e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawRectangle(New Pen(Color.Black), e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            ' draw text
-            e.Graphics.DrawString(ci.Name, New Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X + 24, e.Bounds.Y + 4)
+            Using SwatchBrush As New SolidBrush(ci.Value), OutlinePen As New Pen(Color.Black), _
+                NameFont As New Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), NameBrush As New SolidBrush(Color.Black)
+                e.Graphics.FillRectangle(SwatchBrush, e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawRectangle(OutlinePen, e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                ' draw text
+                e.Graphics.DrawString(ci.Name, NameFont, NameBrush, e.Bounds.X + 24, e.Bounds.Y + 4)
+            End Using
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -932,10 +935,13 @@ Public Class frmColorFont
             e.DrawBackground()
             e.DrawFocusRectangle()
             ' draw colorbox
-            e.Graphics.FillRectangle(New SolidBrush(MyColor), e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawRectangle(New Pen(Color.Black), e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            ' draw text
-            e.Graphics.DrawString(ci.Name, New Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X + 24, e.Bounds.Y + 4)
+            Using SwatchBrush As New SolidBrush(MyColor), OutlinePen As New Pen(Color.Black), _
+                NameFont As New Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), NameBrush As New SolidBrush(Color.Black)
+                e.Graphics.FillRectangle(SwatchBrush, e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawRectangle(OutlinePen, e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                ' draw text
+                e.Graphics.DrawString(ci.Name, NameFont, NameBrush, e.Bounds.X + 24, e.Bounds.Y + 4)
+            End Using
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -953,13 +959,21 @@ Public Class frmColorFont
                 ' style of Regular, Bold and Underline, since constructing a Font in a style the
                 ' family lacks fails.
                 If .Index > -1 Then
-                    e.Graphics.DrawString(.Name, New Font(FntFC.Families(.Index).Name, 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                    Using NameFont As New Font(FntFC.Families(.Index).Name, 12, FontStyle.Regular), NameBrush As New SolidBrush(Color.Black)
+                        e.Graphics.DrawString(.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                    End Using
                 ElseIf .Regular Then
-                    e.Graphics.DrawString(.Name, New Font(fi.Name, 12, FontStyle.Regular), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                    Using NameFont As New Font(fi.Name, 12, FontStyle.Regular), NameBrush As New SolidBrush(Color.Black)
+                        e.Graphics.DrawString(.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                    End Using
                 ElseIf .Bold Then
-                    e.Graphics.DrawString(.Name, New Font(fi.Name, 12, FontStyle.Bold), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                    Using NameFont As New Font(fi.Name, 12, FontStyle.Bold), NameBrush As New SolidBrush(Color.Black)
+                        e.Graphics.DrawString(.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                    End Using
                 ElseIf .Underline Then
-                    e.Graphics.DrawString(.Name, New Font(fi.Name, 12, FontStyle.Underline), New SolidBrush(Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                    Using NameFont As New Font(fi.Name, 12, FontStyle.Underline), NameBrush As New SolidBrush(Color.Black)
+                        e.Graphics.DrawString(.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                    End Using
                 End If
             End With
         Catch ex As Exception

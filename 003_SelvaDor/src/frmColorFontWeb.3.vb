@@ -174,6 +174,10 @@ Partial Public Class frmColorFontWeb
             tWebTLinksFontSize = "12"
             tWebTLinksFontWeight = "normal"
             tWebTLinksFontColor = "7F5A58"
+            ShowColorValue(tWebTitleFontColor)
+            ShowFontName(tWebTitleFontName)
+            ShowFontSize(tWebTitleFontSize)
+            ShowFontWeight(tWebTitleFontWeight)
             ShowSample("btnReset_Click")
             ApplyAllSettings()
             ' Checked while bUpdatingControls is still True, so a guarded handler skips its
@@ -341,13 +345,15 @@ Partial Public Class frmColorFontWeb
             e.DrawFocusRectangle()
             ' The swatch is 18 by 18 pixels, inset 2 pixels. The name starts at 24 pixels, clear
             ' of the swatch and its outline.
-            e.Graphics.FillRectangle(New SolidBrush(Color.Value), _
-                e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawRectangle(New Pen(Drawing.Color.Black), _
-                e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawString(Color.Name, _
-                New Drawing.Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), _
-                New SolidBrush(Drawing.Color.Black), e.Bounds.X + 24, e.Bounds.Y + 4)
+            Using SwatchBrush As New SolidBrush(Color.Value), OutlinePen As New Pen(Drawing.Color.Black), _
+                NameFont As New Drawing.Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), _
+                NameBrush As New SolidBrush(Drawing.Color.Black)
+                e.Graphics.FillRectangle(SwatchBrush, _
+                    e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawRectangle(OutlinePen, _
+                    e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawString(Color.Name, NameFont, NameBrush, e.Bounds.X + 24, e.Bounds.Y + 4)
+            End Using
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -371,13 +377,15 @@ Partial Public Class frmColorFontWeb
             e.DrawFocusRectangle()
             ' Filled with the alpha-forced colour, not the stored value, so a zero-alpha entry
             ' still shows.
-            e.Graphics.FillRectangle(New SolidBrush(WebColor), _
-                e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawRectangle(New Pen(Drawing.Color.Black), _
-                e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawString(Color.Name, _
-                New Drawing.Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), _
-                New SolidBrush(Drawing.Color.Black), e.Bounds.X + 24, e.Bounds.Y + 4)
+            Using SwatchBrush As New SolidBrush(WebColor), OutlinePen As New Pen(Drawing.Color.Black), _
+                NameFont As New Drawing.Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), _
+                NameBrush As New SolidBrush(Drawing.Color.Black)
+                e.Graphics.FillRectangle(SwatchBrush, _
+                    e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawRectangle(OutlinePen, _
+                    e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawString(Color.Name, NameFont, NameBrush, e.Bounds.X + 24, e.Bounds.Y + 4)
+            End Using
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -393,17 +401,17 @@ Partial Public Class frmColorFontWeb
             ' Each name is drawn in its own face with the first available style of Regular, Bold
             ' and Underline, so a family is only asked for a style it reported as available.
             If Font.Regular Then
-                e.Graphics.DrawString(Font.Name, _
-                  New Drawing.Font(Font.Name, 12, FontStyle.Regular), _
-                  New SolidBrush(Drawing.Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                Using NameFont As New Drawing.Font(Font.Name, 12, FontStyle.Regular), NameBrush As New SolidBrush(Drawing.Color.Black)
+                    e.Graphics.DrawString(Font.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                End Using
             ElseIf Font.Bold Then
-                e.Graphics.DrawString(Font.Name, _
-                    New Drawing.Font(Font.Name, 12, FontStyle.Bold), _
-                    New SolidBrush(Drawing.Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                Using NameFont As New Drawing.Font(Font.Name, 12, FontStyle.Bold), NameBrush As New SolidBrush(Drawing.Color.Black)
+                    e.Graphics.DrawString(Font.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                End Using
             ElseIf Font.Underline Then
-                e.Graphics.DrawString(Font.Name, _
-                    New Drawing.Font(Font.Name, 12, FontStyle.Underline), _
-                    New SolidBrush(Drawing.Color.Black), e.Bounds.X, e.Bounds.Y + 3)
+                Using NameFont As New Drawing.Font(Font.Name, 12, FontStyle.Underline), NameBrush As New SolidBrush(Drawing.Color.Black)
+                    e.Graphics.DrawString(Font.Name, NameFont, NameBrush, e.Bounds.X, e.Bounds.Y + 3)
+                End Using
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
