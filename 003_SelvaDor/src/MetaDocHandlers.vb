@@ -1463,7 +1463,7 @@ Module MetaDocHandlers
 
             For Each ProviderEntry In ActiveGroup.Providers
                 Provider = FindProvider(ProviderEntry.ProviderName)
-                If Not Provider.Parser = Nothing Then
+                If Provider IsNot Nothing AndAlso Not Provider.Parser = Nothing Then
                     If ProviderEntry.ProviderName = Skip Then
                         OtherLine = ResPage.Replace("###PAGE###", ProviderEntry.ProviderName)
                         Writer.WriteLine(OtherLine)

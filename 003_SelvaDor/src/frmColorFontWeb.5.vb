@@ -296,10 +296,9 @@ Partial Public Class frmColorFontWeb
             Dim pr As Provider
             For Each pge In Me.SampleGroup.Providers
                 pr = FindProvider(pge.ProviderName)
-                ' Providers with no parser are left out. If a name is in neither provider list,
-                ' FindProvider returns Nothing, this line throws, and the catch ends the line at
-                ' that provider.
-                If pr.Parser <> Nothing Then
+                ' Providers with no parser are left out, as are names in neither provider list,
+                ' for which FindProvider returns Nothing.
+                If pr IsNot Nothing AndAlso pr.Parser <> Nothing Then
                     If pge.ProviderName = Skip Then
                         Line = ResPage.Replace("###PAGE###", pge.ProviderName)
                     Else
