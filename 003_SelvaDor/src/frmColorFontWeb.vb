@@ -214,7 +214,7 @@ Partial Public Class frmColorFontWeb
     ''' use the View style set.
     ''' </summary>
     Private PageViewLink As String = "<a id=" & Qt("viewlink") & " class=ViewL href=" & Qt("###VIEWURL###") & ">###VIEW###</a>"
-    Private PageViewWeb As String = "<a id=" & Qt("viewlink") & " class=ViewL href=" & Qt("###RefreshURL###") & " Web ></a>"
+    Private PageViewWeb As String = "<a id=" & Qt("viewlink") & " class=ViewL href=" & Qt("###RefreshURL###") & "> Web</a>"
     Private PageLinks As String = "<span id=" & Qt("other") & " class=" & Qt("Other") & ">Other Result Pages: &nbsp;&nbsp&nbsp;&nbsp </span>"
     ''' <summary>
     ''' This is the current page number, shown without a link. ResPageLink is the linked form for
