@@ -299,7 +299,11 @@ Public Class frmEditColors
 
     Private Sub txtNewValue_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNewValue.TextChanged
         Try
-            txtNewValue.Text = txtNewValue.Text.ToUpper        'convert any hex to uppercase
+            If txtNewValue.Text <> txtNewValue.Text.ToUpper Then
+                Dim iCaret As Integer = txtNewValue.SelectionStart
+                txtNewValue.Text = txtNewValue.Text.ToUpper        'convert any hex to uppercase
+                txtNewValue.SelectionStart = iCaret
+            End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -447,11 +451,15 @@ Public Class frmEditColors
 
             ' The swatch is 18 pixels with a 2-pixel margin, which fits the 23-pixel item height.
             ' Text starts at 24 pixels, just past the swatch.
-            e.Graphics.FillRectangle(New SolidBrush(itm.Value), e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawRectangle(New Pen(Color.Black), e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
-            e.Graphics.DrawString(itm.Name, _
-                      New Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), _
-                      New SolidBrush(Color.Black), e.Bounds.X + 24, e.Bounds.Y + 4)
+            Using brSwatch As New SolidBrush(itm.Value), pnBorder As New Pen(Color.Black), _
+                  fntItem As New Font(FontFamily.GenericSansSerif, 10, FontStyle.Regular), _
+                  brText As New SolidBrush(Color.Black)
+                e.Graphics.FillRectangle(brSwatch, e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawRectangle(pnBorder, e.Bounds.X + 2, e.Bounds.Y + 2, 18, 18)
+                e.Graphics.DrawString(itm.Name, _
+                          fntItem, _
+                          brText, e.Bounds.X + 24, e.Bounds.Y + 4)
+            End Using
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
