@@ -577,7 +577,7 @@ Partial Public Class frmMiniFind
 
             If pnlProviders.Visible = True Then
                 'Expanded List
-                CurrentGroupMini = lvwGroups.SelectedItems(0).Tag
+                If lvwGroups.SelectedItems.Count > 0 Then CurrentGroupMini = lvwGroups.SelectedItems(0).Tag
             Else
                 'QuickList
                 CurrentGroupMini = cboQuickList.SelectedItem

@@ -498,9 +498,8 @@ Partial Public Class frmMiniFind
 
     Private Sub tsmGroupMembersD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmGroupMembersD.Click
         Try
+            If lvwGroups.SelectedItems.Count = 0 Then Exit Sub
             With frmGroupMembers
-                ' With no list item selected, SelectedItems(0) throws and the error is only
-                ' logged.
                 .ShowProviders(DirectCast(lvwGroups.SelectedItems(0).Tag, ProviderGroup))
                 ' The dialog takes the mini window's topmost setting while shown so it is not
                 ' hidden behind it, and is reset afterwards.
