@@ -191,6 +191,13 @@ Partial Public Class frmMiniFind
 
             If GroupIsMeta(ActiveGroup) Then  'Meta Search; differs from Web search
                 AssignBrowser(pgeActive)
+                ' With every pooled browser taken, none is freed before the next search, so this
+                ' provider is left out and counted done, as the full window leaves out providers
+                ' past BrowserLimit.
+                If pgeActive.Browser Is Nothing Then
+                    WrapUpDoc(FindProvider(pgeActive.ProviderName))
+                    Exit Sub
+                End If
                 ' The timeout timer is started once per search, by whichever meta provider
                 ' launches first. It then counts for every provider in ActiveGroup.
                 If Not tmrTimeOut.Enabled Then
