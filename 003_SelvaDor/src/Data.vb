@@ -318,7 +318,7 @@ Partial Friend Module Data
                     ' Meta False hides categories whose names start with "Meta".
                     If Meta Or (Left(CurCategory.Name, 4) <> "Meta") Then
                         If Not Filter Or _
-                         (InStr(Globals.AccessList, CurCategory.Name, CompareMethod.Text) <> 0) Then
+                         (InStr("." & Globals.AccessList & ".", "." & CurCategory.Name & ".", CompareMethod.Text) <> 0) Then
                             .Items.Add(CurCategory)
                         End If
                     End If

@@ -58,9 +58,9 @@ Public Class frmOptions
             For n = 0 To chlCategories.Items.Count - 1
                 oCat = chlCategories.Items(n)
                 ' AccessList holds the allowed category names joined with dots, as written by
-                ' SaveOptions. The test is a case-insensitive text search, so a name found
-                ' anywhere in that string counts as checked.
-                chlCategories.SetItemChecked(n, InStr(AccessList, oCat.Name, CompareMethod.Text) <> 0)
+                ' SaveOptions. The test is a case-insensitive text search, so only a whole name
+                ' between dots counts as checked.
+                chlCategories.SetItemChecked(n, InStr("." & AccessList & ".", "." & oCat.Name & ".", CompareMethod.Text) <> 0)
             Next
             ' This clears any password typed on a previous showing. Clearing it fires TextChanged,
             ' which has no effect while a password is set, and the block below then decides the
@@ -586,8 +586,10 @@ Public Class frmOptions
                 MsgBox("Please select a Paste Value Item to replace")
             Else
                 oItem = lvwPasteValues.SelectedItems(0)
-                oItem.Text = txtName.Text
-                oItem.SubItems(1).Text = txtValue.Text
+                If CheckName(oItem.Index) Then
+                    oItem.Text = Trim(txtName.Text)
+                    oItem.SubItems(1).Text = txtValue.Text
+                End If
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -626,7 +628,7 @@ Public Class frmOptions
 
             For n = 0 To lvwPasteValues.Items.Count - 1
                 oItem = lvwPasteValues.Items(n)
-                If UCase(oItem.Text) = sName Then
+                If n <> ExcludeRow AndAlso UCase(oItem.Text) = sName Then
                     MsgBox("That name is already in use")
                     Return Nothing
                 End If

@@ -240,9 +240,9 @@ Partial Public Class frmSelvaDor
 
             For Each Cat In Categories
 
-                ' This is a case-insensitive substring test. A category shows whenever its name
-                ' appears anywhere in AccessList.
-                If InStr(AccessList, Cat.Name, CompareMethod.Text) <> 0 Then
+                ' This is a case-insensitive test. A category shows when its whole name stands
+                ' between dots in AccessList.
+                If InStr("." & AccessList & ".", "." & Cat.Name & ".", CompareMethod.Text) <> 0 Then
 
                     ' Nodes are keyed by name, which RestoreExpandedNodes relies on through
                     ' ContainsKey.
