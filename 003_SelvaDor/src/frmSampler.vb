@@ -59,11 +59,12 @@ Public Class frmSampler
                 ' allowances.
                 Dim intMouseX As Short = Cursor.Position.X - Me.Left - pnlSampleImage.Left - 5
                 Dim intMouseY As Short = Cursor.Position.Y - Me.Top - pnlSampleImage.Top - 31
-                Dim bmpTextureClone As Bitmap = pbSample.Image.Clone
+                Using bmpTextureClone As Bitmap = pbSample.Image.Clone
 
-                If bmpTextureClone Is Nothing = False AndAlso (intMouseX < bmpTextureClone.Width And intMouseY < bmpTextureClone.Height) Then
-                    ShowColorValues(bmpTextureClone.GetPixel(intMouseX, intMouseY).ToArgb)
-                End If
+                    If bmpTextureClone Is Nothing = False AndAlso (intMouseX >= 0 And intMouseY >= 0 And intMouseX < bmpTextureClone.Width And intMouseY < bmpTextureClone.Height) Then
+                        ShowColorValues(bmpTextureClone.GetPixel(intMouseX, intMouseY).ToArgb)
+                    End If
+                End Using
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
