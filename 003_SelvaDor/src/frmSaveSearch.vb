@@ -172,7 +172,7 @@ Public Class frmSaveSearch
                             If Globals.FixFileName(strNewFolder) <> strNewFolder Then
                                 MsgBox(strNewFolder & " is not a valid Folder Name (" & Globals.FixFileName(strNewFolder) & " is)")
                             Else
-                                If Dir(sSearchesPath & strNewFolder) <> Nothing Then
+                                If Dir(Me.tvwFolders.SelectedNode.Tag & "\" & strNewFolder, FileAttribute.Directory) <> Nothing Then
                                     MsgBox(strNewFolder & " already exists in the current Folder")
                                 Else
                                     strNewFolder = Me.tvwFolders.SelectedNode.Tag & "\" & strNewFolder
