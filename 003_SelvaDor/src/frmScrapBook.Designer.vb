@@ -183,7 +183,6 @@ Partial Class frmScrapBook
         '
         Me.tsmPrint.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmPrintCurrentPage, Me.tsmPrintCurrentBook, Me.tsmPrintPages, Me.tsmPrintSelection})
         Me.tsmPrint.Name = "tsmPrint"
-        Me.tsmPrint.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.P), System.Windows.Forms.Keys)
         Me.tsmPrint.Size = New System.Drawing.Size(204, 22)
         Me.tsmPrint.Text = "&Print"
         '
