@@ -13,14 +13,14 @@ Public Class frmSearchGroup
 
     Public Sub ShowProviderGroup(ByVal Group As ProviderGroup)
         Try
-            ' CurrentGroup has to be set before ShowMatchingSourceGroups, because selecting a
+            ' The included list has to be filled before ShowMatchingSourceGroups, because selecting a
             ' source group raises tscGroups_SelectedIndexChanged, which calls
-            ' ShowAvailableProviders and reads CurrentGroup.Providers.
+            ' ShowAvailableProviders and reads the included list.
             CurrentGroup = Group
             lblIncludedHeader.Text = "Sites Included in " & CurrentGroup.Name
+            ShowIncludedProviders()
             ShowMatchingSourceGroups()
             ShowAvailableProviders()
-            ShowIncludedProviders()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
@@ -287,22 +287,21 @@ Public Class frmSearchGroup
     Private Sub AddProvider()
         Try
             If lvwAvailable.SelectedItems.Count > 0 Then
-                If lvwIncluded.Items.Count > 0 Then
-                    Dim Incl As Provider = lvwIncluded.Items(0).Tag
-                    For Each lviAvail As ListViewItem In lvwAvailable.SelectedItems
-                        Dim Avail As Provider = lviAvail.Tag
-                        ' The group's kind is taken from its first included provider: providers
-                        ' with a Parser and providers without one cannot be mixed. One mismatching
-                        ' item in the selection cancels the whole add. When the included list is
-                        ' empty no check runs, so the first sites added decide the kind.
-                        If Incl.Parser = Nothing And Not Avail.Parser = Nothing Or Not Incl.Parser = Nothing And Avail.Parser = Nothing Then
-                            MsgBox("Meta-Search and Web Search Providers cannot be used in the same Search Group." & vbCrLf & _
-                                    vbCrLf & "(All Meta-Search Providers also have Web Search versions, which can be found in the" & vbCrLf & _
-                                    "General category, in the groups: General Search - Base Group, and General Search - All)     ", MsgBoxStyle.OkOnly, "Unable to add one or more Web Sites")
-                            Exit Sub
-                        End If
-                    Next
-                End If
+                Dim Incl As Provider = lvwAvailable.SelectedItems(0).Tag
+                If lvwIncluded.Items.Count > 0 Then Incl = lvwIncluded.Items(0).Tag
+                For Each lviAvail As ListViewItem In lvwAvailable.SelectedItems
+                    Dim Avail As Provider = lviAvail.Tag
+                    ' The group's kind is taken from its first included provider: providers
+                    ' with a Parser and providers without one cannot be mixed. One mismatching
+                    ' item in the selection cancels the whole add. When the included list is
+                    ' empty, the first selected site decides the kind.
+                    If Incl.Parser = Nothing And Not Avail.Parser = Nothing Or Not Incl.Parser = Nothing And Avail.Parser = Nothing Then
+                        MsgBox("Meta-Search and Web Search Providers cannot be used in the same Search Group." & vbCrLf & _
+                                vbCrLf & "(All Meta-Search Providers also have Web Search versions, which can be found in the" & vbCrLf & _
+                                "General category, in the groups: General Search - Base Group, and General Search - All)     ", MsgBoxStyle.OkOnly, "Unable to add one or more Web Sites")
+                        Exit Sub
+                    End If
+                Next
                 MoveProviders(lvwAvailable, lvwIncluded)
             End If
         Catch ex As Exception
@@ -634,9 +633,9 @@ Public Class frmSearchGroup
                 lblAvailableHeader.Text = "Sites Available in " & Group.Name
                 For Each PE In Group.Providers
                     Provider = FindProvider(PE.ProviderName)
-                    ' Sites already in the group being edited are hidden, so the two lists never
+                    ' Sites already in the included list are hidden, so the two lists never
                     ' show the same name.
-                    If Not Provider Is Nothing AndAlso Not CurrentGroup.Providers.Contains(Provider.Name) Then
+                    If Not Provider Is Nothing AndAlso Not InListView(lvwIncluded, Provider.Name, False) Then
                         lvi = lvwAvailable.Items.Add(Provider.Name)
                         lvi.Tag = Provider
                     End If
