@@ -376,6 +376,12 @@ Public Class frmSearchHybrid
                 If Not proActive Is Nothing Then
                     If GroupIsMeta(ActiveGroup) Then
                         AssignBrowser(pgeActive)
+                        If pgeActive.Browser Is Nothing Then
+                            ' With every pooled browser taken, none is freed before the next
+                            ' search, so this entry is left out and counted done.
+                            WrapUpDoc(proActive)
+                            Exit Sub
+                        End If
                         ' One timer serves every provider, so it is started only once, and later
                         ' launches share its 1000 ms ticks.
                         If Not tmrTimeOut.Enabled Then
@@ -558,6 +564,11 @@ Public Class frmSearchHybrid
         Try
             tmrGroup.Stop()
             pnlProgress.Visible = False
+            ' Every pooled browser is stopped and marked available for the next search.
+            For Each beEntry As BrowserEntry In BrowserPool
+                beEntry.Browser.Stop()
+                beEntry.Available = True
+            Next
 
             If Not ActiveGroup Is Nothing Then
                 For Each pgeActive As ProviderGroupEntry In ActiveGroup.Providers
