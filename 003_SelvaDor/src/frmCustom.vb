@@ -691,6 +691,7 @@ Partial Public Class frmCustom
             rcgrad = New Rectangle(0, 0, W - 1, pnlTop.Height)
             TopBrush = New Drawing2D.LinearGradientBrush(rcgrad, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
             g.FillRectangle(TopBrush, 1, 1, W - 1, H - 1)
+            TopBrush.Dispose()
 
             g.DrawArc(Pens.Gray, 0, 0, 8, 8, 180, 90)
             g.DrawArc(Pens.Gray, W - 8, 0, 8, 8, 270, 90)
@@ -712,6 +713,7 @@ Partial Public Class frmCustom
             Dim rcgrad As New Rectangle(0, 0, i.Width, pnlTop.Height)
             Dim LowerBrush As New Drawing2D.LinearGradientBrush(rcgrad, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
             g.FillRectangle(LowerBrush, 0, 1, pnlTop.Width - 2, pnlTop.Height + 1)
+            LowerBrush.Dispose()
             g.Dispose()
         Catch ex As Exception
             LogError(ex)
@@ -724,6 +726,7 @@ Partial Public Class frmCustom
             Dim rcgrad As New Rectangle(0, 0, i.Width, pnlBottom.Height)
             Dim LowerBrush As New Drawing2D.LinearGradientBrush(rcgrad, Color.SteelBlue, Color.White, Drawing2D.LinearGradientMode.Vertical)
             g.FillRectangle(LowerBrush, 1, 1, pnlBottom.Width - 2, pnlBottom.Height - 1)
+            LowerBrush.Dispose()
             g.Dispose()
         Catch ex As Exception
             LogError(ex)
@@ -753,6 +756,7 @@ Partial Public Class frmCustom
             bottomBrush = New Drawing2D.LinearGradientBrush(rcgrad, Color.SteelBlue, Color.White, Drawing2D.LinearGradientMode.Vertical)
 
             g.FillRectangle(bottomBrush, 1, 1, W - 1, H - 1)
+            bottomBrush.Dispose()
             g.DrawArc(Pens.Gray, 0, H - 8, 8, 8, 90, 90)
             g.DrawArc(Pens.Gray, W - 8, H - 8, 8, 8, 0, 90)
 

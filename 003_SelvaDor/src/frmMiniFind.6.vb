@@ -173,6 +173,7 @@ Partial Public Class frmMiniFind
             linGrBrush = New LinearGradientBrush(New Rectangle(0, 0, width - 1, pnlTop.Height), Color.White, Color.SteelBlue, LinearGradientMode.Vertical)
             ' The fill starts at 1 so it stays inside the one-pixel border.
             g.FillRectangle(linGrBrush, 1, 1, width - 1, upper - 1)
+            linGrBrush.Dispose()
             ' Arcs are drawn after the fill so the gradient does not cover them.
             g.DrawArc(Pens.Gray, 0, 0, 8, 8, 180, 90)
             g.DrawArc(Pens.Gray, width - 8, 0, 8, 8, 270, 90)
@@ -194,6 +195,7 @@ Partial Public Class frmMiniFind
             g = Graphics.FromImage(i)
             linGrBrush = New LinearGradientBrush(New Rectangle(0, 0, i.Width, pnlTop.Height), Color.White, Color.SteelBlue, LinearGradientMode.Vertical)
             g.FillRectangle(linGrBrush, 0, 1, pnlTop.Width - 2, pnlTop.Height + 1)
+            linGrBrush.Dispose()
             g.Dispose()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -207,6 +209,7 @@ Partial Public Class frmMiniFind
             g = Graphics.FromImage(i)
             linGrBrush = New LinearGradientBrush(New Rectangle(0, 0, i.Width, pnlBottom.Height), Color.SteelBlue, Color.White, LinearGradientMode.Vertical)
             g.FillRectangle(linGrBrush, 1, 1, pnlBottom.Width - 2, pnlBottom.Height - 2)
+            linGrBrush.Dispose()
             g.Dispose()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
@@ -234,6 +237,7 @@ Partial Public Class frmMiniFind
             ' This gradient runs SteelBlue to White; PaintBottom runs White to SteelBlue.
             linGrBrush = New LinearGradientBrush(New Rectangle(0, 0, width - 1, pnlBottom.Height), Color.SteelBlue, Color.White, LinearGradientMode.Vertical)
             g.FillRectangle(linGrBrush, 1, 1, width - 1, lower - 1)
+            linGrBrush.Dispose()
             ' Rounded corners are at the bottom edge here, the opposite of PaintTop.
             g.DrawArc(Pens.Gray, 0, lower - 8, 8, 8, 90, 90)
             g.DrawArc(Pens.Gray, width - 8, lower - 8, 8, 8, 0, 90)
@@ -264,6 +268,7 @@ Partial Public Class frmMiniFind
             g.DrawLine(Pens.Gray, 4, pnlBottom.Height - 1, width - 4, lower)
             linGrBrush = New LinearGradientBrush(New Rectangle(0, 0, width - 1, pnlTop.Height), Color.White, Color.SteelBlue, LinearGradientMode.Vertical)
             g.FillRectangle(linGrBrush, 1, 1, width - 1, lower - 1)
+            linGrBrush.Dispose()
             g.DrawArc(Pens.Gray, 0, lower - 8, 8, 8, 90, 90)
             g.DrawArc(Pens.Gray, width - 8, lower - 8, 8, 8, 0, 90)
             pb.Refresh()

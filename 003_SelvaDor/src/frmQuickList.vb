@@ -114,6 +114,7 @@ Public Class frmQuickList
             Dim lg As New Drawing2D.LinearGradientBrush(r, Color.SteelBlue, Color.White, Drawing2D.LinearGradientMode.Vertical)
 
             g.FillRectangle(lg, 1, 1, pnlBottom.Width - 2, pnlBottom.Height - 2)
+            lg.Dispose()
             g.Dispose()
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -670,6 +670,7 @@ Public Class frmSearchHybrid
             B = New Drawing2D.LinearGradientBrush(rdFill, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
             ' The fill starts one pixel in, so the gray border lines drawn above stay visible.
             gfx.FillRectangle(B, 1, 1, X2 - 1S, Y2 - 1S)
+            B.Dispose()
 
             'Corners
 
@@ -696,6 +697,7 @@ Public Class frmSearchHybrid
             Dim rdFill As New Rectangle(0, 0, i.Width, pnlTop.Height)
             B = New Drawing2D.LinearGradientBrush(rdFill, Color.White, Color.SteelBlue, Drawing2D.LinearGradientMode.Vertical)
             gfx.FillRectangle(B, 0, 1, pnlTop.Width - 2, pnlTop.Height + 1)
+            B.Dispose()
 
             gfx.Dispose()
         Catch ex As Exception
@@ -714,6 +716,7 @@ Public Class frmSearchHybrid
             Dim rdFill As New Rectangle(0, 0, i.Width, pnlBottom.Height)
             B = New Drawing2D.LinearGradientBrush(rdFill, Color.SteelBlue, Color.White, Drawing2D.LinearGradientMode.Vertical)
             gfx.FillRectangle(B, 1, 1, pnlBottom.Width - 2, pnlBottom.Height - 1)
+            B.Dispose()
 
             gfx.Dispose()
         Catch ex As Exception
@@ -748,6 +751,7 @@ Public Class frmSearchHybrid
             Dim rdFill As New Rectangle(0, 0, X2 - 1S, pnlBottom.Height)
             Dim B As New Drawing2D.LinearGradientBrush(rdFill, Color.SteelBlue, Color.White, Drawing2D.LinearGradientMode.Vertical)
             gfx.FillRectangle(B, 1, 1, X2 - 1S, Y2 - 1S)
+            B.Dispose()
 
             'Draw Corners
             gfx.DrawArc(Pens.Gray, 0, Y2 - 8, 8, 8, 90, 90)

@@ -273,6 +273,7 @@ Public Class frmSearchOMatic
             Dim lgb2 As New System.Drawing.Drawing2D.LinearGradientBrush(rFill, Color.White, Color.SteelBlue, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
 
             gr.FillRectangle(lgb2, 1, 1, X1 - 1, Y1 - 1)
+            lgb2.Dispose()
 
             gr.DrawArc(Pens.Gray, 0, 0, 8, 8, 180, 90)
             gr.DrawArc(Pens.Gray, X1 - 8, 0, 8, 8, 270, 90)
@@ -296,6 +297,7 @@ Public Class frmSearchOMatic
             Dim lgb2 As New System.Drawing.Drawing2D.LinearGradientBrush(rFill, Color.White, Color.SteelBlue, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
 
             gr.FillRectangle(lgb2, 0, 1, pnlTop.Width - 2, pnlTop.Height + 1)
+            lgb2.Dispose()
             gr.Dispose()
         Catch exError As Exception
             LogError(exError, Nothing, Nothing)
@@ -310,6 +312,7 @@ Public Class frmSearchOMatic
             Dim lgb2 As New System.Drawing.Drawing2D.LinearGradientBrush(rFill, Color.SteelBlue, Color.White, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
 
             gr.FillRectangle(lgb2, 1, 1, pnlBottom.Width - 2, pnlBottom.Height - 1)
+            lgb2.Dispose()
             gr.Dispose()
         Catch exError As Exception
             LogError(exError, Nothing, Nothing)
@@ -334,6 +337,7 @@ Public Class frmSearchOMatic
             Dim lgb2 As New System.Drawing.Drawing2D.LinearGradientBrush(rFill, Color.SteelBlue, Color.White, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
 
             gr.FillRectangle(lgb2, 1, 1, X1 - 1, Y1 - 1)
+            lgb2.Dispose()
             gr.DrawArc(Pens.Gray, 0, Y1 - 8, 8, 8, 90, 90)
             gr.DrawArc(Pens.Gray, X1 - 8, Y1 - 8, 8, 8, 0, 90)
 
