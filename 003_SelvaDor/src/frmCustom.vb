@@ -407,6 +407,8 @@ Partial Public Class frmCustom
                         If Not ctl Is Nothing AndAlso TypeOf ctl Is ComboBox Then
                             cbo = ctl
                             cbo.Items.Clear()
+                        Else
+                            cbo = Nothing
                         End If
                     ElseIf Len(s) > 1 And Not cbo Is Nothing Then
                         If Not InCbo(cbo, Trim(s)) Then cbo.Items.Add(Trim(s))

@@ -56,6 +56,8 @@ Partial Public Class frmSelvaDor
                         If ctl IsNot Nothing AndAlso TypeOf ctl Is ComboBox Then
                             cbo = CType(ctl, ComboBox)
                             cbo.Items.Clear()
+                        Else
+                            cbo = Nothing
                         End If
                     ElseIf (Len(str) > 1) And (Not cbo Is Nothing) Then
                         ' Items are trimmed, and duplicates already in the list are not added
@@ -463,7 +465,7 @@ Partial Public Class frmSelvaDor
 
         Try
             wb = CurrentBrowser()
-            ' The current browser is needed only for its host, but without one the function
+            ' The current browser is needed for its address, but without one the function
             ' returns Nothing even when the HTML holds an absolute link.
             If Not wb Is Nothing Then
                 ' The first double-quoted href wins, and a single-quoted one is tried only when
@@ -487,6 +489,7 @@ Partial Public Class frmSelvaDor
                     ' Nothing.
                     If nPos > pStart Then
                         Result = Mid(HTML, pStart, nPos - pStart)
+                        If Strings.Left(Result, 1) <> "/" Then Result = New Uri(wb.Url, Result).AbsoluteUri
                         If Strings.Left(Result, 1) = "/" Then Result = wb.Url.Host & Result
                         Debug.WriteLine("ExtractURL Bas URL: " & wb.Url.ToString)
                         Debug.WriteLine("ExtractURL Returning: " & Result.Replace("amp;", ""))
@@ -640,7 +643,7 @@ Partial Public Class frmSelvaDor
             If Not wb Is Nothing Then
                 ' Line breaks are sent as %0D%0A. Every & in the page URL becomes %26 so its query
                 ' string is not read as further mailto fields.
-                System.Diagnostics.Process.Start("mailto:?subject=Link from SelvaDor&body=" & ActiveTab & ":%0D%0A" & wb.DocumentTitle & "%0D%0A" & wb.Url.ToString.Replace("&", "%26"))
+                System.Diagnostics.Process.Start("mailto:?subject=Link from SelvaDor&body=" & ActiveTab & ":%0D%0A" & Uri.EscapeDataString(wb.DocumentTitle) & "%0D%0A" & wb.Url.ToString.Replace("&", "%26"))
             End If
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)

@@ -434,7 +434,7 @@ Partial Public Class frmSelvaDor
                 ' In the mailto body, %0D%0A is an encoded line break. Each "&" in the URL becomes
                 ' %26 so it is not read as the start of another mailto field; for example
                 ' "q=a&b=c" is sent as "q=a%26b=c".
-                Process.Start("mailto:?subject=Link from SelvaDor&body=" & ActiveTab & ":%0D%0A" & br.DocumentTitle & "%0D%0A" _
+                Process.Start("mailto:?subject=Link from SelvaDor&body=" & ActiveTab & ":%0D%0A" & Uri.EscapeDataString(br.DocumentTitle) & "%0D%0A" _
                     & br.Url.ToString.Replace("&", "%26"))
             End If
         Catch ex As Exception
