@@ -260,6 +260,7 @@ Partial Public Class frmSelvaDor
             For Each fiFav In FavFiles
 
                 srFav = New StreamReader(fiFav.FullName)
+                Try
                 line = srFav.ReadLine()
 
                 Do While line IsNot Nothing
@@ -281,8 +282,10 @@ Partial Public Class frmSelvaDor
                     line = srFav.ReadLine()
                 Loop
 
+                Finally
                 srFav.Close()
                 srFav.Dispose()
+                End Try
 
             Next
 
@@ -415,7 +418,10 @@ Partial Public Class frmSelvaDor
                                             ' so that the new entry lands at the end of the
                                             ' matched folder. The "-" read here is consumed and
                                             ' not written, so it is written again below.
-                                            Do While Line <> "-"
+                                            Dim Depth As Integer = 0
+                                            Do While Line IsNot Nothing AndAlso Not (Depth = 0 AndAlso Trim(Line) = "-")
+                                                If Strings.Left(Trim(Line), 7) = "#FOLDER" Then Depth += 1
+                                                If Trim(Line) = "-" Then Depth -= 1
                                                 swFile.WriteLine(Line)
                                                 Line = srFile.ReadLine()
                                             Loop
