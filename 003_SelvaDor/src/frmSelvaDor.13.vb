@@ -560,10 +560,11 @@ Partial Public Class frmSelvaDor
 
                 End If
 
-                lblStatusBar.Text = dvLinkRank.Count & " blended results"
+                Dim iTotal As Integer = If(ResultView = ResultViews.RV_ADS, dvAdLinkRank.Count, dvLinkRank.Count)
+                lblStatusBar.Text = iTotal & " blended results"
                 ' The status bar reads "120 blended results, 50 displayed" only when the limit
                 ' cuts the list.
-                If ResultLimitTotal < dvLinkRank.Count Then lblStatusBar.Text &= ", " & Min(ResultLimitTotal, dvLinkRank.Count) & " displayed"
+                If ResultLimitTotal < iTotal Then lblStatusBar.Text &= ", " & Min(ResultLimitTotal, iTotal) & " displayed"
 
                 oG.Dispose()
 
