@@ -162,6 +162,7 @@ Partial Public Class frmSelvaDor
                         If .Name <> ActiveTab Then PaintTab(t, False, False)
                         ' A fresh ToolTip is built on each leave, so it shows the tab's current
                         ' text on the panel's first child control.
+                        If Not (.ToolTip Is Nothing) Then .ToolTip.Dispose()
                         .ToolTip = Nothing
                         .ToolTip = New ToolTip
                         .ToolTip.SetToolTip(.Panel.Controls(0), .Text)
@@ -273,6 +274,7 @@ Partial Public Class frmSelvaDor
             End If
 
             pnlSiteCheck.Visible = False
+            Dim OldName As String = ActiveTab
             For Each OldTab In InnerTabs
                 If OldTab.Name = ActiveTab Then
                     ' ActiveTab moves to the new tab before the old tab is repainted, so the old
@@ -283,14 +285,14 @@ Partial Public Class frmSelvaDor
                 End If
             Next OldTab
             If Not (OldTab Is Nothing) Then
-                If OldTab.Name = "All Providers" Then
+                If OldName = "All Providers" Then
                     ' rtfResults is one control shared by every tab, so its caret and scroll
                     ' position must be read before ShowResults runs for the new tab. "All
                     ' Providers" has no Provider object, so its position is kept in form fields.
                     AllProvidersCaret = rtfResults.SelectionStart
                     AllProvidersTop = rtfResults.GetFirstCharIndexFromLine(GetFirstLineVisible(rtfResults))
                 Else
-                    p = FindProvider(OldTab.Name)
+                    p = FindProvider(OldName)
                     If Not (p Is Nothing) Then
                         p.Caret = rtfResults.SelectionStart
                         p.TopLine = rtfResults.GetFirstCharIndexFromLine(GetFirstLineVisible(rtfResults))
