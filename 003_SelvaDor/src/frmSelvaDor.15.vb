@@ -41,6 +41,12 @@ Partial Public Class frmSelvaDor
         Dim ListScreenPosition As New Point
 
         Try
+            Do While pnlScrollListInner.Controls.Count > 0
+                Dim OldLabel As Control = pnlScrollListInner.Controls(0)
+                Dim OldFont As Font = OldLabel.Font
+                OldLabel.Dispose()
+                If OldFont IsNot pnlScrollListInner.Font Then OldFont.Dispose()
+            Loop
             pnlScrollListInner.Controls.Clear()
             pnlScrollListInner.Height = 0
 
@@ -318,6 +324,7 @@ Partial Public Class frmSelvaDor
                 Dim rect1 As New Rectangle(0, 0, Me.Width - 2, Tab.Panel.Height)
                 Dim bg As New LinearGradientBrush(rect1, Color.White, TabBlue, LinearGradientMode.Vertical)
                 gr.FillRectangle(bg, 1, 1, lastPB - 1, Tab.Panel.Height - 2)
+                bg.Dispose()
                 ' The list and scroll tabs are recognised by name and drawn in OuterTabFont.
                 If Tab.Name = ScrollLeftName Or Tab.Name = ScrollRightName Or Tab.Name = ListName Then
                     gr.DrawString(Tab.ActiveText, OuterTabFont, TextBrush, Tab.TextLeft, Tab.TextTop)
@@ -329,10 +336,12 @@ Partial Public Class frmSelvaDor
                     Dim rect2 As New Rectangle(0, 0, Me.Width - 2, Tab.Panel.Height)
                     Dim bg As New LinearGradientBrush(rect2, Color.White, TabBlue2, LinearGradientMode.Vertical)
                     gr.FillRectangle(bg, 1, 1, lastPB - 1, Tab.Panel.Height - 2)
+                    bg.Dispose()
                 Else
                     Dim rect3 As New Rectangle(0, 0, Me.Width - 2, Tab.Panel.Height)
                     Dim bg As New LinearGradientBrush(rect3, Color.White, Color.Silver, LinearGradientMode.Vertical)
                     gr.FillRectangle(bg, 1, 1, lastPB - 1, Tab.Panel.Height - 2)
+                    bg.Dispose()
                 End If
                 If Tab.Name = ScrollLeftName Or Tab.Name = ScrollRightName Or Tab.Name = ListName Then
                     gr.DrawString(Tab.InactiveText, OuterTabFont, TextBrush, Tab.TextLeft, Tab.TextTop)
@@ -411,6 +420,12 @@ Partial Public Class frmSelvaDor
         gr = pnlTabsInner.CreateGraphics()
 
         Try
+            For Each OldTab As Tab In InnerTabs
+                Dim OldImage As Image = CType(OldTab.Panel.Controls(0), PictureBox).Image
+                OldTab.ToolTip.Dispose()
+                OldTab.Panel.Dispose()
+                If OldImage IsNot Nothing Then OldImage.Dispose()
+            Next
             InnerTabs.Clear()
             pnlTabsInner.Controls.Clear()
 
@@ -546,8 +561,10 @@ Partial Public Class frmSelvaDor
             Dim rect As New Rectangle(0, 0, pnlTabBar.Width, pnlTabBar.Height)
             Dim bg As New LinearGradientBrush(rect, Color.WhiteSmoke, Color.Gray, LinearGradientMode.Vertical)
             gr.FillRectangle(bg, 1, 1, pnlTabBar.Width, pnlTabBar.Height)
+            bg.Dispose()
             gr.DrawLine(Pens.Gray, 0, 0, pnlTabBar.Width, 0) 'top line
             gr.DrawLine(Pens.Gray, 0, pnlTabBar.Height - 1, pnlTabBar.Width, pnlTabBar.Height - 1) 'bottom line
+            gr.Dispose()
             TabSurface.Image = TabBitmap
             pnlTabBar.BringToFront()
             pnlTabBar.Controls.Add(TabSurface)
@@ -587,6 +604,9 @@ Partial Public Class frmSelvaDor
         Dim pb As ProgressBar
         Dim PBLeft As Short = 2
         Try
+            Do While pnlTabProgress.Controls.Count > 0
+                pnlTabProgress.Controls(0).Dispose()
+            Loop
             pnlTabProgress.Controls.Clear()
             ' The progress panel mirrors the inner strip so that each bar sits under its tab.
             pnlTabProgress.Left = pnlTabsInner.Left
