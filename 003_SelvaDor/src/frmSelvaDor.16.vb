@@ -20,6 +20,7 @@ Partial Public Class frmSelvaDor
     ' Variables used when a site is being checked
 
     ' Variables used while printing
+    Private PrintSource As String
 
 #End Region 'Fields
 
@@ -129,6 +130,7 @@ Partial Public Class frmSelvaDor
         Try
             ' Get text to be printed
             PrintText = Text
+            PrintSource = Text
             ' Set document to print
             dlgPrint.Document = pdPrint
             ' A print controller left by an earlier preview would draw the pages there (Mono)
@@ -145,6 +147,7 @@ Partial Public Class frmSelvaDor
         Try
             ' Get text to be printed
             PrintText = Text
+            PrintSource = Text
             ' Set document to print
             dlgPrintPreview.Document = pdPrint
             ' A print controller left by an earlier print would send the preview to the printer (Mono)
@@ -157,6 +160,11 @@ Partial Public Class frmSelvaDor
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
+    End Sub
+
+    ' Restore the full text at the start of each print job
+    Private Sub pdPrint_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles pdPrint.BeginPrint
+        If PrintSource IsNot Nothing Then PrintText = PrintSource
     End Sub
 
     ' Print RTB text a bit at a time
@@ -190,7 +198,7 @@ Partial Public Class frmSelvaDor
             ' Discard what's been printed and if there's more print another page
             If Chars < PrintText.Length Then
                 ' PrintText is used up page by page, so after a job it holds only the last page.
-                ' Each print or preview must set it again, as PrintDoc and PrintPreviewDoc do.
+                ' It is restored from the full text at the start of each job.
                 PrintText = PrintText.Substring(Chars)
                 e.HasMorePages = True
             Else
@@ -557,9 +565,9 @@ Partial Public Class frmSelvaDor
                 ' Do any tests
                 With wbSiteCheck
                     Debug.WriteLine(.ReadyState)
-                    ' The test runs at the first Interactive or Complete update that has a body,
-                    ' possibly before the page has fully loaded. Clearing bSiteChecking afterwards
-                    ' stops it running again for this check.
+                    ' The test runs at each Interactive or Complete update that has a body.
+                    ' Clearing bSiteChecking once the site passes or the page is complete stops
+                    ' it running again for this check.
                     If .ReadyState = WebBrowserReadyState.Interactive Or .ReadyState = WebBrowserReadyState.Complete Then
                         If .Document Is Nothing Then
                             Debug.WriteLine("No Document")
@@ -585,7 +593,7 @@ Partial Public Class frmSelvaDor
                                     Next i
                                     Debug.WriteLine("Checked " & i & " lines")
                                 End If
-                                bSiteChecking = False
+                                If bSitePassed OrElse .ReadyState = WebBrowserReadyState.Complete Then bSiteChecking = False
                             End If
                         End If
                     End If
