@@ -403,7 +403,7 @@ Partial Public Class frmSelvaDor
     ''' </summary>
     Private Sub PaintImageLower(ByVal i As Bitmap)
 
-        Dim g As Graphics, r As Rectangle, b As Drawing2D.LinearGradientBrush
+        Dim g As Graphics = Nothing, r As Rectangle, b As Drawing2D.LinearGradientBrush = Nothing
 
         Try
 
@@ -413,10 +413,11 @@ Partial Public Class frmSelvaDor
             b = New System.Drawing.Drawing2D.LinearGradientBrush(r, Color.SteelBlue, Color.White, Drawing2D.LinearGradientMode.Vertical)
             g.FillRectangle(b, 1, 1, pnlBottom.Width - 2, pnlBottom.Height - 2)
 
-            g.Dispose()
-
         Catch ex As Exception
             Call LogError(ex, Nothing, Nothing)
+        Finally
+            If b IsNot Nothing Then b.Dispose()
+            If g IsNot Nothing Then g.Dispose()
         End Try
 
     End Sub
