@@ -80,8 +80,8 @@ Public Class frmUpdate
     Private Function UpdateNeeded(ByVal Info As UpdateInfo) As Boolean
 
         Try
-            Dim MyVersion As Single = CSng(ComponentVersion(Info))
-            Return (CSng(Val(Info.Major).ToString & "." & Val(Info.Minor).ToString) > MyVersion)
+            Dim Mine() As String = (ComponentVersion(Info) & ".0").Split("."c)
+            Return (Val(Info.Major) > Val(Mine(0))) Or (Val(Info.Major) = Val(Mine(0)) And Val(Info.Minor) > Val(Mine(1)))
 
         Catch ex As Exception
             Globals.LogError(ex, Nothing, Nothing)
