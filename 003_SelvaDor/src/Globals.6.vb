@@ -587,6 +587,10 @@ Partial Public Module Globals
             strLog.Close()
         End If
     Catch
+        Try
+            If Not strLog Is Nothing Then strLog.Close()
+        Catch
+        End Try
     End Try
     End Sub
 

@@ -73,6 +73,10 @@ Module Globals
                 ofs.Close()
             End If
         Catch
+            Try
+                If ofs IsNot Nothing Then ofs.Close()
+            Catch
+            End Try
         End Try
 
     End Sub

@@ -137,7 +137,10 @@ Module Globals
                 strLog.Close()
             End If
         Catch exError As Exception
-
+            Try
+                If Not strLog Is Nothing Then strLog.Close()
+            Catch
+            End Try
         End Try
     End Sub
 
