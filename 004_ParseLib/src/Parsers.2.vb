@@ -165,7 +165,7 @@ Partial Public Class Parsers
                 ' the entry has no description. Stepping back one line makes CurLineNo + 2
                 ' point at that address line.
                 If (InStr(Lines(CurLineNo + 1), "http", CompareMethod.Text) = 1 OrElse InStr(Lines(CurLineNo + 1), "www.", CompareMethod.Text) = 1) AndAlso _
-                    (Not (InStr(Lines(CurLineNo + 2), "http", CompareMethod.Text) = 1 OrElse InStr(Lines(CurLineNo + 2), "www.", CompareMethod.Text) = 1)) Then CurLineNo -= 1
+                    (Not (InStr(Lines(CurLineNo + 2), "http", CompareMethod.Text) = 1 OrElse InStr(Lines(CurLineNo + 2), "www.", CompareMethod.Text) = 1)) Then CurLineNo -= 1 : Desc = ""
                 DisplayURL = Lines(CurLineNo + 2)
 
                 'Roll up multiple line Desc
@@ -424,7 +424,7 @@ Partial Public Class Parsers
                             ' pass.
                             X += 1
                             Title = Links(X).OuterText
-                            Z = False : LineNo = 6
+                            Z = False : LineNo = 6 : Desc = ""
                             Do While LineNo < UBound(Lines) - 1 And Not Z
                                 If InStr(Lines(LineNo), QueryText) <> 0 And fValue(Lines(LineNo + 1)) = Nothing Then
                                     Z = True
