@@ -233,6 +233,7 @@ BuildResult:
                     Count = Count + 1
                     SecondField = ""
                     FirstField = ""
+                    PHref = ""
                     LastUrl = LastUrl + 1
                     If Len(Lines(LastUrl)) = 0 Then LastUrl = LastUrl + 1
                 End While
@@ -405,7 +406,7 @@ BuildResult:
 
         Try
             ' Returns the first line at or after CurrentStart that contains Target. Reaching a URL
-            ' line whose base address (taken from that line) appears in it ends the search and
+            ' line whose base address (taken from that line) contains FirstLink ends the search and
             ' keeps CurrentStart.
             While i < UBound(Lines)
                 If InStr(Lines(i), Target, CompareMethod.Text) Then
@@ -415,7 +416,7 @@ BuildResult:
                     CheckLine = GetGoogleLineURL(Lines(i))
                     CheckLine = StripLinkPrefix(CheckLine)
                     CheckLine = GetGoogleBaseURL(CheckLine)
-                    If InStr(Lines(i), CheckLine, CompareMethod.Text) Then
+                    If InStr(CheckLine, FirstLink, CompareMethod.Text) Then
                         Return CurrentStart
                     End If
                 End If
