@@ -337,11 +337,11 @@ Partial Public Class Parsers
                     Desc = Desc & Lines(CurLine)
                     CurLine = CurLine + 1
                 Loop
-            End If
 
-            ' Moves the shared position two lines past the footer line that ended this
-            ' description.
-            Line = CurLine + 2
+                ' Moves the shared position two lines past the footer line that ended this
+                ' description.
+                Line = CurLine + 2
+            End If
 
             Return Desc
         Catch ex As Exception
