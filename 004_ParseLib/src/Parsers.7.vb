@@ -70,7 +70,7 @@ Partial Public Class Parsers
                             ' J2 is not reset between results, so each search resumes after the
                             ' last matched link; this relies on Links being in the same order as
                             ' the results in Lines.
-                            While J2 < Links.Count - 1 And Not (Done)
+                            While J2 < Links.Count And Not (Done)
                                 Dim link As HtmlElement = Links.Item(J2)
                                 ' Try to find it in our Links HtmlElementCollection
                                 If String.Compare(Title, Trim(link.OuterText), True) = 0 Then
@@ -146,7 +146,7 @@ Partial Public Class Parsers
                             URL = Left(URL, Len(URL) - 3)
                         End If
                         Done = False
-                        While J2 < Links.Count - 1 And Not (Done)
+                        While J2 < Links.Count And Not (Done)
                             Dim link As HtmlElement = Links.Item(J2)
                             ' Try to find it in our Links HtmlElementCollection
                             If String.Compare(Title, Trim(link.OuterText), True) = 0 Then
@@ -342,7 +342,7 @@ Partial Public Class Parsers
             I = InStr(URL, "page=", CompareMethod.Text)
             If I <> 0 Then
                 I += 5
-                While I < Len(URL) AndAlso IsNumeric(Mid(URL, I, 1))
+                While I <= Len(URL) AndAlso IsNumeric(Mid(URL, I, 1))
                     NextPageNum += Mid(URL, I, 1)
                     I += 1
                 End While
@@ -393,7 +393,7 @@ Partial Public Class Parsers
                         ' Search Results" heading.
                         While I < UBound(Lines) AndAlso InStr(Lines(I), Fragment, CompareMethod.Text) <> 1 AndAlso InStr(Lines(I), "Web Search Results" & Fragment, CompareMethod.Text) = 0 : I += 1 : End While
                         ' When no line matches, nothing is added and TotalRank stays where it was.
-                        If I < UBound(Lines) Then
+                        If I < UBound(Lines) - 1 Then
                             Title = Trim(Lines(I + 1))
                             Link = Trim(Lines(I + 2))
                             If InStr(Link, "[ Result from", CompareMethod.Text) <> 0 Then
