@@ -172,8 +172,8 @@ Partial Public Class Parsers
             If InStr(URL, "https://", CompareMethod.Text) = 1 Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 8)
             If InStr(URL, "http:", CompareMethod.Text) = 1 Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 5)
             If InStr(URL, "https:", CompareMethod.Text) = 1 Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 6)
-            If InStr(URL, "http", CompareMethod.Text) = 1 Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 4)
-            If InStr(URL, "https", CompareMethod.Text) = 1 Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 5)
+            If InStr(URL, "http", CompareMethod.Text) = 1 AndAlso Not (Mid(URL, 5, 1) Like "[A-Za-z0-9.-]") Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 4)
+            If InStr(URL, "https", CompareMethod.Text) = 1 AndAlso Not (Mid(URL, 6, 1) Like "[A-Za-z0-9.-]") Then Return Right(StripLinkPrefix, Len(StripLinkPrefix) - 5)
 
             Return StripLinkPrefix
 
@@ -201,8 +201,8 @@ Partial Public Class Parsers
             If InStr(URL, "http:", CompareMethod.Text) = 1 Then URL = Right(URL, Len(URL) - 5)
             If InStr(URL, "https:", CompareMethod.Text) = 1 Then URL = Right(URL, Len(URL) - 6)
 
-            If InStr(URL, "http", CompareMethod.Text) = 1 Then Return Right(URL, Len(URL) - 4)
-            If InStr(URL, "https", CompareMethod.Text) = 1 Then Return Right(URL, Len(URL) - 5)
+            If InStr(URL, "http", CompareMethod.Text) = 1 AndAlso Not (Mid(URL, 5, 1) Like "[A-Za-z0-9.-]") Then Return Right(URL, Len(URL) - 4)
+            If InStr(URL, "https", CompareMethod.Text) = 1 AndAlso Not (Mid(URL, 6, 1) Like "[A-Za-z0-9.-]") Then Return Right(URL, Len(URL) - 5)
             '
             ' Handle www multi-site prefixes
             '   Covers...
