@@ -406,6 +406,7 @@ Partial Public Class frmSiteRank
 
 #Region " Print Stuff "
     Private PrintText As String
+    Private PrintSource As String
 
     Private PrintFont As New Font("Arial", 10)
 
@@ -414,6 +415,7 @@ Partial Public Class frmSiteRank
     Private Sub PrintDoc(ByVal Text As String)
         Try
             PrintText = Text
+            PrintSource = Text
             dlgPrint.Document = pdPrint
             ' A print controller left by an earlier preview would draw the pages there (Mono)
             pdPrint.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
@@ -429,6 +431,7 @@ Partial Public Class frmSiteRank
     Private Sub PrintPreviewDoc(ByVal Text As String)
         Try
             PrintText = Text
+            PrintSource = Text
             ' A print controller left by an earlier print would send the preview to the printer (Mono)
             pdPrint.PrintController = New System.Drawing.Printing.PreviewPrintController
             With dlgPrintPreview
@@ -443,9 +446,14 @@ Partial Public Class frmSiteRank
         End Try
     End Sub
 
+    ' Restore the full text at the start of each print job
+    Private Sub pdPrint_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles pdPrint.BeginPrint
+        If PrintSource IsNot Nothing Then PrintText = PrintSource
+    End Sub
+
     ''' <summary>
-    ''' Prints one page per call and consumes PrintText as it goes, so PrintDoc and PrintPreviewDoc
-    ''' must reload PrintText before every run.
+    ''' Prints one page per call and consumes PrintText as it goes, so it is reloaded from the
+    ''' whole text at the start of every run.
     ''' </summary>
     Private Sub pdPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdPrint.PrintPage
         Dim iCharsOnPage As Integer, iLinesOnPage As Integer

@@ -21,6 +21,7 @@ Public Class frmScrapBook
 
     'global control variables used for printing
     Dim PrintText As String                             'text to print
+    Dim PrintSource As String                           'whole text of the print job
     ''' <summary>
     ''' The same font is used both to measure and to draw each page, so changing it changes where
     ''' pages break.
@@ -1606,6 +1607,7 @@ Public Class frmScrapBook
         ' the PrintPage event handler.
         Try
             PrintText = Text
+            PrintSource = Text
             ' A print controller left by an earlier preview would draw the pages there (Mono)
             pdPrint.PrintController = New PrintControllerWithStatusDialog(New System.Drawing.Printing.StandardPrintController)
 
@@ -1623,6 +1625,7 @@ Public Class frmScrapBook
         ' Assign PrintText.  This string will be printed by
         ' the PrintPage event handler.
         PrintText = Text
+        PrintSource = Text
         ' A print controller left by an earlier print would send the preview to the printer (Mono)
         pdPrint.PrintController = New System.Drawing.Printing.PreviewPrintController
         dlgPrintPreview.Document = pdPrint
@@ -1631,10 +1634,14 @@ Public Class frmScrapBook
         dlgPrintPreview.ShowDialog()
     End Sub
 
+    ' Restore the full text at the start of each print job
+    Private Sub pdPrint_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles pdPrint.BeginPrint
+        If PrintSource IsNot Nothing Then PrintText = PrintSource
+    End Sub
+
     ''' <summary>
     ''' Each call draws as much of PrintText as fits and then cuts that part off. PrintText is
-    ''' therefore used up as pages are drawn, and it must be set again before pdPrint is run a
-    ''' second time.
+    ''' therefore used up as pages are drawn, and it is set again at the start of each run.
     ''' </summary>
     Private Sub pdPrintPage(ByVal sender As Object, _
                             ByVal e As System.Drawing.Printing.PrintPageEventArgs) _

@@ -5,6 +5,7 @@ Public Class frmScriptBuilder
     Private SelectedSearchEntry As New SearchCacheEntry
     Private ScriptCommands As New Collection
     Private PrintText As String
+    Private PrintSource As String
     Private PrintFont As New System.Drawing.Font("Arial", 10)
     Private rtfPrint As New RichTextBox
 
@@ -660,6 +661,7 @@ Public Class frmScriptBuilder
         Try
             ' Set PrintText to contents of Docked Preview window to preview
             PrintText = Text
+            PrintSource = Text
             ' Show dialog to allow user to cancel
             dlgPrint.Document = pdPrint
             ' A print controller left by an earlier preview would draw the pages there (Mono)
@@ -673,12 +675,18 @@ Public Class frmScriptBuilder
     Private Sub PrintPreviewDoc(ByVal Text As String)
         ' Reset for the same reason as in PrintDoc, since pdPrintPage consumes PrintText.
         PrintText = Text
+        PrintSource = Text
         dlgPrintPreview.Document = pdPrint
         ' A print controller left by an earlier print would send the preview to the printer (Mono)
         pdPrint.PrintController = New System.Drawing.Printing.PreviewPrintController
         dlgPrintPreview.Height = 800
         dlgPrintPreview.Width = 800
         dlgPrintPreview.ShowDialog()
+    End Sub
+
+    ' Restore the full text at the start of each print job
+    Private Sub pdPrint_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles pdPrint.BeginPrint
+        If PrintSource IsNot Nothing Then PrintText = PrintSource
     End Sub
 
     Private Sub pdPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdPrint.PrintPage
