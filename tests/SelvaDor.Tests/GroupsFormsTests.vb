@@ -99,6 +99,12 @@ Public Class GroupsFormsTests
             Click(frm, "btnFind_Click")
 
             Assert.Equal({Search.PrepURL(pSite.StartURL, "origami", pSite)}, OpenedURLs(sFolder, 1))
+
+            ' Added, the site is no longer available, also when the source group is shown again.
+            Click(frm, "btnAddProvider_Click")
+            Click(frm, "tscGroups_SelectedIndexChanged")
+            Assert.Contains(pSite.Name, frm.lvwIncluded.Items.Cast(Of ListViewItem)().Select(Function(lviSite) lviSite.Text))
+            Assert.DoesNotContain(pSite.Name, frm.lvwAvailable.Items.Cast(Of ListViewItem)().Select(Function(lviSite) lviSite.Text))
         Finally
             Globals.bInitializing = bSaved
         End Try

@@ -90,4 +90,11 @@ Public Class MetaSearchTests
         Assert.True(frmMain.tspViewMode.Enabled)
     End Sub
 
+    ' A target goes into the provider's URL as one query value: its ampersand starts no other
+    ' parameter.
+    <Fact>
+    Public Sub ATargetWithAnAmpersandIsSentAsOneQueryValue()
+        Assert.Equal("http://www.google.com/search?q=AT%26T+phones", Search.PrepURL("http://www.google.com/search?q=", "AT&T phones", "+", Nothing))
+    End Sub
+
 End Class

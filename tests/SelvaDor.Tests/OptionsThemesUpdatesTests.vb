@@ -160,6 +160,14 @@ Public Class OptionsThemesUpdatesTests
                     Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "0", "2010-02-01", "Advanced.xml")})))
                     Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "0", "9", "2009-12-01", "ParseLib.dll")})))
                     Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "2", "0", "2011-01-01", "ParseLib.dll")})))
+                    ' Minor numbers are compared as numbers, so 1.10 is newer than 1.9.
+                    Dim sVersion As String = DataVersions("Advanced")
+                    DataVersions.Remove("Advanced") : DataVersions.Add("1.9", "Advanced")
+                    Try
+                        Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "10", "2011-02-01", "Advanced.xml")})))
+                    Finally
+                        DataVersions.Remove("Advanced") : DataVersions.Add(sVersion, "Advanced")
+                    End Try
                 End Using
             End Sub)
     End Sub

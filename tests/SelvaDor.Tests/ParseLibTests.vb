@@ -63,6 +63,12 @@ Public Class ParseLibTests
         Assert.False(File.Exists(Path.Combine(sFolder, "ParseErrs.txt")))
     End Sub
 
+    ' A link's host that begins with the letters http keeps them.
+    <Fact>
+    Public Sub AHostBeginningWithHttpKeepsItsName()
+        Assert.Equal("httpwatch.com/guide", NewParsers().StripAllLinkPrefix("http://httpwatch.com/guide"))
+    End Sub
+
     ' Sponsored links that run to the page's last line.
     <Fact>
     Public Sub MammaReadsSponsoredLinksToThePagesEndAndSetsTheNextPage()

@@ -112,6 +112,7 @@ Public Class SearchWindowsTests
             Dim sPage As String = File.ReadAllText(Directory.GetFiles(sFolder, prvEngine.Name & ".htm", SearchOption.AllDirectories).Single())
             Assert.Contains("www.solarfacts.org", sPage)
             Assert.Contains("http://www.google.com/search?q=solar", sPage)
+            Assert.Contains("> Web</a>", sPage)
 
             ' An advanced search of one word: the boxes saved blank stay blank.
             Dim colParams As New Collection
@@ -281,6 +282,24 @@ Public Class SearchWindowsTests
         Global.SelvaDor.My.MyProject.Forms.frmFind.cboWhere.SelectedIndex = 1
         Assert.Equal(0, frmMain.Find("jaguar"))
         Assert.Equal("Jaguar", frmMain.rtfResults.SelectedText)
+    End Sub
+
+    ' A favorite added to an Opera folder goes in after the folder's own sub-folder, not into it.
+    <Fact>
+    Public Sub OperaFavoriteGoesIntoTheChosenFolderAfterItsSubFolder()
+        Dim sFolder As String = NewFolder("opera")
+        Dim sSaved As String = Globals.sOperaFavoritesPath
+        Globals.sOperaFavoritesPath = sFolder & Path.DirectorySeparatorChar
+        File.WriteAllLines(Path.Combine(sFolder, "opera6.adr"), {"Opera Hotlist version 2.0", "", "#FOLDER", vbTab & "ID=1", vbTab & "NAME=Work", "",
+            "#FOLDER", vbTab & "ID=2", vbTab & "NAME=Old", "", "#URL", vbTab & "ID=3", vbTab & "NAME=Inner", vbTab & "URL=http://inner.example/", "", "-", "-"})
+        Try
+            GetType(frmSelvaDor).GetMethod("AddOperaFavorite", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Global.SelvaDor.My.MyProject.Forms.frmSelvaDor, {"http://new.example/", "New", "FavoritesWork"})
+
+            Dim sLines() As String = File.ReadAllLines(Path.Combine(sFolder, "opera6.adr"))
+            Assert.True(Array.IndexOf(sLines, vbTab & "NAME=New") > Array.IndexOf(sLines, "-"))
+        Finally
+            Globals.sOperaFavoritesPath = sSaved
+        End Try
     End Sub
 
 End Class
