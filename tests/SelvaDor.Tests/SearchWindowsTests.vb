@@ -222,6 +222,43 @@ Public Class SearchWindowsTests
         End Try
     End Sub
 
+    ' A toolbar search of more sites than Options' browser limit: the site left without a browser
+    ' is counted done, so the search ends with the others.
+    <Fact>
+    Public Sub ToolbarSearchCountsASitePastTheBrowserLimitAsDone()
+        Dim frmMini As frmMiniFind = Global.SelvaDor.My.MyProject.Forms.frmMiniFind
+        NewProgramFolder("browserlimit")
+        Dim prvAsk As New Provider("Limited Ask", "", True, False, "Ask", "http://www.ask.com/web?q=", "", 1, 10, 1, 100, "+", "10", "")
+        Globals.FormMode = Globals.FormModes.FM_MINI
+        Globals.SearchModeMini = Globals.SearchModes.SM_SIMPLE
+        Globals.ResultsDest = Globals.BrowserTypes.BT_NONE
+        Globals.BaseProviders.Add(prvAsk, prvAsk.Name)
+        ' Every pooled browser is busy with an earlier site.
+        Dim beBusy As New BrowserEntry
+        beBusy.Browser = New WebBrowser()
+        Globals.BrowserPool.Add(beBusy)
+        Dim colFree As List(Of BrowserEntry) = Globals.BrowserPool.Cast(Of BrowserEntry)().Where(Function(beEntry) beEntry.Available).ToList()
+        colFree.ForEach(Sub(beEntry) beEntry.Available = False)
+        Dim iLimit As Short = Globals.BrowserLimit
+        Globals.BrowserLimit = CShort(Globals.BrowserPool.Count)
+        Try
+            Globals.ActiveGroup.Providers.Clear()
+            Globals.ActiveGroup.Providers.Add(New ProviderGroupEntry(prvAsk.Name), prvAsk.Name)
+            Globals.ActiveGroup.Completed = 0
+            GetType(frmMiniFind).GetField("GroupIndex", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(frmMini, 0S)
+
+            GetType(frmMiniFind).GetMethod("tmrGroupTick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMini, {Nothing, EventArgs.Empty})
+
+            Assert.Equal(1S, Globals.ActiveGroup.Completed)
+        Finally
+            Globals.BrowserLimit = iLimit
+            colFree.ForEach(Sub(beEntry) beEntry.Available = True)
+            Globals.BaseProviders.Remove(prvAsk.Name)
+            Globals.BrowserPool.Remove(Globals.BrowserPool.Count)
+            Globals.ActiveGroup.Providers.Clear()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub SetPageSizesAfterASearchQueuesItsEnginesInPlaceOfTheSearch()
         Dim frmMain As frmSelvaDor = Global.SelvaDor.My.MyProject.Forms.frmSelvaDor
