@@ -490,7 +490,7 @@ Module MetaDocHandlers
                                           ParsedLink.Title,
                                           ParsedLink.Desc,
                                           ParsedLink.DislpayURL,
-                                          10000 - .CurrentCount)
+                                          RankBase - .CurrentCount)
                             Else
 
                             End If
@@ -504,7 +504,7 @@ Module MetaDocHandlers
                                            ParsedLink.Title,
                                            ParsedLink.Desc,
                                            ParsedLink.DislpayURL,
-                                           10000 - .CurrentCount) Then
+                                           RankBase - .CurrentCount) Then
 
                                     .CurrentCount += 1
                                     FoundAdded += 1

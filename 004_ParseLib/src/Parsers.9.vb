@@ -92,8 +92,8 @@ Partial Public Class Parsers
             If InStr(TestString, "www.", CompareMethod.Text) <> 0 Then Return True
             ' Steps i = 1, 5, 9, 13, 17 over the packed list. Each Mid slice is a four-character
             ' suffix: ".com", ".org", ".net", ".gov", ".mil".
-            For i As Int16 = 1 To Len(".com.org.net.gov.mil") - 3 Step 4
-                If InStr(TestString, Mid(".com.org.net.gov.mil", i, 4), CompareMethod.Text) <> 0 Then Return True
+            For i As Int16 = 1 To Len(DomainEnds) - 3 Step 4
+                If InStr(TestString, Mid(DomainEnds, i, 4), CompareMethod.Text) <> 0 Then Return True
             Next
             Return False
         Catch ex As Exception

@@ -2,7 +2,7 @@ Imports System.Drawing
 Imports System.Reflection
 
 ''' <summary>
-''' Options, fonts and colours, updates and About (jobs S20 to S23), through SelvaDor's own routines
+''' Options, fonts and colours, updates and About, through SelvaDor's own routines
 ''' and forms, with the program folder (sAppPath) in a folder of the test's own.
 ''' </summary>
 Public Class OptionsThemesUpdatesTests
