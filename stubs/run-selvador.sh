@@ -17,6 +17,6 @@ export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all FONTCONFIG_FILE=$root/stubs/fon
 export BROWSER="mono $root/stubs/Browser/bin/Debug/net48/Browser.exe"
 # Mono 6.8 crashes in Xutf8LookupString on the first key typed when an input method is used.
 export MONO_WINFORMS_XIM_STYLE=disabled
-cd 003_SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
+cd SelvaDor/src/bin/Debug/net48 && mono SelvaDor.exe "$@"
 # After Check for Updates > Download Now, KickStart starts SelvaDor again: the server stays while one runs.
 while pgrep -f "$PWD.(SelvaDor|KickStart)\.exe" >/dev/null; do sleep 2; done

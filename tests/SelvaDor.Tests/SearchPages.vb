@@ -63,10 +63,10 @@ Friend Module SearchPages
 
     Friend Function SelvaDorFile(ByVal Name As String) As String
         Dim sFolder As String = TestFolder()
-        Do Until Directory.Exists(Path.Combine(sFolder, "003_SelvaDor"))
+        Do Until Directory.Exists(Path.Combine(sFolder, "SelvaDor"))
             sFolder = Path.GetDirectoryName(sFolder)
         Loop
-        Return Path.Combine(sFolder, "003_SelvaDor", "src", Name)
+        Return Path.Combine(sFolder, "SelvaDor", "src", Name)
     End Function
 
     Friend Function Provider(ByVal Name As String) As DataRow
