@@ -392,7 +392,7 @@ Partial Public Class Parsers
     Public Sub ExaleadParser(ByRef ParseResults As Collection, ByRef BrowserURL As String, ByVal InitURL As String, _
          ByVal PageSize As Short, ByVal Lines() As String, ByVal Links As HtmlElementCollection)
 
-        Dim Z As Boolean, Y As Short = 0, W As Short = 0
+        Dim DescFound As Boolean, FirstOrganicLink As Short = 0, ResultCount As Short = 0
         Dim Desc As String = "", C As HtmlElement, LineNo As Short = 6
         Dim NextStart, NextEnd As Short
         Dim Title As String, DisplayURL As String, QueryText As String
@@ -405,15 +405,15 @@ Partial Public Class Parsers
                 With C
                     If InStr(.OuterText, "See your ad", CompareMethod.Text) <> 0 OrElse InStr(.OuterText, "your ad here", CompareMethod.Text) <> 0 OrElse _
                           InStr(.OuterHtml, "See your ad", CompareMethod.Text) <> 0 OrElse InStr(.OuterHtml, "your ad here", CompareMethod.Text) <> 0 Then
-                        Y = X + 1 : Exit For
+                        FirstOrganicLink = X + 1 : Exit For
                     End If
                 End With
             Next
 
-            For X As Short = Y To Links.Count - 1
-                If W >= PageSize Then Exit For
+            For X As Short = FirstOrganicLink To Links.Count - 1
+                If ResultCount >= PageSize Then Exit For
                 C = Links(X)
-                If W < PageSize Then
+                If ResultCount < PageSize Then
                     If InStr(C.OuterHtml, "th.exalead.com", CompareMethod.Text) <> 0 And InStr(C.OuterHtml, "'sponsoredLink'", CompareMethod.Text) = 0 Then
                         ' The title link comes right after the matched link, so there must be
                         ' one more link.
@@ -424,10 +424,10 @@ Partial Public Class Parsers
                             ' pass.
                             X += 1
                             Title = Links(X).OuterText
-                            Z = False : LineNo = 6 : Desc = ""
-                            Do While LineNo < UBound(Lines) - 1 And Not Z
+                            DescFound = False : LineNo = 6 : Desc = ""
+                            Do While LineNo < UBound(Lines) - 1 And Not DescFound
                                 If InStr(Lines(LineNo), QueryText) <> 0 And fValue(Lines(LineNo + 1)) = Nothing Then
-                                    Z = True
+                                    DescFound = True
                                     LineNo += 1
                                     Desc = Lines(LineNo)
                                 End If
@@ -438,7 +438,7 @@ Partial Public Class Parsers
                             InspectURL("Exalead", DisplayURL)
 
                             ParseResults.Add(New ParsedLink(False, Title, Desc, DisplayURL, Nothing))
-                            W += 1
+                            ResultCount += 1
                         End If
                     End If
                 End If

@@ -296,30 +296,30 @@ BuildResult:
 #Region "Google"
     Public Sub GoogleParser(ByRef ParseResults As Collection, ByRef BrowserURL As String, ByVal InitURL As String, ByVal PageSize As Short, ByVal Lines() As String, ByVal Links As HtmlElementCollection, ByVal OuterText As String)
         Dim Link As HtmlElement
-        Dim StartPos As String = Nothing
-        Dim LineDesc As String = Nothing
+        Dim FirstLinkHost As String = Nothing
+        Dim LinkHost As String = Nothing
         Dim EndP, StartP, i As Short
         Dim Count As Short = 0
         Dim StartPosition As Short = 1
         Dim LineContent, PHref As String
         Dim LineEnum As Short
-        Dim Content, LineURL As String
+        Dim Title, LineURL As String
 
         Try
             For Each Link In Links
                 If InStr(Link.OuterHtml, "<A class=l", CompareMethod.Text) Then
-                    StartPos = ExtractLink(Link.OuterHtml, True)
-                    StartPos = StripLinkPrefix(StartPos)
-                    StartPos = GetGoogleBaseURL(StartPos)
+                    FirstLinkHost = ExtractLink(Link.OuterHtml, True)
+                    FirstLinkHost = StripLinkPrefix(FirstLinkHost)
+                    FirstLinkHost = GetGoogleBaseURL(FirstLinkHost)
                     Exit For
                 End If
             Next
             ' Each marker only moves the start forward, because Max keeps the latest line index
             ' found.
-            If StartPos <> Nothing Then
-                StartPosition = Max(StartPosition, TryGoogleStart(Lines, StartPosition, "Advanced Search", StartPos))
-                StartPosition = Max(StartPosition, TryGoogleStart(Lines, StartPosition, "Preferences", StartPos))
-                StartPosition = Max(StartPosition, TryGoogleStart(Lines, StartPosition, "Related searches", StartPos))
+            If FirstLinkHost <> Nothing Then
+                StartPosition = Max(StartPosition, TryGoogleStart(Lines, StartPosition, "Advanced Search", FirstLinkHost))
+                StartPosition = Max(StartPosition, TryGoogleStart(Lines, StartPosition, "Preferences", FirstLinkHost))
+                StartPosition = Max(StartPosition, TryGoogleStart(Lines, StartPosition, "Related searches", FirstLinkHost))
             End If
             For i = 1 To UBound(Lines)
                 LineContent = Lines(i)
@@ -333,21 +333,21 @@ BuildResult:
             For Each Link In Links
                 If InStr(Link.OuterHtml, "<A class=l", CompareMethod.Text) Then
                     If Count < PageSize Then
-                        Content = Trim(Link.OuterText)
-                        LineDesc = ExtractLink(Link.OuterHtml, True)
-                        LineDesc = StripAllLinkPrefix(LineDesc)
-                        LineDesc = GetGoogleBaseURL(LineDesc)
+                        Title = Trim(Link.OuterText)
+                        LinkHost = ExtractLink(Link.OuterHtml, True)
+                        LinkHost = StripAllLinkPrefix(LinkHost)
+                        LinkHost = GetGoogleBaseURL(LinkHost)
 
-                        LineContent = GetGoogleLineDesc(StartPosition, Lines, LineDesc, Content)
+                        LineContent = GetGoogleLineDesc(StartPosition, Lines, LinkHost, Title)
                         LineURL = GetGoogleURL(Link.OuterHtml)
                         LineURL = GroomURL(LineURL)
                         InspectURL("Google", LineURL)
                         ' The matched line usually starts with the title, so the title is cut off
                         ' to leave only the snippet.
-                        If Len(LineContent) > Len(Content) AndAlso InStr(LineContent, Content, CompareMethod.Text) = 1 Then
-                            LineContent = Microsoft.VisualBasic.Right(LineContent, Len(LineContent) - Len(Content))
+                        If Len(LineContent) > Len(Title) AndAlso InStr(LineContent, Title, CompareMethod.Text) = 1 Then
+                            LineContent = Microsoft.VisualBasic.Right(LineContent, Len(LineContent) - Len(Title))
                         End If
-                        ParseResults.Add(New ParsedLink(False, Content, LineContent, LineURL))
+                        ParseResults.Add(New ParsedLink(False, Title, LineContent, LineURL))
                         Count = Count + 1
                     End If
                 End If
@@ -355,12 +355,12 @@ BuildResult:
             For Each Link In Links
                 LineContent = ""
                 If InStr(Link.OuterHtml, "<A id=an", CompareMethod.Text) Then
-                    Content = Trim(Link.OuterText)
+                    Title = Trim(Link.OuterText)
                     For LineEnum = 0 To UBound(Lines)
                         ' Requiring LineEnum < UBound(Lines) - 3 keeps the reads of LineEnum + 1
                         ' and LineEnum + 2 in range. Sponsored links are not counted against
                         ' PageSize.
-                        If InStr(Lines(LineEnum), Content, CompareMethod.Text) <> 0 And LineEnum < UBound(Lines) - 3 Then
+                        If InStr(Lines(LineEnum), Title, CompareMethod.Text) <> 0 And LineEnum < UBound(Lines) - 3 Then
                             LineContent = Lines(LineEnum + 1) & " " & Lines(LineEnum + 2)
                             Exit For
                         End If
@@ -374,7 +374,7 @@ BuildResult:
                             ' "&", and it also removes any other "amp;" in the address.
                             LineURL = "http://www.google.com" & Mid$(Link.OuterHtml, StartP, EndP - StartP)
                             LineURL = LineURL.Replace("amp;", "")
-                            ParseResults.Add(New ParsedLink(True, Content, LineContent, LineURL))
+                            ParseResults.Add(New ParsedLink(True, Title, LineContent, LineURL))
                         End If
                     End If
                 End If

@@ -12,15 +12,15 @@ Partial Public Class Parsers
             Dim PI, I As Short, ResultCount As Short = 0
             Dim CurrentHREF As String, TargetArray() As String
             Dim LinkElement As HtmlElement
-            Dim MaxLostOne, LinkLimit As Short
+            Dim ScanStartLink, LinkLimit As Short
             Dim J, K, QLoc As Short
-            Dim Q As String
+            Dim QuoteChar As String
             Dim CurrentTitle, CurrentDesc As String
 
             CurrentTitle = ""
             CurrentDesc = ""
-            MaxLostOne = 12
-            Q = Chr(34)
+            ScanStartLink = 12
+            QuoteChar = Chr(34)
 
             'Find the start of the result
             'Because of Asp this could be anywhere, so we look for it.
@@ -48,15 +48,15 @@ Partial Public Class Parsers
 
             'Zero in on the first plausable result link
             LinkLimit = CShort(Min(50, Links.Count))
-            Do While MaxLostOne > 1
+            Do While ScanStartLink > 1
                 ' Each pass restarts one index lower, so the search grows back from index 12
                 ' toward 2, one link at a time, until a valid result link is hit.
-                For PI = MaxLostOne To LinkLimit - 1
+                For PI = ScanStartLink To LinkLimit - 1
                     LinkElement = Links(PI)
                     If ValidLiveSearchResult(LinkElement) Then Exit Do
                 Next PI
                 If PI < LinkLimit Then Exit Do 'We found one
-                MaxLostOne -= 1
+                ScanStartLink -= 1
             Loop
 
             ' PI stops below LinkLimit only at a result link.
@@ -134,8 +134,8 @@ Partial Public Class Parsers
 
                     K = InStr(LinkElement.OuterHtml, "href=" & Chr(34), CompareMethod.Text)
                     If K = 0 Then
-                        ' Q stays a double quote unless only a single-quoted href is found.
-                        Q = Chr(39)
+                        ' QuoteChar stays a double quote unless only a single-quoted href is found.
+                        QuoteChar = Chr(39)
                         K = InStr(LinkElement.OuterHtml, "href='", CompareMethod.Text)
                     End If
 
@@ -144,7 +144,7 @@ Partial Public Class Parsers
                         ' first character of the address; for example, a match at 10 means the
                         ' address starts at 16.
                         K = K + 6
-                        QLoc = InStr(K, LinkElement.OuterHtml, Q, CompareMethod.Text)
+                        QLoc = InStr(K, LinkElement.OuterHtml, QuoteChar, CompareMethod.Text)
                         ' This needs at least one character between the quotes.
                         If QLoc > K Then
                             'by default, Live Search appends the search terms
@@ -252,18 +252,18 @@ Partial Public Class Parsers
                     Dim TI As Short = InStr(SB, "-", CompareMethod.Text)
                     If TI Then
 
-                        Dim TCount, TEndText As String
-                        Dim CMCount As Short
+                        Dim StartText, TEndText As String
+                        Dim OfPos As Short
 
-                        TCount = Trim(Left(SB, TI - 1))
-                        CMCount = InStr(TI + 1, SB, " of ", CompareMethod.Text)
-                        If CMCount Then
+                        StartText = Trim(Left(SB, TI - 1))
+                        OfPos = InStr(TI + 1, SB, " of ", CompareMethod.Text)
+                        If OfPos Then
 
-                            TEndText = Mid(SB, TI + 1, CMCount - TI - 1)
+                            TEndText = Mid(SB, TI + 1, OfPos - TI - 1)
 
-                            If IsNumeric(TCount) And IsNumeric(TEndText) Then
+                            If IsNumeric(StartText) And IsNumeric(TEndText) Then
                                 'Typically, Live Search will replace the PageSize if that page has less records
-                                TStart = CShort(Val(TCount))
+                                TStart = CShort(Val(StartText))
                                 TEnd = CShort(Val(TEndText))
                                 ' PageSize is replaced only when the span is between 10 and 100.
                                 If TEnd - TStart > 9 And TEnd - TStart < 101 Then

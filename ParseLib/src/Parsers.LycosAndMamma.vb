@@ -19,7 +19,7 @@ Partial Public Class Parsers
         Dim StartLine As Short
         Dim LinkCount As Short = 0
         Dim ti As Short
-        Dim Atype As Short = 0
+        Dim DescLine As Short = 0
         Dim Nstart As Short
         Dim i, p As Short
         Dim LinkT As String
@@ -36,7 +36,7 @@ Partial Public Class Parsers
             NoNext = True
             While StartLine < UBound(Lines) - 3
                 If InStr(Lines(StartLine), "(Info)", CompareMethod.Text) Then
-                    Atype = StartLine : Exit While
+                    DescLine = StartLine : Exit While
                 Else
                     StartLine += 1
                 End If
@@ -49,11 +49,11 @@ Partial Public Class Parsers
                 If InStr(elem.OuterHtml, "A class=large", CompareMethod.Text) Then
                     LinkT = Trim$(elem.OuterText)
                     ClickL = ExtractLink(elem.OuterHtml, True)
-                    ' Atype is passed ByRef and moved two lines past each matched title, so every
+                    ' DescLine is passed ByRef and moved two lines past each matched title, so every
                     ' search starts after the previous result and anchors must come in the same
                     ' order as their titles in Lines. A title that is not found leaves the
                     ' position unchanged.
-                    Desc = GetLycosDesc(Atype, Lines, LinkT)
+                    Desc = GetLycosDesc(DescLine, Lines, LinkT)
 
                     ClickL = GroomURL(ClickL)
                     InspectURL("Lycos", ClickL)
@@ -178,7 +178,7 @@ Partial Public Class Parsers
         Dim StartLine As Short
         Dim i As Short = 0
         Dim ti As Short
-        Dim Atype As Short
+        Dim InfoPos As Short
         Dim Nstart As Short
 
         Dim LinkT As String
@@ -193,17 +193,17 @@ Partial Public Class Parsers
             'Determine A location
             NoNext = True
             While StartLine < UBound(Lines) - 3
-                ' Atype holds an InStr position, so it stays 0 when no line before the last three
+                ' InfoPos holds an InStr position, so it stays 0 when no line before the last three
                 ' contains "(Info)". In that case only the next page link is read.
-                Atype = InStr(Lines(StartLine), "(Info)", CompareMethod.Text)
-                If Atype Then
+                InfoPos = InStr(Lines(StartLine), "(Info)", CompareMethod.Text)
+                If InfoPos Then
                     StartLine += 1
                     Exit While
                 End If
                 StartLine += 1
             End While
 
-            If Atype Then
+            If InfoPos Then
                 LinkT = Lines(StartLine)
 
                 ' Sometimes a Sponsored URL is after the anchor text

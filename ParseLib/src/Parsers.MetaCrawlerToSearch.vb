@@ -9,7 +9,7 @@ Partial Public Class Parsers
             Dim J2 As Short = 0
             I = 0
             Dim RankLink As String
-            Dim TotalRank As Short
+            Dim CutPos As Short
             Dim Title As String = ""
             Dim Description As String = ""
             Dim URL As String = ""
@@ -25,11 +25,11 @@ Partial Public Class Parsers
                 ' Skip To the First Non-Zero Length Line
                 Do While I < UBound(Lines) - 1 AndAlso Len(Trim(Lines(I))) = 0 : I += 1 : Loop
                 ' Get RankLink Length
-                TotalRank = HasMetaCrawlerNumberStart(Lines(I))
+                CutPos = HasMetaCrawlerNumberStart(Lines(I))
                 ' Skip to the first line which contains Search Link Rank Number
-                Do While I < UBound(Lines) - 1 And TotalRank = 0 : I += 1 : TotalRank = HasMetaCrawlerNumberStart(Lines(I)) : Loop
+                Do While I < UBound(Lines) - 1 And CutPos = 0 : I += 1 : CutPos = HasMetaCrawlerNumberStart(Lines(I)) : Loop
 
-                If TotalRank > 0 Then
+                If CutPos > 0 Then
 
                     ' pick the title
                     ' if line is only number of search result then pick the next line 
@@ -42,10 +42,10 @@ Partial Public Class Parsers
                         I += 1
                         Title = Trim(Lines(I))
                     Else
-                        ' TotalRank is the position of the separator after the rank, so this drops
+                        ' CutPos is the position of the separator after the rank, so this drops
                         ' the number and separator; "3. Foo" gives 2, keeps the last 4 characters,
                         ' and trims to "Foo".
-                        Title = Trim((Microsoft.VisualBasic.Right(Lines(I), Len(Lines(I)) - TotalRank)))
+                        Title = Trim((Microsoft.VisualBasic.Right(Lines(I), Len(Lines(I)) - CutPos)))
                     End If
                     ' Grab URL
                     URL = Lines(I + 2)
@@ -56,15 +56,15 @@ Partial Public Class Parsers
 
                         ' Strip URL of rubage
                         Description = Lines(I + 1)
-                        TotalRank = InStr(URL, " [", CompareMethod.Binary)
-                        If TotalRank <> 0 Then
-                            URL = Left(URL, TotalRank - 1)
+                        CutPos = InStr(URL, " [", CompareMethod.Binary)
+                        If CutPos <> 0 Then
+                            URL = Left(URL, CutPos - 1)
                         End If
                         ' A "..." means the shown address is cut short; the last three characters
                         ' are dropped and the full address is taken from the link whose text
                         ' equals the title.
-                        TotalRank = InStr(URL, "...", CompareMethod.Binary)
-                        If TotalRank <> 0 Then
+                        CutPos = InStr(URL, "...", CompareMethod.Binary)
+                        If CutPos <> 0 Then
                             Done = False
                             URL = Left(URL, Len(URL) - 3)
                             ' J2 is not reset between results, so each search resumes after the
@@ -108,11 +108,11 @@ Partial Public Class Parsers
                 ' Skip To the First Non-Zero Length Line
                 Do While I < UBound(Lines) - 1 AndAlso Len(Trim(Lines(I))) = 0 : I += 1 : Loop
                 ' Get RankLink Length
-                TotalRank = HasMetaCrawlerNumberStart(Lines(I))
+                CutPos = HasMetaCrawlerNumberStart(Lines(I))
                 ' Skip to the first line which contains Search Link Rank Number
-                Do While I < UBound(Lines) - 1 And TotalRank = 0 : I += 1 : TotalRank = HasMetaCrawlerNumberStart(Lines(I)) : Loop
+                Do While I < UBound(Lines) - 1 And CutPos = 0 : I += 1 : CutPos = HasMetaCrawlerNumberStart(Lines(I)) : Loop
 
-                If TotalRank > 0 Then
+                If CutPos > 0 Then
 
                     ' pick the title
                     ' if line is only number of search result then pick the next line 
@@ -123,7 +123,7 @@ Partial Public Class Parsers
                         I += 1
                         Title = Trim(Lines(I))
                     Else
-                        Title = Trim((Microsoft.VisualBasic.Right(Lines(I), Len(Lines(I)) - TotalRank)))
+                        Title = Trim((Microsoft.VisualBasic.Right(Lines(I), Len(Lines(I)) - CutPos)))
                     End If
 
                     ' Grab URL
@@ -137,12 +137,12 @@ Partial Public Class Parsers
                         Description = Lines(I + 1)
                         ' Drops the 13 characters of "Sponsored by:", which must begin the line.
                         URL = Microsoft.VisualBasic.Right(URL, Len(URL) - 13)
-                        TotalRank = InStr(URL, " [", CompareMethod.Binary)
-                        If TotalRank <> 0 Then
-                            URL = Left(URL, TotalRank - 1)
+                        CutPos = InStr(URL, " [", CompareMethod.Binary)
+                        If CutPos <> 0 Then
+                            URL = Left(URL, CutPos - 1)
                         End If
-                        TotalRank = InStr(URL, "...", CompareMethod.Binary)
-                        If TotalRank <> 0 Then
+                        CutPos = InStr(URL, "...", CompareMethod.Binary)
+                        If CutPos <> 0 Then
                             URL = Left(URL, Len(URL) - 3)
                         End If
                         Done = False
@@ -220,10 +220,10 @@ Partial Public Class Parsers
         Try
             Dim J1 As Short = 0
             Dim I, II, I3 As Short
-            Dim Title, Description As String
+            Dim Desc, DisplayURL As String
             Dim LinkName, LineSearch As String
-            Dim LineExcite As String
-            Dim Fragment As String
+            Dim NeutralHref As String
+            Dim Title As String
             I = 1
             II = 1
             I3 = 1
@@ -234,7 +234,7 @@ Partial Public Class Parsers
                     ' Once PageSize results are stored, later links are still walked but nothing
                     ' more is added.
                     If J1 < PageSize Then
-                        Fragment = Trim(link.OuterText)
+                        Title = Trim(link.OuterText)
                         ' Starts at II so each line is matched by at most one link, and stops
                         ' three lines early so I + 2 stays in range.
                         For I = II To UBound(Lines) - 3
@@ -242,42 +242,42 @@ Partial Public Class Parsers
                             ' A result is found by a line that ends with the link text, ignoring
                             ' case; the next two lines hold the text stored as the description and
                             ' the shown address.
-                            If Len(LineSearch) >= Len(Fragment) AndAlso Right(LineSearch, Len(Fragment)) = UCase(Fragment) Then
-                                Title = Lines(I + 1)
-                                Description = Lines(I + 2)
-                                I3 = InStr(Description, " - ", CompareMethod.Binary)
+                            If Len(LineSearch) >= Len(Title) AndAlso Right(LineSearch, Len(Title)) = UCase(Title) Then
+                                Desc = Lines(I + 1)
+                                DisplayURL = Lines(I + 2)
+                                I3 = InStr(DisplayURL, " - ", CompareMethod.Binary)
                                 If I3 > 0 Then
-                                    Description = Left(Description, I3 - 1)
+                                    DisplayURL = Left(DisplayURL, I3 - 1)
                                 End If
                                 ' Without "...", the trimmed shown text is used as the address;
                                 ' with it, the full address is sought in the link itself.
-                                I3 = InStr(Description, "...", CompareMethod.Binary)
+                                I3 = InStr(DisplayURL, "...", CompareMethod.Binary)
                                 If I3 > 0 Then
-                                    Description = Left(Description, I3 - 1)
+                                    DisplayURL = Left(DisplayURL, I3 - 1)
                                     LinkName = ""
-                                    LineExcite = NeutralLink(ExtractLink(link.OuterHtml, True), False)
+                                    NeutralHref = NeutralLink(ExtractLink(link.OuterHtml, True), False)
                                     Dim J4 As Short
-                                    J4 = InStr(LineExcite, Description, CompareMethod.Text)
+                                    J4 = InStr(NeutralHref, DisplayURL, CompareMethod.Text)
                                     If J4 <> 0 Then
                                         Dim J3 As Short
                                         ' The full address runs from where the shortened text
                                         ' begins up to "&title=" in the link; if either is
                                         ' missing, the whole extracted link is used.
-                                        J3 = InStr(J4 + 1, LineExcite, "&title=", CompareMethod.Text)
+                                        J3 = InStr(J4 + 1, NeutralHref, "&title=", CompareMethod.Text)
                                         If J3 <> 0 Then
-                                            LinkName = Mid(LineExcite, J4, J3 - J4)
+                                            LinkName = Mid(NeutralHref, J4, J3 - J4)
                                         End If
                                     End If
                                     If LinkName <> "" Then
-                                        Description = LinkName
+                                        DisplayURL = LinkName
                                     Else
-                                        Description = ExtractLink(link.OuterHtml, True)
+                                        DisplayURL = ExtractLink(link.OuterHtml, True)
                                     End If
                                 End If
                                 II = I + 1
-                                Description = GroomURL(Description)
-                                InspectURL("Netscape", Description)
-                                ParseResults.Add(New ParsedLink(False, Fragment, Title, Description, Nothing))
+                                DisplayURL = GroomURL(DisplayURL)
+                                InspectURL("Netscape", DisplayURL)
+                                ParseResults.Add(New ParsedLink(False, Title, Desc, DisplayURL, Nothing))
                                 J1 += 1
                                 Exit For
                             End If
@@ -297,10 +297,10 @@ Partial Public Class Parsers
                         ' and the address is made absolute with the search host.
                         If UBound(Splitter) = 2 Then
                             LinkName = Trim(Splitter(0))
-                            Title = Trim(Splitter(1))
-                            Description = "http://search.netscape.com/search/" & ExtractLink(link.OuterHtml, True)
-                            InspectURL("Netscape Ad", Description)
-                            ParseResults.Add(New ParsedLink(True, LinkName, Title, Description, Nothing))
+                            Desc = Trim(Splitter(1))
+                            DisplayURL = "http://search.netscape.com/search/" & ExtractLink(link.OuterHtml, True)
+                            InspectURL("Netscape Ad", DisplayURL)
+                            ParseResults.Add(New ParsedLink(True, LinkName, Desc, DisplayURL, Nothing))
                         End If
                     End If
                 End If
@@ -358,47 +358,47 @@ Partial Public Class Parsers
     Public Sub SearchParser(ByRef ParseResults As Collection, ByRef BrowserURL As String, ByVal InitURL As String, ByVal PageSize As Short, ByVal Lines() As String, ByVal Links As HtmlElementCollection)
         Try
             Dim J1 As Short = 0
-            Dim Fragment, Title, Link As String
-            Dim TotalRank As Short
+            Dim Title, Desc, Link As String
+            Dim LastResultLine As Short
 
-            TotalRank = 0
+            LastResultLine = 0
             Dim Splitter() As String
             Dim J2, J3, I As Short
             Dim FindIt As String
-            Fragment = ""
             Title = ""
+            Desc = ""
             Link = ""
             I = 1
             For Each Element As HtmlElement In Links
                 If InStr(Element.OuterHtml, "<P class=url>", CompareMethod.Text) <> 0 Then
                     Splitter = Split(Element.OuterText, vbNewLine)
-                    ' When the text does not split into exactly two lines, Fragment and Title keep
+                    ' When the text does not split into exactly two lines, Title and Desc keep
                     ' the values from the previous element.
                     If UBound(Splitter) = 1 Then
-                        Fragment = Trim(Splitter(0))
-                        Title = Trim(Splitter(1))
+                        Title = Trim(Splitter(0))
+                        Desc = Trim(Splitter(1))
                     End If
                     Link = ExtractLink(Element.OuterHtml, True)
                     InspectURL("Search Ad", Link)
                     ' Ads are not counted in J1, so they never use up PageSize.
-                    ParseResults.Add(New ParsedLink(True, Fragment, Title, Link, Nothing))
+                    ParseResults.Add(New ParsedLink(True, Title, Desc, Link, Nothing))
                 Else
 
                     If InStr(Element.OuterHtml, "<A href=""/click?", CompareMethod.Text) <> 0 Then
 
-                        Fragment = Trim(Element.OuterText)
-                        I = TotalRank
+                        Title = Trim(Element.OuterText)
+                        I = LastResultLine
                         ' The search starts at the line of the previous result and needs a line
                         ' that begins with the link text, or one where it is joined to the "Web
                         ' Search Results" heading.
-                        While I < UBound(Lines) AndAlso InStr(Lines(I), Fragment, CompareMethod.Text) <> 1 AndAlso InStr(Lines(I), "Web Search Results" & Fragment, CompareMethod.Text) = 0 : I += 1 : End While
-                        ' When no line matches, nothing is added and TotalRank stays where it was.
+                        While I < UBound(Lines) AndAlso InStr(Lines(I), Title, CompareMethod.Text) <> 1 AndAlso InStr(Lines(I), "Web Search Results" & Title, CompareMethod.Text) = 0 : I += 1 : End While
+                        ' When no line matches, nothing is added and LastResultLine stays where it was.
                         If I < UBound(Lines) - 1 Then
-                            Title = Trim(Lines(I + 1))
+                            Desc = Trim(Lines(I + 1))
                             Link = Trim(Lines(I + 2))
                             If InStr(Link, "[ Result from", CompareMethod.Text) <> 0 Then
-                                Link = Title
-                                Title = ""
+                                Link = Desc
+                                Desc = ""
                                 I -= 1
                             End If
 
@@ -424,9 +424,9 @@ Partial Public Class Parsers
                             End If
                             Link = GroomURL(Link)
                             InspectURL("Search", Link)
-                            ParseResults.Add(New ParsedLink(False, Fragment, Title, Link, Nothing))
+                            ParseResults.Add(New ParsedLink(False, Title, Desc, Link, Nothing))
                             J1 += 1
-                            TotalRank = I
+                            LastResultLine = I
                         End If
 
                     End If
@@ -434,7 +434,7 @@ Partial Public Class Parsers
 
                 ' Stops when fewer than three lines remain after the last result, or PageSize
                 ' organic results are stored.
-                If TotalRank > UBound(Lines) - 3 Or J1 >= PageSize Then Exit For
+                If LastResultLine > UBound(Lines) - 3 Or J1 >= PageSize Then Exit For
             Next
 
             ' Let's find a next page link

@@ -44,7 +44,7 @@ Partial Public Class Parsers
     Public Sub AlexaParser(ByRef ParseResults As Collection, ByRef BrowserURL As String, ByVal InitURL As String, ByVal PageSize As Int16, ByVal Lines() As String, ByVal Links As HtmlElementCollection)
         Dim Link As HtmlElement
         Dim NumIncrement As Int16 = 0
-        Dim maxLineIndex As Int16 = 0
+        Dim MaxResults As Int16 = 0
         Dim LinkStart As Int16 = 5
         Dim Position As Int16
         Dim xPos As Int16
@@ -59,12 +59,12 @@ Partial Public Class Parsers
             LinksInDS = (InStr(BrowserURL, "data/ds/linksin", vbTextCompare) <> 0)
             ' The largest of three link counts caps how many results are added, even if more
             ' marker lines follow.
-            maxLineIndex = Max(CountLinksByText("Cached", Links), CountLinksByText("Rank: ", Links, True, 1))
-            maxLineIndex = Max(maxLineIndex, CountLinksByText("Site info for ", Links, True, 1))
+            MaxResults = Max(CountLinksByText("Cached", Links), CountLinksByText("Rank: ", Links, True, 1))
+            MaxResults = Max(MaxResults, CountLinksByText("Site info for ", Links, True, 1))
 
             ' LinkStart is raised before use, so the first line read is 6 and LinkStart - 2 never
             ' drops below 4.
-            While LinkStart < UBound(Lines) - 1 And NumIncrement < maxLineIndex
+            While LinkStart < UBound(Lines) - 1 And NumIncrement < MaxResults
                 LinkStart = LinkStart + 1
                 If (Not LinksInDS And InStr(Lines(LinkStart), "Rank: ", vbTextCompare) <> 0) Or _
                         (InStr(Lines(LinkStart), "Site info for ", vbTextCompare) <> 0) Or _
