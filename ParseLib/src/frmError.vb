@@ -10,7 +10,7 @@ Public Class frmError
     Dim xSstart, yStart As Short
     Dim LeftStart, TopStart As Short
 
-    Private Sub frmDelete_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmError_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         If e.KeyCode = Keys.Escape Then
             Me.Hide()
         End If

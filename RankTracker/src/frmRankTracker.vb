@@ -270,17 +270,17 @@ Public Class frmRankTracker
     End Sub
 
     Private Sub pdPrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles pdPrint.PrintPage
-        Dim linqFormat As New StringFormat
+        Dim PrintFormat As New StringFormat
         Try
             Dim marginRect As New RectangleF(e.MarginBounds.Left, e.MarginBounds.Top, e.MarginBounds.Width, e.MarginBounds.Height)
             ' One line height is held back so a partly fitting last line moves to the next page
             ' instead of being clipped.
             Dim measureRect As New SizeF(e.MarginBounds.Width, e.MarginBounds.Height - PrintFont.GetHeight(e.Graphics))
-            linqFormat.Trimming = StringTrimming.Word
+            PrintFormat.Trimming = StringTrimming.Word
             Dim fit, lines As Int32
-            e.Graphics.MeasureString(PrintText, PrintFont, measureRect, linqFormat, fit, lines)
+            e.Graphics.MeasureString(PrintText, PrintFont, measureRect, PrintFormat, fit, lines)
             Dim toPrint As String = PrintText.Substring(0, fit)
-            e.Graphics.DrawString(toPrint, PrintFont, Brushes.Black, marginRect, linqFormat)
+            e.Graphics.DrawString(toPrint, PrintFont, Brushes.Black, marginRect, PrintFormat)
             If fit < PrintText.Length Then
                 ' PrintText is consumed page by page, so it must be set again before each print
                 ' job.

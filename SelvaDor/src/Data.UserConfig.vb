@@ -385,12 +385,12 @@ Partial Module Data
 
     Private Sub SaveGETargets(ByRef dsConfig As DataSet)
         Dim dtGETargets As DataTable = dsConfig.Tables("GETargets")
-        Dim GooTargets As String
+        Dim sTarget As String
 
         Try
-            For Each GooTargets In frmSearchGroup.tscTargetAvail.Items
-                dtGETargets.Rows.Add(New Object() {GooTargets})
-            Next GooTargets
+            For Each sTarget In frmSearchGroup.tscTargetAvail.Items
+                dtGETargets.Rows.Add(New Object() {sTarget})
+            Next sTarget
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try

@@ -308,18 +308,18 @@ Partial Module Data
         ' Persist any extra items on the paste button
         Dim Values As DataTable = dsOptions.Tables(PasteValues)
         Dim TSI As Object
-        Dim Mirror As ToolStripMenuItem
+        Dim PasteItem As ToolStripMenuItem
         Dim Value As String
 
         Try
             For Each TSI In frmSelvaDor.tsbPaster.DropDownItems
                 If TypeOf TSI Is System.Windows.Forms.ToolStripMenuItem Then
-                    Mirror = CType(TSI, ToolStripMenuItem)
-                    Value = CStr(Mirror.Tag)
+                    PasteItem = CType(TSI, ToolStripMenuItem)
+                    Value = CStr(PasteItem.Tag)
                     ' Rows are appended, not replaced, so the table must be empty before this runs
                     ' or entries double up. Only menu items are kept; separators and other item
                     ' types are skipped, and menu order is preserved.
-                    Values.Rows.Add(Mirror.Text, Value)
+                    Values.Rows.Add(PasteItem.Text, Value)
                 End If
             Next
         Catch ex As Exception
@@ -332,7 +332,7 @@ Partial Module Data
         ' Rebuild the extra items of the paste button
         Dim Values As DataTable = dsOptions.Tables(PasteValues)
         Dim Row As DataRow
-        Dim Mirror As ToolStripMenuItem
+        Dim PasteItem As ToolStripMenuItem
 
         Try
             ' WriteXml leaves out an empty table, so no table means no paste values were saved.
@@ -340,10 +340,10 @@ Partial Module Data
                 frmSelvaDor.tsbPaster.DropDownItems.Clear()
                 For Each Row In Values.Rows
                     ' The name is the menu text and the value its Tag, as SavePasteValues reads them.
-                    Mirror = New ToolStripMenuItem(ColValue(Row, cName))
-                    Mirror.Tag = ColValue(Row, cValue)
-                    AddHandler Mirror.Click, AddressOf frmSelvaDor.PasteValueClick
-                    frmSelvaDor.tsbPaster.DropDownItems.Add(Mirror)
+                    PasteItem = New ToolStripMenuItem(ColValue(Row, cName))
+                    PasteItem.Tag = ColValue(Row, cValue)
+                    AddHandler PasteItem.Click, AddressOf frmSelvaDor.PasteValueClick
+                    frmSelvaDor.tsbPaster.DropDownItems.Add(PasteItem)
                 Next
             End If
         Catch ex As Exception

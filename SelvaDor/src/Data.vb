@@ -370,17 +370,17 @@ Partial Friend Module Data
 
         '  Description: LoadProviders opens one of the Providers XML Data file and loads rows into the Provider collection.
 
-        Dim Providersx As DataSet = New DataSet
+        Dim dsProviders As DataSet = New DataSet
         Try
             ' The file check comes before the clear, so a missing file leaves the previous
             ' providers in place.
             If Dir(Globals.sAppPath & FileName) = "" Then Exit Sub
             If ClearFirst Then Providers.Clear()
-            Providersx.ReadXml(Globals.sAppPath & FileName)
+            dsProviders.ReadXml(Globals.sAppPath & FileName)
             ' DataVersions is keyed by VersionKey. If that key is already present, the Add throws
             ' and none of this file's providers are loaded.
-            If VersionKey <> "" Then Globals.DataVersions.Add(GetDataVersion(Providersx), VersionKey)
-            Dim dtProviders As DataTable = Providersx.Tables("Providers")
+            If VersionKey <> "" Then Globals.DataVersions.Add(GetDataVersion(dsProviders), VersionKey)
+            Dim dtProviders As DataTable = dsProviders.Tables("Providers")
             If Not dtProviders Is Nothing Then
                 Dim NewProvider As SelvaDor.Provider
                 For Each drProvider As DataRow In dtProviders.Rows

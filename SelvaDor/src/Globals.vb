@@ -572,8 +572,8 @@ Partial Public Module Globals
         Dim majorVersion As Integer
         Dim minorVersion As Integer
         Dim Platform As PlatformID
-        Dim iXPMinor As Integer
-        Dim sXPZRev As String
+        Dim iRevision As Integer
+        Dim sRevision As String
         Try
             osv = Environment.OSVersion
             Platform = osv.Platform
@@ -585,9 +585,9 @@ Partial Public Module Globals
                         Select Case minorVersion
                             Case 0      'Windows 95
                             Case 10     'Windows 98
-                                iXPMinor = .Version.Revision
-                                sXPZRev = iXPMinor.ToString
-                                If sXPZRev = "2222A" Then       '98 Second Edition
+                                iRevision = .Version.Revision
+                                sRevision = iRevision.ToString
+                                If sRevision = "2222A" Then       '98 Second Edition
                                 Else                            '98 first Edition
                                 End If
                             Case 90     'Windows Millennium

@@ -557,7 +557,7 @@ Module Scripting
         Dim PageLimit As Short
         Dim pgeProvider As ProviderGroupEntry
         Dim pgeActive As ProviderGroupEntry
-        Dim g_prvProvider As Provider
+        Dim prvProvider As Provider
 
         Try
 
@@ -615,11 +615,11 @@ Module Scripting
             ' Fix URLs for all the providers based on the current search
             '
             For Each pgeProvider In ScriptGroup.Providers
-                g_prvProvider = FindProvider(pgeProvider.ProviderName)
+                prvProvider = FindProvider(pgeProvider.ProviderName)
                 ' URLs are rebuilt and counters reset for every provider in the group, including
                 ' those beyond the ones queued below.
-                pgeProvider.URL = PrepURL(g_prvProvider.StartURL, SearchTarget, g_prvProvider)
-                InitProvider(g_prvProvider)
+                pgeProvider.URL = PrepURL(prvProvider.StartURL, SearchTarget, prvProvider)
+                InitProvider(prvProvider)
             Next
 
             ' Now, set up the first BrowserLimit providers for a search
@@ -1967,7 +1967,7 @@ Module Scripting
     ''' </summary>
     Private Sub GroupTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim g_pgeLaunch As ProviderGroupEntry
+        Dim pgeLaunch As ProviderGroupEntry
         Dim Busy As Short
 
         ' Called initially when the first Timer fires, then continues via the TimeOut timer Ticking
@@ -1982,7 +1982,7 @@ Module Scripting
                 Exit Sub
             End If
 
-            g_pgeLaunch = CType(PendingGroup.Providers(1), ProviderGroupEntry)
+            pgeLaunch = CType(PendingGroup.Providers(1), ProviderGroupEntry)
 
             Busy = BusyCount()
 
@@ -1990,13 +1990,13 @@ Module Scripting
 
                 ' Get the next provider and launch it as a browser instance
                 '
-                ActiveGroup.Providers.Add(g_pgeLaunch, g_pgeLaunch.ProviderName)
+                ActiveGroup.Providers.Add(pgeLaunch, pgeLaunch.ProviderName)
                 ' The entry moves to ActiveGroup before its browser is assigned and navigated, so
                 ' BusyCount and the timeout tick see it from now on.
                 PendingGroup.Providers.Remove(1)
-                AssignBrowser(g_pgeLaunch)
-                If bScriptVerbose Then Monitor("Initial browser launch for " & g_pgeLaunch.ProviderName & ", " & PendingGroup.Providers.Count & " still pending")
-                g_pgeLaunch.Browser.Navigate(g_pgeLaunch.URL)
+                AssignBrowser(pgeLaunch)
+                If bScriptVerbose Then Monitor("Initial browser launch for " & pgeLaunch.ProviderName & ", " & PendingGroup.Providers.Count & " still pending")
+                pgeLaunch.Browser.Navigate(pgeLaunch.URL)
 
             Else
 

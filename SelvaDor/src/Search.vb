@@ -128,7 +128,7 @@ Module Search
                     Case "C"
                         ' Year, month and day with no separators: March 5 gives the year then
                         ' 0305. Any other letter leaves the token unchanged.
-                        URL = URL.Replace(ThisDate, Today.Year.ToString & ZP(Today.Month.ToString) & ZP(Today.Day.ToString))
+                        URL = URL.Replace(ThisDate, Today.Year.ToString & Pad2(Today.Month.ToString) & Pad2(Today.Day.ToString))
                 End Select
             End If
         Catch ex As Exception
@@ -141,7 +141,7 @@ Module Search
     ''' <param name="Source"></param>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Public Function ZP(ByVal Source As String) As String
+    Public Function Pad2(ByVal Source As String) As String
         Try
             ' Any other length gets a single leading zero, so 5 gives 05 but an empty string
             ' gives 0.

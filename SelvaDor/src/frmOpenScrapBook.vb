@@ -23,7 +23,7 @@ Public Class frmOpenScrapBook
         End Try
     End Sub
 
-    Private Sub frmOpenBook_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmOpenScrapBook_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Try
             ' 33 is the height of the command panel docked below.
             scMain.Size = New Size(Me.ClientSize.Width, Me.ClientSize.Height - 33)

@@ -121,7 +121,7 @@ Public Class frmQuickList
         End Try
     End Sub
 
-    Private Sub frmProviderGroups_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmQuickList_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Try
             ' The constants keep a gap between the two panels. At the minimum width of 718, the
             ' providers panel is 432 wide and the quick-list panel starts at x=442.

@@ -1453,15 +1453,15 @@ Public Class frmScrapBook
         '--shifts the page number of every page from StartPage to the end of the book
 
         Dim Pg As Classes.PageEntry
-        Dim StartupFound As Boolean = False
+        Dim StartPageFound As Boolean = False
 
 
 
         Try
             'find start of pages in need of renaming/renumber
             For Each Pg In TOC
-                If Pg.File = StartPage Then StartupFound = True
-                If StartupFound Then
+                If Pg.File = StartPage Then StartPageFound = True
+                If StartPageFound Then
                     'adjust the others page numbers
                     Pg.PageNumber += Shift
                 End If

@@ -26,7 +26,7 @@ Public Class frmSearchGroup
         End Try
     End Sub
 
-    Private Sub frmProviderGroup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmSearchGroup_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' Index 0 is "All".
             If tscOwner.SelectedIndex = -1 Then tscOwner.SelectedIndex = 0
@@ -62,7 +62,7 @@ Public Class frmSearchGroup
         End Try
     End Sub
 
-    Private Sub frmProviderGroup_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+    Private Sub frmSearchGroup_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         ' Layout is recomputed from the outer form size. At the minimum 685 x 300 this gives panel
         ' height 176, each list panel (685 - 114) / 2 = 285.5, which CInt rounds to 286, inner
         ' panels 276 x 124, tscGroups 150 wide, cboTarget 375 wide and btnFind at left 405.

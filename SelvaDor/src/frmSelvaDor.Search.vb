@@ -425,15 +425,15 @@ Partial Public Class frmSelvaDor
         ' Launches at most one provider per tick, so the timer interval is the stagger between
         ' hidden browser launches. When BusyLimit is reached the head entry stays in PendingGroup
         ' and is retried on the next tick; the timer stops only once PendingGroup is empty.
-        Dim sngBusyCt As Short
+        Dim iBusyCount As Short
         Dim pgeNextProvider As ProviderGroupEntry
         Try
             If PendingGroup.Providers.Count = 0 Then
                 tmrGroup.Stop()
             Else
                 pgeNextProvider = PendingGroup.Providers(1)
-                sngBusyCt = BusyCount()
-                If sngBusyCt < BusyLimit Then
+                iBusyCount = BusyCount()
+                If iBusyCount < BusyLimit Then
                     ' The entry is moved to ActiveGroup before it leaves PendingGroup and before
                     ' navigation, so the timeout ticker counts it from its first tick. Index 1 is
                     ' the head because Collection indexes start at 1.
@@ -455,16 +455,16 @@ Partial Public Class frmSelvaDor
 
     Private Sub tmrTimeOutTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrTimeOut.Tick
         Dim pgeActive As ProviderGroupEntry
-        Dim prvXX As Provider
+        Dim prvActive As Provider
         Try
             For Each pgeActive In ActiveGroup.Providers
-                prvXX = FindProvider(pgeActive.ProviderName)
-                If Not prvXX Is Nothing AndAlso Not prvXX.Killed Then
+                prvActive = FindProvider(pgeActive.ProviderName)
+                If Not prvActive Is Nothing AndAlso Not prvActive.Killed Then
                     ' Ticks are counted only for providers that are not Killed. A provider is
                     ' wrapped up on the first tick past TimeOutLimit: with a limit of 30 that is
                     ' the 31st tick after launch.
-                    prvXX.TickCount += 1
-                    If prvXX.TickCount > TimeOutLimit Then WrapUpDoc(prvXX)
+                    prvActive.TickCount += 1
+                    If prvActive.TickCount > TimeOutLimit Then WrapUpDoc(prvActive)
                 End If
             Next
         Catch excError As Exception

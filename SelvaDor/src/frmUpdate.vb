@@ -192,7 +192,7 @@ Public Class frmUpdate
         Try
             Dim Result As DialogResult
             Dim Count As Int16 = 0
-            Dim IsMeTaPlease As Boolean = False
+            Dim bRestartNeeded As Boolean = False
 
             If lvwUpdates.SelectedItems.Count = 0 Then
                 MsgBox("No update has been selected")
@@ -204,7 +204,7 @@ Public Class frmUpdate
                 Info = lvwItem.Tag
                 If (Info.Name <> "SelvaDor") And (Info.Name <> "Data") Then
                     If Not IsInsideFolder(Globals.sUpdatePath, Info.File) Then Continue For
-                    IsMeTaPlease = True
+                    bRestartNeeded = True
                     If Dir(Globals.sUpdatePath & Info.File) <> Nothing Then
                         Result = MsgBox(Info.Name & " has already been downloaded - do you wish to replace the existing file?", MsgBoxStyle.YesNoCancel, _
                             "Confirm Overwrite")
@@ -235,7 +235,7 @@ Public Class frmUpdate
             Next
             lblStatus.Text = "Finished: " & Count & " components downloaded"
 
-            If IsMeTaPlease Then
+            If bRestartNeeded Then
                 MsgBox("SelvaDor will now restart to complete installation of new components")
                 Globals.SaveOnExit()
 
