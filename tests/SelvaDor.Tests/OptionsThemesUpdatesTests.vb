@@ -127,6 +127,13 @@ Public Class OptionsThemesUpdatesTests
 
         Assert.Contains(sName, File.ReadAllText(sAppPath & "UserColors.xml"))
         Assert.Contains(frmColours.lstStdColors.Items.Cast(Of ColorItem)(), Function(ci) ci.Name = sName)
+
+        ' A value typed in lower case shows in upper case, each key where it was typed.
+        frmEdit.txtNewValue.Text = ""
+        For Each cKey As Char In "00aabb"
+            frmEdit.txtNewValue.SelectedText = cKey
+        Next
+        Assert.Equal("00AABB", frmEdit.txtNewValue.Text)
         frmEdit.Hide()
         frmColours.Hide()
     End Sub
