@@ -2262,7 +2262,7 @@ Module Scripting
 
     End Sub
 
-    Private Sub ResetBrowsers()
+    Friend Sub ResetBrowsers()
         ' Called by Search to reset all browsers close any searchs in progress and make them available for new searchs
         '
         Dim b_fe As BrowserEntry

@@ -564,11 +564,7 @@ Public Class frmSearchHybrid
         Try
             tmrGroup.Stop()
             pnlProgress.Visible = False
-            ' Every pooled browser is stopped and marked available for the next search.
-            For Each beEntry As BrowserEntry In BrowserPool
-                beEntry.Browser.Stop()
-                beEntry.Available = True
-            Next
+            ResetBrowsers()
 
             If Not ActiveGroup Is Nothing Then
                 For Each pgeActive As ProviderGroupEntry In ActiveGroup.Providers
