@@ -209,7 +209,7 @@ Partial Module Data
           If UBound(vFind) <> -1 Then
             dr = vFind(0)
             dr("URL") = URL
-            BackFillPLinkURLs(StrippedURL, URL)
+            BackFillPLinkURLs(dvAdPLinkURL, StrippedURL, URL)
             Return dr
           End If
         End If
@@ -252,7 +252,7 @@ Partial Module Data
           If UBound(vFind) <> -1 Then
             dr = vFind(0)
             dr("URL") = URL
-            BackFillPLinkURLs(StrippedURL, URL)
+            BackFillPLinkURLs(dvPLinkURL, StrippedURL, URL)
             Return dr
           End If
         End If
@@ -266,12 +266,12 @@ Partial Module Data
 
   End Function
 
-  Private Sub BackFillPLinkURLs(ByRef StrippedURL As String, ByRef FullURL As String)
+  Private Sub BackFillPLinkURLs(ByVal PLinkURLView As DataView, ByRef StrippedURL As String, ByRef FullURL As String)
 
     Try
       Dim dr As DataRowView
       Dim vFind() As DataRowView
-      vFind = dvPLinkURL.FindRows(StrippedURL)
+      vFind = PLinkURLView.FindRows(StrippedURL)
       For Each dr In vFind
         dr("URL") = FullURL
       Next dr
@@ -328,7 +328,7 @@ Partial Module Data
       End If
 
       If (Not dtAdLinks Is Nothing) And (Not dtAdPLinks Is Nothing) Then
-        dvAdLink = New DataView(dtLinks)
+        dvAdLink = New DataView(dtAdLinks)
         dvAdLink.Sort = ""
         dvAdLinkURL = New DataView(dtAdLinks)
         dvAdLinkURL.Sort = "URL ASC"

@@ -90,6 +90,18 @@ Public Class MetaSearchTests
         Assert.True(frmMain.tspViewMode.Enabled)
     End Sub
 
+    ' A sponsored link that a second provider shows with "www." takes that address, for each
+    ' provider that showed it.
+    <Fact>
+    Public Sub AnAdShownWithWwwMovesEveryProvidersEntryToThatAddress()
+        Dim dsResults As DataSet = Data.MakeMetaResultsDataSet()
+        Data.MakeDataViews(dsResults)
+        Data.AddAdLink(dsResults, New Provider("Google", "", True, False, "http://www.google.com/"), "Maps", "Low prices", "shop.example.com", 10000)
+        Data.AddAdLink(dsResults, New Provider("Yahoo", "", True, False, "http://www.yahoo.com/"), "Maps", "Low prices", "www.shop.example.com", 10000)
+        Assert.Equal({"www.shop.example.com"}, dsResults.Tables("AdLinks").Rows.Cast(Of DataRow)().Select(Function(drAd) CStr(drAd("URL"))).ToArray())
+        Assert.Equal({"www.shop.example.com", "www.shop.example.com"}, dsResults.Tables("AdProviderLinks").Rows.Cast(Of DataRow)().Select(Function(drAd) CStr(drAd("URL"))).ToArray())
+    End Sub
+
     ' A target goes into the provider's URL as one query value: its ampersand starts no other
     ' parameter.
     <Fact>
