@@ -378,7 +378,7 @@ Partial Public Class Parsers
                         ' equals the title, ignoring case. With no such anchor the shortened text
                         ' is kept.
                         For Each elem In Links
-                            If String.Compare(Title, elem.OuterText, True) = 0 Then
+                            If String.Compare(Trim(Title), elem.OuterText, True) = 0 Then
                                 ClickL = GetStdURL(elem.OuterHtml, Nothing)
                                 Exit For
                             End If

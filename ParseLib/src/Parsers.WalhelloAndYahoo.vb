@@ -476,6 +476,7 @@ Partial Public Class Parsers
             Link = GetLinkByURL(URL, Links, True)
             If Link <> Nothing Then Return Link
             Link = GetLinkByURL(URL, Links, False)
+            Return Link
         Catch Exp As Exception
             LogError(Exp, Nothing, Nothing)
         End Try

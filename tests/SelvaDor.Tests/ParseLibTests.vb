@@ -75,13 +75,16 @@ Public Class ParseLibTests
         Dim wbPage As WebBrowser = LoadPage(Nothing,
             "<HTML><BODY>Web Search Results for guide <A href=""http://www.mamma.com/Mamma?query=guide&amp;start=10"">Next</A><BR>" & vbCrLf &
             "1. <A href=""http://www.homerepair.com/guide"">Home Repair Guide</A><BR>Fix it yourself.<BR>www.homerepair.com/guide [Google]<BR>" & vbCrLf &
+            "2. <A href=""http://www.maps.example/guide/routes"">Map Guide</A><BR>Find the way.<BR>www.maps.example/gu... [Yahoo]<BR>" & vbCrLf &
             "Sponsored Links<BR>ads.example.com Guide books - Great deals<BR>ads.example.com<BR>shop.example.com Maps - Low prices<BR>shop.example.com" & vbCrLf &
             "</BODY></HTML>")
         Dim sNextURL As String = Nothing
         Dim colResults As List(Of ParseLib.ParsedLink) = ParsePage(NewParsers(), "MammaParser", wbPage, 10, sNextURL)
-        Assert.Equal({"Home Repair Guide", "Guide books", "Maps"}, colResults.Select(Function(plResult) plResult.Title))
-        Assert.Equal("Low prices", colResults(2).Desc)
-        Assert.Equal("shop.example.com", colResults(2).DislpayURL)
+        Assert.Equal({"Home Repair Guide", "Map Guide", "Guide books", "Maps"}, colResults.Select(Function(plResult) plResult.Title))
+        ' An address cut short is taken from the title's link.
+        Assert.Equal("www.maps.example/guide/routes", colResults(1).DislpayURL)
+        Assert.Equal("Low prices", colResults(3).Desc)
+        Assert.Equal("shop.example.com", colResults(3).DislpayURL)
         Assert.Equal("http://www.mamma.com/Mamma?query=guide&start=10", sNextURL)
     End Sub
 
