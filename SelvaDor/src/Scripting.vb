@@ -656,6 +656,7 @@ Module Scripting
         Catch ex As Exception
 
             LogError(ex)
+            bScriptPaused = False
 
         End Try
 
@@ -771,6 +772,7 @@ Module Scripting
         Catch ex As Exception
 
             LogError(ex)
+            bScriptPaused = False
 
         End Try
 

@@ -103,6 +103,24 @@ Public Class ScriptingTests
         Assert.False(Scripting.bScriptRunning)
     End Sub
 
+    ' A search that cannot start, its group naming a site SelvaDor does not know, is logged and
+    ' the script goes on.
+    <Fact>
+    Public Sub AScriptSearchThatCannotStartGoesOnToTheNextStep()
+        Dim sDir As String = NewFolder("scriptstall") & "/"
+        Globals.sAppPath = sDir
+        Dim pgGone As New ProviderGroup("Gone Engines")
+        pgGone.Providers.Add(New ProviderGroupEntry("Nowhere"), "Nowhere")
+        Globals.MyProviderGroups.Add(pgGone, pgGone.Name)
+        Try
+            Scripting.StartScript(String.Join(vbCrLf, {"Log " & sDir & "stall.log", "Group Gone Engines", "Search guide", "LogWrite after"}), "stall.scr")
+        Finally
+            Globals.MyProviderGroups.Remove(pgGone.Name)
+        End Try
+        Assert.False(Scripting.bScriptRunning)
+        Assert.Contains("after", File.ReadAllText(sDir & "stall.log"))
+    End Sub
+
     <Fact>
     Public Sub CommandLineScriptSearchesExportsRanksFilesThemAndExits()
         ' SelvaDor's program folder, with RankTracker.exe beside SelvaDor.exe as the build puts it.
