@@ -209,6 +209,7 @@ Public Class frmScrapBook
                         rtfScraps.Find(Target, MyFind)            'find it again to set the positions back to set again
                     Else
                         If CurrentPage <> PageFile Then
+                            SaveCurrentPage("ExtendedFind")
                             SetCurrentPage(PageFile)
                             rtfScraps.Find(Target, MyFind)        'find it again to set the positions back to set again
                         End If

@@ -109,10 +109,13 @@ Public Class ScrapBookTests
         ' Find First again stays on the page where the match is at position 0.
         Assert.Equal(0, frm.Find("jaguar"))
         Assert.Equal("pg000002", SelvaDor.Globals.CurrentPage)
-        ' Find Next goes on past the selection to the next page.
+        ' Find Next goes on past the selection to the next page, keeping the page's edit.
+        Scraps(frm).AppendText(" and a stream")
         Assert.Equal(2, frm.Find("jaguar", Scraps(frm).SelectionStart + Scraps(frm).SelectionLength + 1))
         Assert.Equal("pg000003", SelvaDor.Globals.CurrentPage)
         Assert.Equal(-1, frm.Find("jaguar", Scraps(frm).SelectionStart + Scraps(frm).SelectionLength + 1))
+        frm.SetCurrentPage("pg000002")
+        Assert.EndsWith("and a stream", Scraps(frm).Text.TrimEnd())
     End Sub
 
     <Fact>
