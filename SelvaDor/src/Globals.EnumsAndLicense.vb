@@ -445,6 +445,7 @@ Partial Public Module Globals
         ' zero; that full length is what is copied and registered.
         ReDim BytFont(CInt(Fstrm.Length))
         Call Fstrm.Read(BytFont, 0, Int(CInt(Fstrm.Length)))
+        ' The memory stays allocated: FntFC reads its fonts from it for as long as it is used.
         pointerfont = Runtime.InteropServices.Marshal.AllocHGlobal(Runtime.InteropServices.Marshal.SizeOf(GetType(Byte)) * BytFont.Length)
         Runtime.InteropServices.Marshal.Copy(BytFont, 0, pointerfont, BytFont.Length)
         FntFC.AddMemoryFont(pointerfont, BytFont.Length)
@@ -456,7 +457,6 @@ Partial Public Module Globals
           AddFontMemResourceEx(pointerfont, BytFont.Length, 0, Ncnt)
         Catch ex As DllNotFoundException
         End Try
-        Runtime.InteropServices.Marshal.FreeHGlobal(pointerfont)
       Next
 
       Return FntFC
