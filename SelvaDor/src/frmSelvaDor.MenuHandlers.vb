@@ -421,8 +421,8 @@ Partial Public Class frmSelvaDor
                 For Each Entry In ThisDir.GetFiles("*.xml")
                     Entry.Delete()
                 Next
+                ClearProviderTabs("tsmClearResults_Click")
             End If
-            ClearProviderTabs("tsmClearResults_Click")
         Catch ex As Exception
             LogError(ex, Nothing, Nothing)
         End Try
