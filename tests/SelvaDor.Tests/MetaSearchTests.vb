@@ -77,6 +77,19 @@ Public Class MetaSearchTests
         Assert.Equal("All Providers", frmMain.ActiveTab)
         Assert.StartsWith(CStr(colRanked(0)("Title")), frmMain.rtfResults.Text)
 
+        ' History › Clear Results, answered No, leaves the tabs as they are.
+        Dim colTabs As Collection = CType(GetType(frmSelvaDor).GetField("AllTabs", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frmMain), Collection)
+        Dim iTabs As Integer = colTabs.Count
+        Dim tmrAnswer As New Timer With {.Interval = 100}
+        AddHandler tmrAnswer.Tick, Sub()
+                                       For Each frmBox As Form In Application.OpenForms
+                                           If frmBox.Text = "Confirm Result List Reset" Then tmrAnswer.Stop() : frmBox.DialogResult = DialogResult.No : Exit For
+                                       Next
+                                   End Sub
+        tmrAnswer.Start()
+        GetType(frmSelvaDor).GetMethod("tsmClearResults_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frmMain, {frmMain.tsmClearResults, EventArgs.Empty})
+        Assert.Equal(iTabs, colTabs.Count)
+
         ' Fetch Text on the top result: its page's text joins its description, and the view switch
         ' of the search's results is back once the fetch is done.
         frmMain.rtfResults.Select(0, 0)
