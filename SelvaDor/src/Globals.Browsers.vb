@@ -311,7 +311,7 @@ Partial Public Module Globals
         Dim wbfVersion As WebClient = Nothing
         Try
             wbfVersion = New WebClient
-            wbfVersion.DownloadFile("http://dl.example/updates/app/versions.xml", sAppPath & "Versions.xml")
+            wbfVersion.DownloadFile("https://dl.example/updates/app/versions.xml", sAppPath & "Versions.xml")
             wbfVersion.Dispose()
             wbfVersion = Nothing
             If Dir(sAppPath & "Versions.xml") <> vbNullString Then
@@ -332,7 +332,7 @@ Partial Public Module Globals
         Dim wbfUpdateInfo As WebClient = Nothing
         Try
             wbfUpdateInfo = New WebClient
-            wbfUpdateInfo.DownloadFile("http://dl.example/updates/app/" & FileName, sAppPath & FileName)
+            wbfUpdateInfo.DownloadFile("https://dl.example/updates/app/" & FileName, sAppPath & FileName)
             wbfUpdateInfo.Dispose()
             wbfUpdateInfo = Nothing
             Return True
@@ -348,7 +348,7 @@ Partial Public Module Globals
         Dim wbfUpdate As WebClient = Nothing
         Try
             wbfUpdate = New WebClient
-            wbfUpdate.DownloadFile("http://dl.example/updates/app/" & FileName, sUpdatePath & FileName)
+            wbfUpdate.DownloadFile("https://dl.example/updates/app/" & FileName, sUpdatePath & FileName)
             wbfUpdate.Dispose()
             wbfUpdate = Nothing
             Return True

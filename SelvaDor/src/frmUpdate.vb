@@ -250,7 +250,7 @@ Public Class frmUpdate
                     If MsgBox("When the download is complete, please remember to exit SelvaDor " & _
                             "before running the installation program.", MsgBoxStyle.OkCancel, "Download Ready To Begin") = MsgBoxResult.Ok Then
                         Dim Brow As New WebBrowser
-                        Brow.Navigate("http://downloads.example/updates/product/" & Info.File)
+                        Brow.Navigate("https://downloads.example/updates/product/" & Info.File)
                     Else
                         Exit Sub
                     End If

@@ -1,7 +1,7 @@
 ' Stands in for the site checkers' web servers (siteadvisor, safeweb.norton, mywot) and the update
 ' server (dl.example, downloads.example), which are not reachable here. A checker's verdict on a
 ' site comes from flagged.txt beside the exe (one domain a line, then what was found on it); the
-' update server hands out the files of the updates folder beside the exe.
+' update server hands out the files of the updates folder beside the exe, over http or https.
 
 Module SiteReports
 
@@ -166,5 +166,40 @@ Module SiteReports
         End Try
         Return Nothing
     End Function
+
+    ''' <summary>
+    ''' The update server's certificate for its https (dl.example, downloads.example): made once
+    ''' with openssl as WebServers.pfx beside the exe, and added to this user's Mono trust store
+    ''' with cert-sync, as a real server's certificate is trusted through its authority. Its own
+    ''' organisation name keeps it apart from another copy's certificate in the store.
+    ''' </summary>
+    Public Sub MakeUpdateCertificate()
+        Try
+            If File.Exists(sDataPath & "WebServers.pfx") Then Exit Sub
+            Dim sKey As String = sDataPath & "WebServers.key"
+            Dim sCert As String = sDataPath & "WebServers.crt"
+            RunTool("openssl", "req", "-x509", "-newkey", "rsa:2048", "-nodes", "-days", "3650", "-keyout", sKey, "-out", sCert, _
+                    "-subj", "/O=" & Guid.NewGuid().ToString("N") & "/CN=dl.example", "-addext", "subjectAltName=DNS:dl.example,DNS:downloads.example")
+            ' Mono reads a PKCS#12 file only in the older ciphers.
+            RunTool("openssl", "pkcs12", "-export", "-in", sCert, "-inkey", sKey, "-out", sDataPath & "WebServers.pfx", "-passout", "pass:", _
+                    "-keypbe", "PBE-SHA1-3DES", "-certpbe", "PBE-SHA1-3DES", "-macalg", "sha1")
+            RunTool("cert-sync", "--user", sCert)
+        Catch ex As Exception
+            LogError(ex)
+        End Try
+    End Sub
+
+    Private Sub RunTool(ByVal Tool As String, ByVal ParamArray Args() As String)
+        Dim psi As New Diagnostics.ProcessStartInfo(Tool, """" & String.Join(""" """, Args) & """")
+        psi.UseShellExecute = False
+        psi.RedirectStandardError = True
+        psi.RedirectStandardOutput = True
+        Using prcTool As Diagnostics.Process = Diagnostics.Process.Start(psi)
+            prcTool.StandardOutput.ReadToEnd()
+            Dim sErrors As String = prcTool.StandardError.ReadToEnd()
+            prcTool.WaitForExit()
+            If prcTool.ExitCode <> 0 Then WriteLog("ERROR " & Tool & ": " & sErrors)
+        End Using
+    End Sub
 
 End Module

@@ -2,6 +2,7 @@
 ' update server and any other site such as a script's rank-upload address), which are not
 ' reachable here. One HTTP proxy on 127.0.0.1: SelvaDor's WebBrowser and WebClient reach it
 ' through http_proxy, so the code keeps its real URLs and every request is answered by host.
+' The update server's https is served through the proxy's tunnel (CONNECT) with WebServers.pfx.
 '
 ' Start: mono WebServers.exe [port]   (default port 8480; data files are read beside the exe,
 ' the request log WebServers.log is written in the working directory)
@@ -61,6 +62,7 @@ Module ProxyServer
             LoadCorpus(sDataPath & "corpus.txt")
             LoadCorpus(sDataPath & "ads.txt", True)
             LoadFlaggedDomains(sDataPath & "flagged.txt")
+            MakeUpdateCertificate()
 
             tlListener = New TcpListener(IPAddress.Loopback, iPort)
             tlListener.Start()
@@ -84,9 +86,21 @@ Module ProxyServer
         Dim oReply As WebReply
         Try
             tcClient.ReceiveTimeout = 30000
-            Dim nsStream As NetworkStream = tcClient.GetStream()
+            Dim nsStream As Stream = tcClient.GetStream()
             oRequest = ReadRequest(nsStream)
             If oRequest Is Nothing Then Exit Sub
+            ' The update server's secure tunnel is answered here, with the certificate WebServers.pfx
+            ' beside the exe (see MakeUpdateCertificate).
+            If oRequest.Method = "CONNECT" AndAlso (oRequest.Host = "dl.example" Or oRequest.Host = "downloads.example") AndAlso File.Exists(sDataPath & "WebServers.pfx") Then
+                Dim bEstablished As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
+                nsStream.Write(bEstablished, 0, bEstablished.Length)
+                Dim ssTunnel As New Security.SslStream(nsStream)
+                ssTunnel.AuthenticateAsServer(New Security.Cryptography.X509Certificates.X509Certificate2(sDataPath & "WebServers.pfx"))
+                nsStream = ssTunnel
+                oRequest = ReadRequest(nsStream)
+                If oRequest Is Nothing Then Exit Sub
+                oRequest.URL = "https" & Mid(oRequest.URL, 5)
+            End If
 
             oReply = Answer(oRequest)
 
@@ -120,7 +134,7 @@ Module ProxyServer
     ''' Parses the request line, headers and body. A proxy request names the whole URL on the
     ''' request line; a direct one names only the path and the host comes from the Host header.
     ''' </summary>
-    Private Function ReadRequest(ByVal nsStream As NetworkStream) As WebRequestInfo
+    Private Function ReadRequest(ByVal nsStream As Stream) As WebRequestInfo
         Dim msHead As New MemoryStream
         Dim iByte As Integer
         Dim bHead As Byte()

@@ -5,6 +5,7 @@ Imports System.Reflection
 ''' Options, fonts and colours, updates and About, through SelvaDor's own routines
 ''' and forms, with the program folder (sAppPath) in a folder of the test's own.
 ''' </summary>
+<Collection("Web servers")>
 Public Class OptionsThemesUpdatesTests
 
     Private Function NewProgramFolder(ByVal Name As String) As String
@@ -163,6 +164,21 @@ Public Class OptionsThemesUpdatesTests
         WithAdvancedVersion(
             Sub()
                 Using frm As New frmUpdate
+                    ' Check for Updates reads the server's list over https, the server's certificate checked.
+                    NewProgramFolder("updates")
+                    Dim sChecked As String = Nothing
+                    Net.ServicePointManager.ServerCertificateValidationCallback =
+                        Function(oSender, crtServer, chChain, errPolicy)
+                            sChecked = crtServer.Subject
+                            Return errPolicy = Net.Security.SslPolicyErrors.None
+                        End Function
+                    Try
+                        Assert.True(frm.Init(True))
+                    Finally
+                        Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
+                    End Try
+                    Assert.StartsWith("CN=dl.example", sChecked)
+                    Assert.Contains("Advanced", frm.lvwUpdates.Items.Cast(Of ListViewItem)().Select(Function(lvwItem) lvwItem.Text))
                     Assert.True(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "1", "2010-03-15", "Advanced.xml")})))
                     Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("Advanced", "1", "0", "2010-02-01", "Advanced.xml")})))
                     Assert.False(CBool(UpdateNeeded.Invoke(frm, New Object() {New UpdateInfo("ParseLib", "0", "9", "2009-12-01", "ParseLib.dll")})))
