@@ -167,23 +167,28 @@ Module SiteReports
         Return Nothing
     End Function
 
+    Public crtUpdateServer As Security.Cryptography.X509Certificates.X509Certificate2
+
     ''' <summary>
     ''' The update server's certificate for its https (dl.example, downloads.example): made once
     ''' with openssl as WebServers.pfx beside the exe, and added to this user's Mono trust store
     ''' with cert-sync, as a real server's certificate is trusted through its authority. Its own
-    ''' organisation name keeps it apart from another copy's certificate in the store.
+    ''' organisation name keeps it apart from another copy's certificate in the store. It is read
+    ''' once, into crtUpdateServer (Nothing when it could not be made).
     ''' </summary>
     Public Sub MakeUpdateCertificate()
         Try
-            If File.Exists(sDataPath & "WebServers.pfx") Then Exit Sub
-            Dim sKey As String = sDataPath & "WebServers.key"
-            Dim sCert As String = sDataPath & "WebServers.crt"
-            RunTool("openssl", "req", "-x509", "-newkey", "rsa:2048", "-nodes", "-days", "3650", "-keyout", sKey, "-out", sCert, _
-                    "-subj", "/O=" & Guid.NewGuid().ToString("N") & "/CN=dl.example", "-addext", "subjectAltName=DNS:dl.example,DNS:downloads.example")
-            ' Mono reads a PKCS#12 file only in the older ciphers.
-            RunTool("openssl", "pkcs12", "-export", "-in", sCert, "-inkey", sKey, "-out", sDataPath & "WebServers.pfx", "-passout", "pass:", _
-                    "-keypbe", "PBE-SHA1-3DES", "-certpbe", "PBE-SHA1-3DES", "-macalg", "sha1")
-            RunTool("cert-sync", "--user", sCert)
+            If Not File.Exists(sDataPath & "WebServers.pfx") Then
+                Dim sKey As String = sDataPath & "WebServers.key"
+                Dim sCert As String = sDataPath & "WebServers.crt"
+                RunTool("openssl", "req", "-x509", "-newkey", "rsa:2048", "-nodes", "-days", "3650", "-keyout", sKey, "-out", sCert, _
+                        "-subj", "/O=" & Guid.NewGuid().ToString("N") & "/CN=dl.example", "-addext", "subjectAltName=DNS:dl.example,DNS:downloads.example")
+                ' Mono reads a PKCS#12 file only in the older ciphers.
+                RunTool("openssl", "pkcs12", "-export", "-in", sCert, "-inkey", sKey, "-out", sDataPath & "WebServers.pfx", "-passout", "pass:", _
+                        "-keypbe", "PBE-SHA1-3DES", "-certpbe", "PBE-SHA1-3DES", "-macalg", "sha1")
+                RunTool("cert-sync", "--user", sCert)
+            End If
+            crtUpdateServer = New Security.Cryptography.X509Certificates.X509Certificate2(sDataPath & "WebServers.pfx")
         Catch ex As Exception
             LogError(ex)
         End Try

@@ -89,13 +89,13 @@ Module ProxyServer
             Dim nsStream As Stream = tcClient.GetStream()
             oRequest = ReadRequest(nsStream)
             If oRequest Is Nothing Then Exit Sub
-            ' The update server's secure tunnel is answered here, with the certificate WebServers.pfx
-            ' beside the exe (see MakeUpdateCertificate).
-            If oRequest.Method = "CONNECT" AndAlso (oRequest.Host = "dl.example" Or oRequest.Host = "downloads.example") AndAlso File.Exists(sDataPath & "WebServers.pfx") Then
+            ' The update server's secure tunnel is answered here, with its certificate (see
+            ' MakeUpdateCertificate).
+            If oRequest.Method = "CONNECT" AndAlso (oRequest.Host = "dl.example" Or oRequest.Host = "downloads.example") AndAlso crtUpdateServer IsNot Nothing Then
                 Dim bEstablished As Byte() = Encoding.ASCII.GetBytes("HTTP/1.1 200 Connection established" & vbCrLf & vbCrLf)
                 nsStream.Write(bEstablished, 0, bEstablished.Length)
                 Dim ssTunnel As New Security.SslStream(nsStream)
-                ssTunnel.AuthenticateAsServer(New Security.Cryptography.X509Certificates.X509Certificate2(sDataPath & "WebServers.pfx"))
+                ssTunnel.AuthenticateAsServer(crtUpdateServer)
                 nsStream = ssTunnel
                 oRequest = ReadRequest(nsStream)
                 If oRequest Is Nothing Then Exit Sub
